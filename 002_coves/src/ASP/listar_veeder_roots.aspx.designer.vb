@@ -1,0 +1,94 @@
+Option Strict Off
+Option Explicit On
+
+Imports coves
+Imports BunnyBear
+Imports System.Web.UI.WebControls
+Imports System.Web.UI
+
+Namespace Global.ASP
+    Partial Public Class veeder_root_listar_veeder_roots_aspx
+
+        '''<summary>
+        '''Control Titulo.
+        '''</summary>
+        '''<remarks>
+        '''Campo generado automáticamente.
+        '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+        '''</remarks>
+        Protected WithEvents Titulo As Global.System.Web.UI.WebControls.Label
+
+        '''<summary>
+        '''Control CNumControladorTanque.
+        '''</summary>
+        '''<remarks>
+        '''Campo generado automáticamente.
+        '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+        '''</remarks>
+        Protected WithEvents CNumControladorTanque As Global.System.Web.UI.WebControls.TextBox
+
+        '''<summary>
+        '''Control CDescripcion.
+        '''</summary>
+        '''<remarks>
+        '''Campo generado automáticamente.
+        '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+        '''</remarks>
+        Protected WithEvents CDescripcion As Global.System.Web.UI.WebControls.TextBox
+
+        '''<summary>
+        '''Control CNumUsuario.
+        '''</summary>
+        '''<remarks>
+        '''Campo generado automáticamente.
+        '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+        '''</remarks>
+        Protected WithEvents CNumUsuario As Global.System.Web.UI.WebControls.TextBox
+
+        '''<summary>
+        '''Control CNumEs.
+        '''</summary>
+        '''<remarks>
+        '''Campo generado automáticamente.
+        '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+        '''</remarks>
+        Protected WithEvents CNumEs As Global.System.Web.UI.WebControls.TextBox
+
+        '''<summary>
+        '''Control LUsuario.
+        '''</summary>
+        '''<remarks>
+        '''Campo generado automáticamente.
+        '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+        '''</remarks>
+        Protected WithEvents LUsuario As Global.System.Web.UI.WebControls.Label
+
+        '''<summary>
+        '''Control DatosConsolas.
+        '''</summary>
+        '''<remarks>
+        '''Campo generado automáticamente.
+        '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+        '''</remarks>
+        Protected WithEvents DatosConsolas As Global.System.Web.UI.WebControls.DataGrid
+
+        '''<summary>
+        '''Control BtnAlta.
+        '''</summary>
+        '''<remarks>
+        '''Campo generado automáticamente.
+        '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+        '''</remarks>
+        Protected WithEvents BtnAlta As Global.System.Web.UI.WebControls.Button
+
+        '''<summary>
+        '''Control forma.
+        '''</summary>
+        '''<remarks>
+        '''Campo generado automáticamente.
+        '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
+        '''</remarks>
+        Protected WithEvents forma As Global.System.Web.UI.HtmlControls.HtmlForm
+
+    End Class
+End Namespace

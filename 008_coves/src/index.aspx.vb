@@ -1,0 +1,4 @@
+Partial Class index
+    Inherits System.Web.UI.Page
+
+End Class

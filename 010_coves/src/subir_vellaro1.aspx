@@ -1,0 +1,49 @@
+<%@ Page Language="vb" AutoEventWireup="false" CodeFile="subir_vellaro1.aspx.vb" Inherits="coves.subir_vellaro1"%>
+<html>
+	<head>
+		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet">
+		<!--#include file="title.asp"--><!--#include file="menu_arriba.aspx"-->
+		<script language="JavaScript" src="/covesR/js/MenuArriba/mmenu.js"></script>
+		<script>
+		function refresh()
+		{
+			window.location.reload( false );
+		}
+		
+		</script>
+	</head>
+	<body>
+		<!--#include file ="dibujamenu.asp"-->
+		<!--#include file="arriba.asp"-->
+		<form id="forma" runat="server">
+			<!--#include file ="session_coves.asp"-->
+			<%if Session("Usuario_COVES") <= 0 then %>
+        
+		    	<script language="JavaScript">
+			<!--
+				/*var ventana = showModalDialog('subir_vellaro.aspx?CSobreNombre='+document.forma.CSobreNombre.value+'&CClave='+document.forma.CClave.value+'&NumEs='+document.forma.NumEs.value, 'ventanita3', 'dialogWidth:30; dialogHeight:10')
+				if (ventana == "<%=Session("Action")%>")
+				{
+			
+					location='<%=Session("Action")%>&Bandera=1"
+				
+					document.forma.submit();
+					
+				}
+				else
+				{
+				
+					location='/covesR/comunes/salir.aspx';
+				}*/
+			}
+		   // -->
+		   </script>
+            <%end if%>
+			<table class="TablaPrincipal" align=center>
+				<tr>
+					<td align="middle"><iframe width="100%" height="700" id="FrameR" src="/radecred/subirarchivo2.aspx" frameBorder="0"></iframe></td>
+				</tr>
+			</table>
+		</form>
+	</body>
+</html>

@@ -1,0 +1,1 @@
+<%@ Page Language="vb" EnableSessionState="True" AutoEventWireup="false" CodeBehind="listar_recepciones.aspx.vb" Inherits="ASP.tanques_recepciones_listar_recepciones_aspx" ClassName="listar_recepciones" aspcompat="true" %>

@@ -1,0 +1,4 @@
+Partial Public MustInherit Class tanque
+    Inherits System.Web.UI.Page
+
+End Class
