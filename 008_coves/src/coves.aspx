@@ -1,4 +1,4 @@
-<%@ Page CodeFile="coves.aspx.vb" AutoEventWireup="false" Inherits="coves.coves" AspCompat="True" Language="vb"%>
+<%@ Page CodeBehind="coves.aspx.vb" AutoEventWireup="false" Inherits="coves.coves" AspCompat="True" Language="vb"%>
 <%@ Import Namespace="System.Data" %>
 <html>
 	<head>

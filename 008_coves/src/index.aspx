@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" CodeFile="index.aspx.vb" Inherits="coves.index" %>
+<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="index.aspx.vb" Inherits="coves.index" %>
 <html>
 	<head>
 		<TITLE>Sistema Coves 2009</TITLE>

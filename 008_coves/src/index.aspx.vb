@@ -1,4 +1,4 @@
-Partial Class index
+Partial Public Class index
     Inherits System.Web.UI.Page
 
 End Class

@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" Inherits="coves.movil" CodeFile="movil.aspx.vb" %>
+<%@ Page Language="vb" AutoEventWireup="false" Inherits="coves.movil" CodeBehind="movil.aspx.vb" %>
 <%@ Register TagPrefix="Compass" TagName="Title" Src="/covesR/comunes/title.asp" %>
 <html>
 	<head>

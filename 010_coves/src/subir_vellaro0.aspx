@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" CodeFile="subir_vellaro0.aspx.vb" Inherits="coves.subir_vellaro0" AspCompat="true"%>
+<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="subir_vellaro0.aspx.vb" Inherits="coves.subir_vellaro0" AspCompat="true"%>
 <html>
 	<head>
 		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>

@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" CodeFile="subir_vellaro1.aspx.vb" Inherits="coves.subir_vellaro1"%>
+<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="subir_vellaro1.aspx.vb" Inherits="coves.subir_vellaro1"%>
 <html>
 	<head>
 		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet">

@@ -48,7 +48,7 @@ Public Class recepciones
 
         If Request("Bandera") = "1" Then
 
-            Dim ClsAccesoCoves As New coves.AccesoCoves
+            Dim ClsAccesoCoves As New Global.coves.AccesoCoves
             ClsAccesoCoves.ValidarUsuarioCOVES(Application("Conexion"), _
                     Request("CSobreNombre"), Request("CClave"), CInt(Request("NumEs")))
             Session("Usuario_COVES") = ClsAccesoCoves.NumUsuarioCOVES

@@ -9,7 +9,7 @@ Imports System.Web.UI.WebControls
 Namespace Global.ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Partial Public Class veeder_root_listar_veeder_roots_aspx
-        Inherits Global.veeder_root_listar_veeder_roots
+        Inherits Global.coves.veeder_root_listar_veeder_roots
         Implements System.Web.IHttpAsyncHandler
 
         Private Shared initialized As Boolean

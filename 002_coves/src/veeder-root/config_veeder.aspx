@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" CodeFile="config_veeder.aspx.vb" Inherits="coves.config_veeder" AspCompat="true" %><%@ Import Namespace="System.Data.SqlClient" %>
+<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="config_veeder.aspx.vb" Inherits="coves.config_veeder" AspCompat="true" %><%@ Import Namespace="System.Data.SqlClient" %>
 <html>
 	<head>
 		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>

@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" CodeFile="reporte_dispensarios_excel.aspx.vb" Inherits="coves.reporte_dispensarios_excel"%>
+<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="reporte_dispensarios_excel.aspx.vb" Inherits="coves.reporte_dispensarios_excel"%>
 <!DOCTYPE HTML PUBLIC "-//W3C//DTD HTML 4.0 Transitional//EN">
 <html>
 	<head>

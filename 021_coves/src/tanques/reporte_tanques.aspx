@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" CodeFile="reporte_tanques.aspx.vb" Inherits="coves.reporte_tanques" %>
+<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="reporte_tanques.aspx.vb" Inherits="coves.reporte_tanques" %>
 <!DOCTYPE HTML PUBLIC "-//W3C//DTD HTML 4.0 Transitional//EN">
 <html>
 	<head>

@@ -1,4 +1,4 @@
-<%@ Page aspcompat=true language="vb" Debug="true" CodeFile="configuracion.aspx.vb" Inherits="gasolinera_estaciondeservicio_configuracion" AutoEventWireup="false" enableEventValidation="true" %>
+<%@ Page aspcompat=true language="vb" Debug="true" CodeBehind="configuracion.aspx.vb" Inherits="gasolinera_estaciondeservicio_configuracion" AutoEventWireup="false" enableEventValidation="true" %>
 <html>
     <head>
         <LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>

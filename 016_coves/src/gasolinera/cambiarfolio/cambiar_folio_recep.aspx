@@ -1,4 +1,4 @@
-<%@ Page AspCompat="true" Language="vb" EnableSessionState="True" AutoEventWireup="false" CodeFile="cambiar_folio_recep.aspx.vb" Inherits="coves.cambiar_folio_recep"%>
+<%@ Page AspCompat="true" Language="vb" EnableSessionState="True" AutoEventWireup="false" CodeBehind="cambiar_folio_recep.aspx.vb" Inherits="coves.cambiar_folio_recep"%>
 <%@ Register TagPrefix="bb" Namespace="LorleVel" Assembly="msgBox" %>
 <html>
 	<head>

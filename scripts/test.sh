@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Builds, starts the whole stack, runs the tests against it, and stops it.
+set -uo pipefail
+root=$(cd "$(dirname "$0")/.." && pwd)
+. "$root/scripts/settings.sh"
+trap 'bash "$root/scripts/stop.sh"' EXIT
+bash "$root/scripts/start.sh" || exit 1
+dotnet test "$root/tests/Coves.Tests.vbproj" -nologo

@@ -1,0 +1,1 @@
+<%@ Application Inherits="coves.Global" Language="vb" %>
