@@ -112,11 +112,12 @@ INSERT INTO TTipoUsuariosCoves (TipoUsuarioCoves, Descripcion) VALUES (2, 'DESPA
 INSERT INTO TTipoUsuariosCoves (TipoUsuarioCoves, Descripcion) VALUES (3, 'SAT')
 GO
 
--- Price-change states (TCambiosDePrecio.Estado; a new change is 0).
+-- Price-change states (TCambiosDePrecio.Estado; a new change is 0). listar_cambios_precio paints
+-- the rows whose state reads 'Cancelado' (a case-sensitive comparison in the page).
 INSERT INTO TTEstadoCambioPrecio (EstadoCambioPrecio, Descripcion) VALUES (0, 'PENDIENTE')
 INSERT INTO TTEstadoCambioPrecio (EstadoCambioPrecio, Descripcion) VALUES (1, 'EN EJECUCION')
 INSERT INTO TTEstadoCambioPrecio (EstadoCambioPrecio, Descripcion) VALUES (2, 'APLICADO')
-INSERT INTO TTEstadoCambioPrecio (EstadoCambioPrecio, Descripcion) VALUES (3, 'CANCELADO')
+INSERT INTO TTEstadoCambioPrecio (EstadoCambioPrecio, Descripcion) VALUES (3, 'Cancelado')
 INSERT INTO TTEstadoCambioPrecio (EstadoCambioPrecio, Descripcion) VALUES (4, 'ERROR')
 GO
 

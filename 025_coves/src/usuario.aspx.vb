@@ -403,7 +403,7 @@ Public Class usuario
         Try
             comm.Parameters.AddWithValue("@UsuarioSesion", Session("Usuario_COVES").ToString)
             comm.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
-            strSql = "Insert Into TBitacoraCoves (NumUsuarioCoves, NumEs, NumTanque, Descripcion) Values (@UsuarioSesion, @NumEs, @NumUsuario, 'Modificacion de Usuario')"
+            strSql = "Insert Into TBitacoraCoves (NumUsuarioCoves, NumEs, NumUsu, Descripcion) Values (@UsuarioSesion, @NumEs, @NumUsuario, 'Modificacion de Usuario')"
             comm.CommandText = strSql
             comm.ExecuteNonQuery()
         Catch
@@ -479,7 +479,7 @@ Public Class usuario
 
         Try
             comm.Parameters.AddWithValue("@NumUsuario", CNumUsuarioCoves.Text.ToString)
-            strSql = "Update TBitacoraCoves Set NumUsuarioCoves = (SELECT NumUsuarioCOVES FROM TUsuariosCoves WHERE Nombre = 'BORRADO.')" & "Where NumUsuarioCoves = @NumUsuario"
+            strSql = "Update TBitacoraCoves Set NumUsuarioCoves = (SELECT NumUsuarioCOVES FROM TUsuariosCoves WHERE SobreNombre = 'BORRADO.')" & "Where NumUsuarioCoves = @NumUsuario"
             comm.CommandText = strSql
             comm.ExecuteNonQuery()
         Catch
