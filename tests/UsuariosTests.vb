@@ -1,0 +1,83 @@
+Imports System.Text.RegularExpressions
+
+' Users and their options: listar_usuarios, alta_usuario, usuario.
+Public Class UsuariosTests
+    Friend Const Clave As String = "ADMIN_PASSWORD_PLACEHOLDER"
+
+    ' Opens a page signed in with ?Bandera=1 (the first attempt on an empty user table only creates
+    ' Administrador, so the sign-in is made twice).
+    Friend Shared Function Entrar(ByVal Pagina As String, Optional ByVal Usuario As String = "Administrador", Optional ByVal Contrasena As String = Clave) As Navegador
+        Dim n As New Navegador()
+        Dim Firma = If(Pagina.Contains("?"), "&", "?") & "Bandera=1&NumEs=1&CSobreNombre=" & Uri.EscapeDataString(Usuario) & "&CClave=" & Uri.EscapeDataString(Contrasena)
+        If Usuario = "Administrador" Then n.Abrir(Pagina & Firma)
+        n.Abrir(Pagina & Firma)
+        Return n
+    End Function
+
+    ' Posts the grid's "Abrir" link of the row that shows Texto.
+    Friend Shared Sub AbrirFila(ByVal n As Navegador, ByVal Texto As String)
+        Dim Fila = Regex.Match(n.Html, "<tr[^>]*>(?:(?!</tr>).)*>" & Regex.Escape(Texto) & "<(?:(?!</tr>).)*</tr>", RegexOptions.Singleline)
+        Assert.True(Fila.Success, "no row shows " & Texto)
+        n.Publicar("__EVENTTARGET", Regex.Match(Fila.Value, "__doPostBack\('([^']+)'").Groups(1).Value, "__EVENTARGUMENT", "")
+    End Sub
+
+    ' Creates a user with the given options (comma-separated, as Request("OpcionesAut") reads a
+    ' multiple select) through alta_usuario and returns its SobreNombre.
+    Friend Shared Function CrearUsuario(ByVal Opciones As String, ByVal Contrasena As String) As String
+        Dim SobreNombre = "u" & Guid.NewGuid().ToString("N").Substring(0, 10)
+        Dim n = Entrar("usuarios/alta_usuario.aspx")
+        Assert.Contains(">Usuarios<", n.Html)
+        n.Publicar("CNombre", "Usuario de Prueba", "CSobreNombre2", SobreNombre, "CClave2", Contrasena, "CClave3", Contrasena, "OpcionesAut", Opciones, "BtnAceptar", "Aceptar")
+        Assert.EndsWith("usuarios/listar_usuarios.aspx", n.Url)
+        Assert.Contains(">" & SobreNombre & "<", n.Html)
+        Return SobreNombre
+    End Function
+
+    <Fact>
+    Public Sub CrearEntrarModificarYEliminarUsuario()
+        Dim Nuevo = CrearUsuario("43,55", "clave1")
+
+        ' The new user sees the menus of its options only.
+        Dim u = Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave1")
+        Assert.EndsWith("alta_cambio_precio.aspx", u.Url)
+        Assert.Contains("text=Usuarios;", u.Html)
+        Assert.Contains("text=Cambio de Precios;", u.Html)
+        Assert.DoesNotContain("text=Registro Bitacora;", u.Html)
+        Assert.DoesNotContain("text=Reportes Generales;", u.Html)
+
+        ' Administrador opens it from the list, takes option 43 away and changes the password.
+        Dim n = Entrar("usuarios/listar_usuarios.aspx")
+        AbrirFila(n, Nuevo)
+        Assert.Contains("usuarios/usuario.aspx?NumUsuario=", n.Url)
+        n.Publicar("BtnModificar", "Modificar")
+        n.Publicar("CClave2", "clave2", "CClave3", "clave2", "OpcionesAut", "55", "BtnGuardar", "Guardar")
+        Assert.EndsWith("usuarios/listar_usuarios.aspx", n.Url)
+        Assert.Contains("coves.aspx", Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave1").Url)
+        u = Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave2")
+        Assert.EndsWith("alta_cambio_precio.aspx", u.Url)
+        Assert.DoesNotContain("text=Usuarios;", u.Html)
+        Assert.Contains("text=Cambio de Precios;", u.Html)
+
+        ' Delete: the page asks, the answer (hid_f = 1) deletes.
+        AbrirFila(n, Nuevo)
+        n.Publicar("BtnEliminar", "Eliminar")
+        Assert.Contains("confirm(", n.Html)
+        n.Publicar("hid_f", "1")
+        Assert.EndsWith("usuarios/listar_usuarios.aspx", n.Url)
+        Assert.DoesNotContain(">" & Nuevo & "<", n.Html)
+        Assert.Contains("coves.aspx", Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave2").Url)
+    End Sub
+
+    ' Without option 43 the list shows no way to open a user, and without 42 (Enumerados.PuedeCavesE.
+    ' AltaUsuarios) alta_usuario sends the user back to the main page with the denial message.
+    <Fact>
+    Public Sub UsuarioSinOpcion43NoAbreUsuarios()
+        Dim Nuevo = CrearUsuario("55", "clave1")
+        Dim u = Entrar("usuarios/listar_usuarios.aspx", Nuevo, "clave1")
+        Assert.EndsWith("usuarios/listar_usuarios.aspx", u.Url)
+        Assert.Contains(">" & Nuevo & "<", u.Html)
+        Assert.DoesNotContain("__doPostBack('DatosUsuarios", u.Html)
+        u.Abrir("usuarios/alta_usuario.aspx")
+        Assert.Contains("coves.aspx?mensaje=1", u.Url)
+    End Sub
+End Class
