@@ -7,4 +7,5 @@
 : "${COVES_SQL_USER:=coves}"         # SQL login the site uses
 : "${COVES_SQL_PASSWORD:=coves}"
 : "${COVES_RUN:=/tmp/coves-run}"     # runtime folder: site, logs, pids, PostgreSQL cluster
-export COVES_PORT COVES_FCGI_PORT COVES_SQL_PORT COVES_PG_PORT COVES_DB COVES_SQL_USER COVES_SQL_PASSWORD COVES_RUN
+: "${COVES_ARCHIVOS:=$COVES_RUN/controlvolumetrico}"  # the station's SAT files folder (C:\controlvolumetrico on the station)
+export COVES_PORT COVES_FCGI_PORT COVES_SQL_PORT COVES_PG_PORT COVES_DB COVES_SQL_USER COVES_SQL_PASSWORD COVES_RUN COVES_ARCHIVOS

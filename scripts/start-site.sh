@@ -4,7 +4,9 @@ set -euo pipefail
 root=$(cd "$(dirname "$0")/.." && pwd)
 . "$root/scripts/settings.sh"
 site="$root/out/covesR"
-mkdir -p "$COVES_RUN/bin" "$COVES_RUN/nginx" "$COVES_RUN/eventlog" "$site/temporales/graficos"
+mkdir -p "$COVES_RUN/bin" "$COVES_RUN/nginx" "$COVES_RUN/eventlog" "$site/temporales/graficos" "$COVES_ARCHIVOS"
+# /covesR/archivos is the SAT files folder, as on the station.
+ln -sfn "$COVES_ARCHIVOS" "$site/archivos"
 # Mono compiles markup with Language="vb" by running vbnc: the SDK's Roslyn VB compiler against Mono's 4.5 framework.
 sdk=$(dotnet --list-sdks | tail -n 1 | sed 's/^\([^ ]*\) \[\(.*\)\]$/\2\/\1/')
 cat > "$COVES_RUN/bin/vbnc" <<VBNC

@@ -19,6 +19,14 @@ Public Class Navegador
         Return Enviar(Ruta, Nothing)
     End Function
 
+    ' Signs in as Administrador through the Bandera=1 sign-in every page accepts; on an empty user table the
+    ' first attempt creates the default users, so it is made twice.
+    Public Sub Entrar(Optional ByVal Usuario As String = "Administrador", Optional ByVal Clave As String = "ADMIN_PASSWORD_PLACEHOLDER")
+        For i As Integer = 1 To 2
+            Abrir("coves.aspx?Bandera=1&NumEs=1&CSobreNombre=" & Uri.EscapeDataString(Usuario) & "&CClave=" & Uri.EscapeDataString(Clave))
+        Next
+    End Sub
+
     ' Posts the current page's form: its inputs (hidden fields included), changed by Valores.
     Public Function Publicar(ParamArray Valores As String()) As String
         Dim Campos As New Dictionary(Of String, String)

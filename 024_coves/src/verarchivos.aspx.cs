@@ -17,9 +17,10 @@ namespace coves
         protected void Page_Load(Object sender, EventArgs e)
         {
             Response.Write("<br /><br /><br /><br />");
-            string Path = Request["Path"];
+            string Path = Request["Path"].Replace("\\", "/");
+            string Raiz = Directory.GetParent(Server.MapPath("~")).FullName; // the web server's root on this host: Mono maps no path outside /covesR
             DirectoryInfo Padre = Directory.GetParent(Server.MapPath(Path));
-            string PathPadre = Strings.Replace(Padre.FullName, Server.MapPath("/coves"), "");
+            string PathPadre = Strings.Replace(Padre.FullName, Raiz, "");
             PathPadre = Strings.Replace(PathPadre, "C:\\controlvolumetrico\\", "/covesR/archivos/");
             string[] Directorios = Directory.GetDirectories(Server.MapPath(Path));
             string[] sFiles = Directory.GetFiles(Server.MapPath(Path));
@@ -32,7 +33,7 @@ namespace coves
             }
             foreach (string Directorio in Directorios)
             {
-                var Direc = "/" + Strings.Replace(Directorio, Server.MapPath("/"), "");
+                var Direc = "/" + Strings.Replace(Directorio, Raiz + "/", "");
                 Direc = Strings.Replace(Direc, "C:\\controlvolumetrico\\", "coves/archivos/");
                 Direc = Strings.Replace(Direc, "/", "\\");
                 Response.Write("<br /><a href='/covesR/verarchivos/verarchivos.aspx?Path=" + Server.HtmlEncode(Server.UrlEncode(Direc)) + "'>" + Server.HtmlEncode(UltimaCarpeta(Direc)) + "</a>");
@@ -40,7 +41,7 @@ namespace coves
             Response.Write("<br />");
             foreach (string sFileName in sFiles)
             {
-                var File = "/" + Strings.Replace(sFileName, Server.MapPath("/"), "");
+                var File = "/" + Strings.Replace(sFileName, Raiz + "/", "");
                 File = Strings.Replace(File, "C:\\controlvolumetrico\\", "coves/archivos/");
                 Response.Write("<br /><a href='" + Server.HtmlEncode(File) + "' target=_blank>" + Server.HtmlEncode(UltimaCarpeta(File)) + "</a>");
             }
