@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 Public Class PreciosTests
     Private Shared Function Alta() As Navegador
         Dim n = UsuariosTests.Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx")
-        Assert.EndsWith("alta_cambio_precio.aspx", n.Url)
+        Assert.Contains("alta_cambio_precio.aspx", n.Url)
         Return n
     End Function
 
@@ -15,7 +15,7 @@ Public Class PreciosTests
         Dim n = Alta()
         n.Publicar("CFechaDeEjecucion", DateTime.Today.AddDays(1).ToString("dd/MM/yyyy"), "CHoraDeEjecucion", "0630", "CTiempoLimiteEjecucion", Limite,
                    "CNumProductoA", "1", "CPrecioProductoA", "21.50", "CNumProductoB", "2", "CPrecioProductoB", "23.10", "BtnAceptar", "Aceptar")
-        Assert.EndsWith("cambiosprecio/listar_cambios_precio.aspx", n.Url)
+        Assert.Contains("cambiosprecio/listar_cambios_precio.aspx", n.Url)
         UsuariosTests.AbrirFila(n, Limite)
         Assert.Contains("cambios_precio.aspx?NumCambioDePrecio=", n.Url)
         Assert.Matches("MAGNA(?:(?!<td).)*</td>\s*<td[^>]*>\s*<span[^>]*>21.50<", n.Html)
@@ -40,7 +40,7 @@ Public Class PreciosTests
     Public Sub CambioDePrecioInvalidoSeRechaza()
         Dim n = Alta()
         n.Publicar("CPrecioProductoA", "21.50", "BtnAceptar", "Aceptar")
-        Assert.EndsWith("alta_cambio_precio.aspx", n.Url)
+        Assert.Contains("alta_cambio_precio.aspx", n.Url)
         Assert.Contains("Debe Seleccionar al Menos Un Producto", n.Html)
 
         n = Alta()

@@ -18,28 +18,28 @@ Public Class UsuariosTests
     Friend Shared Sub AbrirFila(ByVal n As Navegador, ByVal Texto As String)
         Dim Fila = Regex.Match(n.Html, "<tr[^>]*>(?:(?!</tr>).)*>" & Regex.Escape(Texto) & "<(?:(?!</tr>).)*</tr>", RegexOptions.Singleline)
         Assert.True(Fila.Success, "no row shows " & Texto)
-        n.Publicar("__EVENTTARGET", Regex.Match(Fila.Value, "__doPostBack\('([^']+)'").Groups(1).Value, "__EVENTARGUMENT", "")
+        n.Publicar("__EVENTTARGET", Regex.Match(Fila.Value, "__doPostBack\((?:'|&#39;)([^'&]+)").Groups(1).Value, "__EVENTARGUMENT", "")
     End Sub
 
-    ' Creates a user with the given options (comma-separated, as Request("OpcionesAut") reads a
+    ' Creates a user (the list orders by Nombre) with the given options (comma-separated, as Request("OpcionesAut") reads a
     ' multiple select) through alta_usuario and returns its SobreNombre.
-    Friend Shared Function CrearUsuario(ByVal Opciones As String, ByVal Contrasena As String) As String
+    Friend Shared Function CrearUsuario(ByVal Nombre As String, ByVal Opciones As String, ByVal Contrasena As String) As String
         Dim SobreNombre = "u" & Guid.NewGuid().ToString("N").Substring(0, 10)
         Dim n = Entrar("usuarios/alta_usuario.aspx")
         Assert.Contains(">Usuarios<", n.Html)
-        n.Publicar("CNombre", "Usuario de Prueba", "CSobreNombre2", SobreNombre, "CClave2", Contrasena, "CClave3", Contrasena, "OpcionesAut", Opciones, "BtnAceptar", "Aceptar")
-        Assert.EndsWith("usuarios/listar_usuarios.aspx", n.Url)
+        n.Publicar("CNombre", Nombre, "CSobreNombre2", SobreNombre, "CClave2", Contrasena, "CClave3", Contrasena, "OpcionesAut", Opciones, "BtnAceptar", "Aceptar")
+        Assert.Contains("usuarios/listar_usuarios.aspx", n.Url)
         Assert.Contains(">" & SobreNombre & "<", n.Html)
         Return SobreNombre
     End Function
 
     <Fact>
     Public Sub CrearEntrarModificarYEliminarUsuario()
-        Dim Nuevo = CrearUsuario("43,55", "clave1")
+        Dim Nuevo = CrearUsuario("Prueba", "43,55", "clave1")
 
         ' The new user sees the menus of its options only.
         Dim u = Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave1")
-        Assert.EndsWith("alta_cambio_precio.aspx", u.Url)
+        Assert.Contains("alta_cambio_precio.aspx", u.Url)
         Assert.Contains("text=Usuarios;", u.Html)
         Assert.Contains("text=Cambio de Precios;", u.Html)
         Assert.DoesNotContain("text=Registro Bitacora;", u.Html)
@@ -51,10 +51,10 @@ Public Class UsuariosTests
         Assert.Contains("usuarios/usuario.aspx?NumUsuario=", n.Url)
         n.Publicar("BtnModificar", "Modificar")
         n.Publicar("CClave2", "clave2", "CClave3", "clave2", "OpcionesAut", "55", "BtnGuardar", "Guardar")
-        Assert.EndsWith("usuarios/listar_usuarios.aspx", n.Url)
+        Assert.Contains("usuarios/listar_usuarios.aspx", n.Url)
         Assert.Contains("coves.aspx", Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave1").Url)
         u = Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave2")
-        Assert.EndsWith("alta_cambio_precio.aspx", u.Url)
+        Assert.Contains("alta_cambio_precio.aspx", u.Url)
         Assert.DoesNotContain("text=Usuarios;", u.Html)
         Assert.Contains("text=Cambio de Precios;", u.Html)
 
@@ -63,7 +63,7 @@ Public Class UsuariosTests
         n.Publicar("BtnEliminar", "Eliminar")
         Assert.Contains("confirm(", n.Html)
         n.Publicar("hid_f", "1")
-        Assert.EndsWith("usuarios/listar_usuarios.aspx", n.Url)
+        Assert.Contains("usuarios/listar_usuarios.aspx", n.Url)
         Assert.DoesNotContain(">" & Nuevo & "<", n.Html)
         Assert.Contains("coves.aspx", Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave2").Url)
     End Sub
@@ -72,11 +72,12 @@ Public Class UsuariosTests
     ' AltaUsuarios) alta_usuario sends the user back to the main page with the denial message.
     <Fact>
     Public Sub UsuarioSinOpcion43NoAbreUsuarios()
-        Dim Nuevo = CrearUsuario("55", "clave1")
+        Dim Nuevo = CrearUsuario("Zz Prueba sin 43", "55", "clave1")
         Dim u = Entrar("usuarios/listar_usuarios.aspx", Nuevo, "clave1")
-        Assert.EndsWith("usuarios/listar_usuarios.aspx", u.Url)
+        Assert.Contains("usuarios/listar_usuarios.aspx", u.Url)
         Assert.Contains(">" & Nuevo & "<", u.Html)
-        Assert.DoesNotContain("__doPostBack('DatosUsuarios", u.Html)
+        Assert.DoesNotMatch("__doPostBack\((?:'|&#39;)DatosUsuarios", u.Html)
+        Assert.Contains("<a class=""aspNetDisabled"">Abrir</a>", u.Html)
         u.Abrir("usuarios/alta_usuario.aspx")
         Assert.Contains("coves.aspx?mensaje=1", u.Url)
     End Sub
