@@ -104,9 +104,9 @@ Public Class existencia
                     Case "PREMIUM" : ColorProducto = System.Drawing.Color.Red
                     Case "DIESEL" : ColorProducto = System.Drawing.Color.Black
                 End Select
-                SqlStr = "existencia" & Fila("NumTanque") & "_" & Cadena & ".jpg"
-                dibujar_tanques.DibujaTanque(Tabla.Rows.Count, Carpeta & SqlStr, Carpeta, Fila("VolumenTotal"), 0, CVolumenFondaje.Text, ColorProducto, CCapacidad.Text, Trim(Fila("Tanque")), Fila("Temperatura"), Trim(Fila("Producto")), LHoraExistencia.Text)
-                LImagen.Text &= "<img src=""" & Application("FolderGraficos") & SqlStr & """>"
+                Dim Archivo As String = "existencia" & Fila("NumTanque") & "_" & Cadena & ".jpg"
+                dibujar_tanques.DibujaTanque(Tabla.Rows.Count, Carpeta & Archivo, Carpeta, Fila("VolumenTotal"), 0, CVolumenFondaje.Text, ColorProducto, CCapacidad.Text, Trim(Fila("Tanque")), Fila("Temperatura"), Trim(Fila("Producto")), LHoraExistencia.Text)
+                LImagen.Text &= "<img src=""" & Application("FolderGraficos") & Archivo & """>"
                 If Not IsDBNull(Fila("FechaAnterior")) Then
                     CFechaAnterior.Text = CDate(Fila("FechaAnterior")).ToString("yyyy-MM-dd HH:mm:ss")
                     BtnAtras.Visible = True
