@@ -5,5 +5,5 @@ root=$(cd "$(dirname "$0")/.." && pwd)
 bash "$root/scripts/install.sh"
 bash "$root/scripts/stop.sh"
 dotnet build "$root/coves.sln" -nologo -v q
-[ -f "$root/scripts/start-db.sh" ] && bash "$root/scripts/start-db.sh"
+bash "$root/scripts/start-db.sh"
 bash "$root/scripts/start-site.sh"
