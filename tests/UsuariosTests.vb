@@ -48,7 +48,8 @@ Public Class UsuariosTests
         ' Administrador opens it from the list, takes option 43 away and changes the password.
         Dim n = Entrar("usuarios/listar_usuarios.aspx")
         AbrirFila(n, Nuevo)
-        Assert.Contains("usuarios/usuario.aspx?NumUsuario=", n.Url)
+        Dim Num = Regex.Match(n.Url, "usuario\.aspx\?NumUsuario=(\d+)").Groups(1).Value
+        Assert.NotEqual("", Num)
         n.Publicar("BtnModificar", "Modificar")
         n.Publicar("CClave2", "clave2", "CClave3", "clave2", "OpcionesAut", "55", "BtnGuardar", "Guardar")
         Assert.Contains("usuarios/listar_usuarios.aspx", n.Url)
@@ -57,14 +58,22 @@ Public Class UsuariosTests
         Assert.Contains("alta_cambio_precio.aspx", u.Url)
         Assert.DoesNotContain("text=Usuarios;", u.Html)
         Assert.Contains("text=Cambio de Precios;", u.Html)
+        Assert.Equal(1, CInt(Datos.Ejecutar("Select Count(*) From TBitacoraCoves Where NumUsu = @p0 and Descripcion = 'Modificacion de Usuario'", Num)))
 
-        ' Delete: the page asks, the answer (hid_f = 1) deletes.
+        ' Delete: the page asks, the answer (hid_f = 1) deletes; the user's bitacora entries pass to the
+        ' user whose SobreNombre is 'BORRADO.' (the one the list hides).
+        If CInt(Datos.Ejecutar("Select Count(*) From TUsuariosCoves Where SobreNombre = 'BORRADO.'")) = 0 Then
+            Datos.Ejecutar("Insert Into TUsuariosCoves (Nombre, SobreNombre, Clave, TipoUsuarioCoves) Values ('Usuarios borrados', 'BORRADO.', '-', 0)")
+        End If
         AbrirFila(n, Nuevo)
         n.Publicar("BtnEliminar", "Eliminar")
         Assert.Contains("confirm(", n.Html)
         n.Publicar("hid_f", "1")
         Assert.Contains("usuarios/listar_usuarios.aspx", n.Url)
         Assert.DoesNotContain(">" & Nuevo & "<", n.Html)
+        Assert.DoesNotContain(">BORRADO.<", n.Html)
+        Assert.Equal(Datos.Ejecutar("Select NumUsuarioCoves From TUsuariosCoves Where SobreNombre = 'BORRADO.'"),
+                     Datos.Ejecutar("Select Max(NumUsuarioCoves) From TBitacoraCoves Where Descripcion = @p0", " Acceso Sistema Coves: " & Num & " " & Nuevo))
         Assert.Contains("coves.aspx", Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave2").Url)
     End Sub
 
