@@ -27,6 +27,7 @@
 	{
 		location='/covesR/comunes/salir.aspx';
 	}*/
+	// -->
 	</script>
 <%end if%>
 			<table class="TablaPrincipal" align="center">
