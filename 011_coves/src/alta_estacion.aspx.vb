@@ -1,0 +1,108 @@
+Imports System.Data.SqlClient
+
+' New service station ("Alta Estacion de Servicio"): the base of the generated page
+' ASP.gasolinera_estaciondeservicio_alta_estacion_aspx, which builds these controls. It inserts the
+' TEstaciones row that estacionservicio1 inserts on its "NUEVA" path, in a transaction with its
+' bitácora entry, and shows the new station.
+Public Class alta_estacion
+    Inherits System.Web.UI.Page
+
+    Protected WithEvents Titulo, LUsuario, LabelNumEs As Label
+    Protected WithEvents CNumUsuario, CRazonSocial, CSiglas, CDireccion, CCiudad, CColonia, CCodigoPostal, CRFC, CTelefono, CFax, CIVA, CClavePemex, CNumEs As TextBox
+    Protected WithEvents CPeriodoDeReintentos, Textbox1, Textbox2, Textbox3, Textbox4, CMontoImpAutomatica, CTimeOutImpresion, CIntervaloMinutosCoves As TextBox
+    Protected WithEvents CDirIPCodiServer, CPuertoCodiServer, CDHCPServer, CMascaraSubred, CPuertaEnlace As TextBox
+    Protected WithEvents CEstado As DropDownList
+    Protected WithEvents VRazonSocial, VSiglas, VDireccion, VCiudad, VColonia, VEstado, VCodigoPostal, VRFC, VTelefono, VFax, VIVA, Requiredfieldvalidator1, VNumEs, VPeriodoDeReintentos, VTimeOutImpresion, VIntervaloMinutosCoves As RequiredFieldValidator
+    Protected WithEvents RERazonSocial, RESiglas, REDireccion, RECiudad, REColonia, RECodigoPostal, RERFC, RETelefono, REFax, Regularexpressionvalidator1, RENumEs, REPeriodoDeReintentos, RETimeOutImpresion, REIntervaloMinutosCoves As RegularExpressionValidator
+    Protected WithEvents REIVA As RangeValidator
+    Protected WithEvents BtnGuardar As Button
+    Protected WithEvents BtnAtras As HtmlInputButton
+    Protected WithEvents forma As HtmlForm
+
+    Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Session("Action") = "/covesR/gasolinera/estaciondeservicio/alta_estacion.aspx?algo=0"
+        If Request("Bandera") = "1" Then
+            Dim usuario As New AccesoCoves
+            usuario.ValidarUsuarioCOVES(Application("Conexion"), Request("CSobreNombre"), Request("CClave"), Request("NumEs"))
+            Session("Usuario_COVES") = usuario.NumUsuarioCOVES
+            Session("SobreNombre") = usuario.SobreNombre
+            Session("NumEs") = Request("NumEs")
+        End If
+        If Not IsNumeric(Session("Usuario_COVES")) Then
+            Response.Redirect("/covesR/coves.aspx?session=1")
+        End If
+        LUsuario.Text = Session("SobreNombre")
+
+        Select Case New AccesoCoves().Permiso(Application("Conexion"), Session("Usuario_COVES"), 91)
+            Case 0
+                Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=" & "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & encripta.QuitarCambioDeLinea(Err.Description, ""))
+            Case -1
+                Session("mensaje1") = "Usuario no tiene Privilegios"
+                Session("mensaje2") = "Privilegio Denegado: Alta Estacion de Servicio"
+                Session("mensaje3") = "Opcion: Configuracion de estacion"
+                Response.Redirect("/covesR/coves.aspx?mensaje=1")
+        End Select
+
+        If Not Page.IsPostBack Then
+            Dim strsql As String = "Select * From TEstados"
+            Try
+                Dim ds As New DataSet
+                Dim da As New SqlDataAdapter(strsql, CStr(Application("Conexion")))
+                da.Fill(ds, "TEstados")
+                CEstado.DataTextField = "Descripcion"
+                CEstado.DataValueField = "Estado"
+                CEstado.DataSource = ds.Tables("TEstados").DefaultView
+                CEstado.DataBind()
+                CEstado.Items.Insert(0, " ")
+            Catch
+                Response.Redirect(Application("PaginaError") & "?back=-1&err=20&error=" & encripta.QuitarCambioDeLinea(Err.Description, strsql))
+            End Try
+        End If
+    End Sub
+
+    Private Sub BtnGuardar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGuardar.Click
+        Dim CNE As SqlConnection = Nothing
+        Dim trans As SqlTransaction = Nothing
+        Dim cmd As New SqlCommand
+        Dim StrSQL As String = ""
+        Try
+            CNE = New SqlConnection(Application("Conexion"))
+            CNE.Open()
+            trans = CNE.BeginTransaction
+            cmd.Connection = CNE
+            cmd.Transaction = trans
+        Catch
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=" & "Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & encripta.QuitarCambioDeLinea(Err.Description, ""))
+        End Try
+
+        Try
+            StrSQL = "Insert Into TEstaciones " &
+                     "(NumEs, Siglas, RazonSocial, Direccion, Colonia, Ciudad, Estado, CodigoPostal, Telefono, Fax, RFC, DirIPCodiServer, PuertoCodiServer, PuertaEnlace, MascaraSubred, DHCPServer, IVA, MontoImpAutomatica, ClavePemex, TimeOutImpresion, PeriodoDeReintentos, IntervaloMinutosCoves) " &
+                     "Values (@NumEs, @Siglas, @RazonSocial, @Direccion, @Colonia, @Ciudad, @Estado, @CodigoPostal, @Telefono, @Fax, @RFC, @DirIPCodiServer, @PuertoCodiServer, @PuertaEnlace, @MascaraSubred, @DHCPServer, @IVA, @MontoImpAutomatica, @ClavePemex, @TimeOutImpresion, @PeriodoDeReintentos, @IntervaloMinutosCoves)"
+            For Each Campo As TextBox In New TextBox() {CNumEs, CSiglas, CRazonSocial, CDireccion, CColonia, CCiudad, CCodigoPostal, CTelefono, CFax, CRFC, CDirIPCodiServer, CPuertoCodiServer, CPuertaEnlace, CMascaraSubred, CDHCPServer, CIVA, CMontoImpAutomatica, CClavePemex, CTimeOutImpresion, CPeriodoDeReintentos, CIntervaloMinutosCoves}
+                cmd.Parameters.AddWithValue("@" & Campo.ID.Substring(1), Campo.Text)
+            Next
+            cmd.Parameters.AddWithValue("@Estado", CEstado.SelectedItem.Value)
+            cmd.CommandText = StrSQL
+            cmd.ExecuteNonQuery()
+            cmd.Parameters.Clear()
+
+            StrSQL = "Insert Into TBitacoraCoves (NumUsuarioCoves, NumEs, Descripcion) Values (@UsuarioCoves, @NumEs, 'Alta de Estacion Servicio')"
+            cmd.Parameters.AddWithValue("@UsuarioCoves", Session("Usuario_COVES").ToString)
+            cmd.Parameters.AddWithValue("@NumEs", CNumEs.Text)
+            cmd.CommandText = StrSQL
+            cmd.ExecuteNonQuery()
+            trans.Commit()
+        Catch
+            trans.Rollback()
+            CNE.Close()
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=" & "Alta de Estacion de Servicio: " & CRazonSocial.Text & "&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
+        End Try
+        CNE.Close()
+        Response.Redirect("/covesR/gasolinera/estaciondeservicio/estacionservicio.aspx?NumEs=" & CNumEs.Text)
+    End Sub
+
+    Private Sub BtnAtras_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAtras.ServerClick
+        Response.Redirect("/covesR/coves.aspx")
+    End Sub
+End Class
