@@ -1,12 +1,12 @@
-<%@ Page aspcompat=true language="vb" Debug="true" CodeBehind="configuracion.aspx.vb" Inherits="gasolinera_estaciondeservicio_configuracion" AutoEventWireup="false" enableEventValidation="true" %>
+<%@ Page aspcompat=true language="vb" Debug="true" CodeBehind="configuracion.aspx.vb" Inherits="coves.gasolinera_estaciondeservicio_configuracion" AutoEventWireup="false" enableEventValidation="true" %>
 <html>
     <head>
         <LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>
-		<!--#include file="/comunes/title.asp"-->
+		<!--#include virtual="~/comunes/title.asp"-->
         <script language="VB" runat=server>
         
         </script>
-		<!--#include file="/comunes/menu_arriba.aspx"-->
+		<!--#include virtual="~/comunes/menu_arriba.aspx"-->
 		<SCRIPT language="JavaScript" src="/covesR/js/MenuArriba/mmenu.js"></SCRIPT>
 		<SCRIPT language="JavaScript" src="/covesR/js/ocultar.js"></SCRIPT>
 		<script>
@@ -17,8 +17,8 @@
 		</script>
 	</head>
 	<body>
-		<!--#include file="/comunes/arriba.asp"--><form name="forma" id=forma runat=server onsubmit="subm();">
-			<!--#include file="/comunes/session_coves.asp"-->
+		<!--#include virtual="~/comunes/arriba.asp"--><form name="forma" id=forma runat=server onsubmit="subm();">
+			<!--#include virtual="~/comunes/session_coves.asp"-->
             <table class="TablaPrincipal" align="center">
 				<tr>
 					<td align="middle"><asp:Label id="Titulo" runat="server">Configuracion</asp:Label></td>
