@@ -1,10 +1,10 @@
 <%@ Page AspCompat="true" Language="vb" EnableSessionState="True" AutoEventWireup="false" CodeBehind="cambiar_folio_recep.aspx.vb" Inherits="coves.cambiar_folio_recep"%>
-<%@ Register TagPrefix="bb" Namespace="LorleVel" Assembly="msgBox" %>
+<%@ Register TagPrefix="bb" Namespace="BunnyBear" Assembly="msgBox" %>
 <html>
 	<head>
 		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>
-		<!--#INCLUDE FILE="~/comunes/title.asp"-->
-		<!--#INCLUDE FILE="~/comunes/menu_arriba.aspx"-->
+		<!--#INCLUDE VIRTUAL="~/comunes/title.asp"-->
+		<!--#INCLUDE VIRTUAL="~/comunes/menu_arriba.aspx"-->
 	<% dim moneda_local as integer, cantidad_cima, cantidad_satelite, Flag_transmision, Flag_transmision_lectura, Flag_dispensarios, Flag_inventarios, Flag_recepriones , Flag_opciones_cima as boolean
 	dim Flag_bitacora, flag_ventas, Flag_comandos, Flag_usuarios, Flag_cambios_precio, flag_statistics as boolean
 	
@@ -127,7 +127,7 @@
 	end if 
 	%>
 	
-	<!--#INCLUDE FILE="~/comunes/arriba.asp"-->
+	<!--#INCLUDE VIRTUAL="~/comunes/arriba.asp"-->
 	<%	
 	if moneda_local = 0 and swSQLADMIN then %>
 aI("showmenu=Autoservicio;text=Autoservicio;");
@@ -301,7 +301,7 @@ initialize_menu();
 		</script>
 	</head>
 	<body>		
-		<!--#INCLUDE FILE="~/comunes/session_coves.asp"-->
+		<!--#INCLUDE VIRTUAL="~/comunes/session_coves.asp"-->
 	<form id="forma" name="forma" runat="server" onsubmit="subm();">
             <bb:msgBox id="Mensaje" runat="server" />
 			<input type="hidden" name="CSobreNombre" value="<%=Server.HtmlEncode(Request("CSobreNombre"))%>" /> 
