@@ -4,7 +4,8 @@ set -euo pipefail
 root=$(cd "$(dirname "$0")/.." && pwd)
 . "$root/scripts/settings.sh"
 site="$root/out/covesR"
-mkdir -p "$COVES_RUN/bin" "$COVES_RUN/nginx" "$COVES_RUN/eventlog" "$site/temporales/graficos" "$COVES_ARCHIVOS"
+mkdir -p "$COVES_RUN/bin" "$COVES_RUN/nginx" "$COVES_RUN/eventlog" "$site/temporales/graficos" "$COVES_ARCHIVOS" \
+  "$root/out/radecred/temporales"  # the sibling application's folder where activacion logs its processes
 # /covesR/archivos is the SAT files folder, as on the station.
 ln -sfn "$COVES_ARCHIVOS" "$site/archivos"
 # Mono compiles markup with Language="vb" by running vbnc: the SDK's Roslyn VB compiler against Mono's 4.5 framework.

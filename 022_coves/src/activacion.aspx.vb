@@ -69,7 +69,8 @@ Partial Public Class activacion
         Dim rs As SqlDataReader = Nothing
         Dim cadena_conexion As String = Application("Conexion")
         Dim sSql As String = ""
-        Dim archivoLog As String = Server.MapPath("/radecred/temporales/BitacoraProcesos" & Year(Now()).ToString & "-" & Month(Now()).ToString.PadLeft(2, "0"c) & "-" & Day(Now()).ToString.PadLeft(2, "0"c)) & ".TXT"
+        ' /radecred is the application beside /covesR under the web root; Mono maps no path outside /covesR.
+        Dim archivoLog As String = IO.Directory.GetParent(Server.MapPath("~")).FullName & "/radecred/temporales/BitacoraProcesos" & Year(Now()).ToString & "-" & Month(Now()).ToString.PadLeft(2, "0"c) & "-" & Day(Now()).ToString.PadLeft(2, "0"c) & ".TXT"
         Try
             Conn = New SqlConnection(cadena_conexion)
             Conn.Open()
