@@ -39,6 +39,7 @@ Public Class Navegador
         For Each m As Match In Regex.Matches(Html, "<select[^>]*name=""([^""]+)""[^>]*>(.*?)</select>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
             Dim Elegida = Regex.Match(m.Groups(2).Value, "<option[^>]*selected[^>]*value=""([^""]*)""|<option[^>]*value=""([^""]*)""[^>]*selected", RegexOptions.IgnoreCase)
             Dim Primera = Regex.Match(m.Groups(2).Value, "<option[^>]*value=""([^""]*)""", RegexOptions.IgnoreCase)
+            If Not Primera.Success Then Continue For ' a list with no options posts nothing
             Campos(m.Groups(1).Value) = System.Net.WebUtility.HtmlDecode(If(Elegida.Success, Elegida.Groups(1).Value & Elegida.Groups(2).Value, Primera.Groups(1).Value))
         Next
         For Each m As Match In Regex.Matches(Html, "<textarea[^>]*name=""([^""]+)""[^>]*>(.*?)</textarea>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
