@@ -918,7 +918,7 @@ Partial Class autoservicio_visual
                     LRazonSocial.Visible = True
                     LCondVehiDato.Text = sdr("Conductor")
                     LCondVehiDato.Visible = True
-                    LMontoAut.Text = FormatCurrency(sdr("MontoAut"), 2)
+                    LMontoAutDatoS.Text = FormatCurrency(sdr("MontoAut"), 2)
                     LCondVehi.Visible = True
                     LCondVehi.Text = "Conductor"
                     LEmpresa.Visible = True
@@ -929,7 +929,7 @@ Partial Class autoservicio_visual
                     LRazonSocial.Visible = True
                     LCondVehiDato.Text = sdr("Vehiculo")
                     LCondVehiDato.Visible = True
-                    LMontoAut.Text = FormatCurrency(sdr("MontoAut"), 2)
+                    LMontoAutDatoS.Text = FormatCurrency(sdr("MontoAut"), 2)
                     LCondVehi.Visible = True
                     LEmpresa.Visible = True
                     LCondVehi.Text = "Vehiculo"
@@ -938,7 +938,7 @@ Partial Class autoservicio_visual
             End Select
 
         Catch
-            Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&4error=" & encripta.QuitarCambioDeLinea(Err.Description, ""))
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, ""))
         Finally
             If sdr IsNot Nothing Then sdr.Close()
             sqlConn.Close()
