@@ -335,7 +335,8 @@ GO
 
 -- Load positions. alta_poscarga inserts only the configuration columns; the live columns the
 -- station service keeps get defaults, and the company/driver/vehicle/dispatcher default to the
--- 0 rows the state query's inner joins need.
+-- 0 rows the state query's inner joins need. FechaMov (last sale) of a new position is an old date: the
+-- dispenser page offers to delete only positions with no sale in the last month.
 CREATE TABLE TPosCarga (
     NumEs int NOT NULL,
     NumPosCarga int NOT NULL,
@@ -361,7 +362,7 @@ CREATE TABLE TPosCarga (
     IdPrePago varchar(50) NULL,
     MontoAut decimal(18,2) NOT NULL DEFAULT (0),
     NumMov int NOT NULL DEFAULT (0),
-    FechaMov datetime NOT NULL DEFAULT (getdate()),
+    FechaMov datetime NOT NULL DEFAULT ('2001-01-01T00:00:00'),
     DisplayR1 varchar(40) NOT NULL DEFAULT (''),
     DisplayR2 varchar(40) NOT NULL DEFAULT (''),
     SecDespacho int NOT NULL DEFAULT (0),
