@@ -1,20 +1,21 @@
 Imports Microsoft.Data.SqlClient
 
-' The station database (the SQL Server stand-in) read and written directly, for the rows only the
-' station service writes. The values are the parameters @p0, @p1, ... of the statement.
+' Rows the station service would write (stock readings, receptions...), put straight into the
+' database through the SQL Server stand-in, as that service does.
 Public Class Datos
-    Public Shared ReadOnly Conexion As String = "Data Source=127.0.0.1," & If(Environment.GetEnvironmentVariable("COVES_SQL_PORT"), "14330") &
-        ";Initial Catalog=" & If(Environment.GetEnvironmentVariable("COVES_DB"), "radec_coves") & ";User ID=coves;Password=coves;Encrypt=False"
+    Public Shared ReadOnly Conexion As String = "Server=127.0.0.1," & If(Environment.GetEnvironmentVariable("COVES_SQL_PORT"), "14330") &
+        ";Database=" & If(Environment.GetEnvironmentVariable("COVES_DB"), "radec_coves") &
+        ";User Id=" & If(Environment.GetEnvironmentVariable("COVES_SQL_USER"), "coves") &
+        ";Password=" & If(Environment.GetEnvironmentVariable("COVES_SQL_PASSWORD"), "coves") & ";Encrypt=False"
 
-    ' Runs the statement and returns the first column of its first row (Nothing when there is none).
+    ' Runs Sql with @p0, @p1, ... set to Valores; returns the first column of the first row, if any.
     Public Shared Function Ejecutar(ByVal Sql As String, ParamArray Valores() As Object) As Object
-        Using Con As New SqlConnection(Conexion), Cmd As New SqlCommand(Sql, Con)
+        Using Conn As New SqlConnection(Conexion), Cmd As New SqlCommand(Sql, Conn)
             For i As Integer = 0 To Valores.Length - 1
-                Cmd.Parameters.AddWithValue("@p" & i, Valores(i))
+                Cmd.Parameters.AddWithValue("@p" & i, If(Valores(i), DBNull.Value))
             Next
-            Con.Open()
-            Dim Valor = Cmd.ExecuteScalar()
-            Return If(TypeOf Valor Is DBNull, Nothing, Valor)
+            Conn.Open()
+            Return Cmd.ExecuteScalar()
         End Using
     End Function
 End Class
