@@ -42,6 +42,7 @@ http {
       fastcgi_param PATH_INFO "";
       fastcgi_param SCRIPT_FILENAME $root/out\$fastcgi_script_name;
     }
+    location /covesR/design/ { try_files \$uri /covesR/design/blank.gif; }
     location /covesR/ { try_files \$uri =404; }
   }
 }

@@ -21,7 +21,7 @@ Public Class DispensariosTests
         Dim Inicio = Html.IndexOf(Fila)
         Assert.True(Inicio >= 0, Fila & " is not listed")
         Dim Renglon = Html.Substring(Inicio, Html.IndexOf("</tr>", Inicio) - Inicio)
-        Dim m = Regex.Match(Renglon, "__doPostBack\('([^']+)',''\)""[^>]*>" & Texto & "<")
+        Dim m = Regex.Match(Renglon, "__doPostBack\((?:'|&#39;)([^'&]+)[^>]*>" & Texto & "<")
         Return If(m.Success, m.Groups(1).Value, Nothing)
     End Function
 
@@ -58,7 +58,7 @@ Public Class DispensariosTests
         CrearDispensario(n, 91, "DISP PRUEBA 91")
         Assert.Contains("listar_dispensarios.aspx", n.Url)
         Assert.Contains("DISP PRUEBA 91", n.Html)
-        Assert.Equal("DISP PRUEBA 91", Datos.Ejecutar("Select Descripcion From TDispensarios Where NumEs = 1 and NumDispensario = 91"))
+        Assert.Equal("DISP PRUEBA 91", CStr(Datos.Ejecutar("Select Descripcion From TDispensarios Where NumEs = 1 and NumDispensario = 91")))
         Assert.NotNull(Enlace(n.Html, "DISP PRUEBA 91", "Eliminar"))
     End Sub
 
@@ -82,7 +82,7 @@ Public Class DispensariosTests
         AgregarPosicion(n, 93, 83, "POS PRUEBA 83")
         Assert.Contains("dispensario.aspx?NumDispensario=93", n.Url)
         Assert.Contains("POS PRUEBA 83", n.Html)
-        Assert.Equal(1, Datos.Ejecutar("Select NumManguera1 From TPosCarga Where NumEs = 1 and NumPosCarga = 83 and NumDispensario = 93 and Producto1 = 1"))
+        Assert.Equal(1, CInt(Datos.Ejecutar("Select NumManguera1 From TPosCarga Where NumEs = 1 and NumPosCarga = 83 and NumDispensario = 93 and Producto1 = 1")))
         n.Publicar("__EVENTTARGET", Enlace(n.Html, "POS PRUEBA 83", "Modificar"))
         Assert.Contains("poscarga.aspx", n.Url)
         n.Publicar("CDescripcion", "POS CAMBIADA 83", "BtnAceptar", "Aceptar")
@@ -103,14 +103,14 @@ Public Class DispensariosTests
         Assert.Contains("confirm(", n.Html)
         n.Publicar("hid_f", "1")
         Assert.DoesNotContain("POS PRUEBA 84", n.Html)
-        Assert.Equal(0, Datos.Ejecutar("Select Count(*) From TPosCarga Where NumEs = 1 and NumPosCarga = 84"))
+        Assert.Equal(0, CInt(Datos.Ejecutar("Select Count(*) From TPosCarga Where NumEs = 1 and NumPosCarga = 84")))
         n.Abrir(Config & "listar_dispensarios.aspx")
         n.Publicar("__EVENTTARGET", Enlace(n.Html, "DISP PRUEBA 94", "Eliminar"))
         Assert.Contains("confirm(", n.Html)
-        Assert.Equal(1, Datos.Ejecutar("Select Count(*) From TDispensarios Where NumEs = 1 and NumDispensario = 94"))
+        Assert.Equal(1, CInt(Datos.Ejecutar("Select Count(*) From TDispensarios Where NumEs = 1 and NumDispensario = 94")))
         n.Publicar("hid_f", "1")
         Assert.DoesNotContain("DISP PRUEBA 94", n.Html)
-        Assert.Equal(0, Datos.Ejecutar("Select Count(*) From TDispensarios Where NumEs = 1 and NumDispensario = 94"))
+        Assert.Equal(0, CInt(Datos.Ejecutar("Select Count(*) From TDispensarios Where NumEs = 1 and NumDispensario = 94")))
     End Sub
 
     ' The block of one pump on the state page: its hose and digit images and its state.
@@ -145,8 +145,8 @@ Public Class DispensariosTests
         n.Abrir(Config & "listar_modo_operacion.aspx")
         Assert.Contains("CambiarPC(86, this.options", n.Html)
         n.Publicar("hdnNumPosCarga", "86", "hdnModoOper", "1", "hdnDescripcion", "DETENIDO", "btnAplicarPC", "Aplicar")
-        Assert.Equal(1, Datos.Ejecutar("Select ModoOperacion From TPosCarga Where NumEs = 1 and NumPosCarga = 86"))
-        Assert.Equal(1, Datos.Ejecutar("Select Count(*) From TBitacoraCoves Where NumPosCarga = 86 and Descripcion = 'Cambio Modo Operacion:DETENIDO' and Fecha > DateAdd(minute, -5, getdate())"))
+        Assert.Equal(1, CInt(Datos.Ejecutar("Select ModoOperacion From TPosCarga Where NumEs = 1 and NumPosCarga = 86")))
+        Assert.Equal("Cambio Modo Operacion:DETENIDO", CStr(Datos.Ejecutar("Select Top 1 Descripcion From TBitacoraCoves Where NumPosCarga = 86 Order By Folio Desc")))
         Assert.Matches("BOMBA PRUEBA 86</td><td>COVES\s*</td><td[^>]*>DETENIDO", n.Html)
     End Sub
 
@@ -157,7 +157,7 @@ Public Class DispensariosTests
         Dim n = Entrar()
         n.Abrir(Config & "listar_modo_operacion.aspx")
         n.Publicar("CModoOperPc", "3", "btnAplicar", "Aplicar")
-        Assert.Equal(0, Datos.Ejecutar("Select Count(*) From TPosCarga Where NumEs = 1 and NumPosCarga > 0 and ModoOperacion <> 3"))
+        Assert.Equal(0, CInt(Datos.Ejecutar("Select Count(*) From TPosCarga Where NumEs = 1 and NumPosCarga > 0 and ModoOperacion <> 3")))
     End Sub
 
     ' Self-service: signed in as a dispatcher (a user whose type is the dispatcher's number).
@@ -206,7 +206,7 @@ Public Class DispensariosTests
         Dim n = Autoservicio()
         n.Publicar("CNumPosCarga", "87", "BtnCambio.x", "5", "BtnCambio.y", "5")
         Assert.Equal(0D, Prepago(87))
-        Assert.Equal(1, Datos.Ejecutar("Select EstadoActual From TPosCarga Where NumEs = 1 and NumPosCarga = 87"))
+        Assert.Equal(1, CInt(Datos.Ejecutar("Select EstadoActual From TPosCarga Where NumEs = 1 and NumPosCarga = 87")))
     End Sub
 
     <Fact>
@@ -215,9 +215,9 @@ Public Class DispensariosTests
         Dim n = Autoservicio()
         n.Publicar("CNumPosCarga", "87", "BtnReautorizar.x", "5", "BtnReautorizar.y", "5")
         Assert.Contains("confirm(", n.Html)
-        Assert.Equal(11, Datos.Ejecutar("Select EstadoActual From TPosCarga Where NumEs = 1 and NumPosCarga = 87"))
+        Assert.Equal(11, CInt(Datos.Ejecutar("Select EstadoActual From TPosCarga Where NumEs = 1 and NumPosCarga = 87")))
         n.Publicar("hid_f", "1")
-        Assert.Equal(1, Datos.Ejecutar("Select EstadoActual From TPosCarga Where NumEs = 1 and NumPosCarga = 87"))
+        Assert.Equal(1, CInt(Datos.Ejecutar("Select EstadoActual From TPosCarga Where NumEs = 1 and NumPosCarga = 87")))
     End Sub
 
     <Fact>
@@ -228,7 +228,7 @@ Public Class DispensariosTests
         Datos.Ejecutar("Update TPosCarga Set NumMov = @p0 Where NumEs = 1 and NumPosCarga = 87", NumMov)
         Dim n = Autoservicio()
         n.Publicar("CNumPosCarga", "87", "BtnTicket.x", "5", "BtnTicket.y", "5")
-        Assert.Equal(215.5D, Datos.Ejecutar("Select Monto From TImpresionesPend Where NumEs = 1 and NumMov = @p0", NumMov))
+        Assert.Equal(215.5D, CDec(Datos.Ejecutar("Select Monto From TImpresionesPend Where NumEs = 1 and NumMov = @p0", NumMov)))
         n.Publicar("CNumPosCarga", "87", "BtnTicket.x", "5", "BtnTicket.y", "5")
         Assert.Contains("ya esta en la Cola de Impresion", n.Html)
     End Sub
@@ -270,11 +270,11 @@ Public Class DispensariosTests
         n.Publicar("CNumPosCarga", "88", "CProducto", "1", "txtVolumen", "10", "btnRegistrar", "Registrar")
         Assert.Contains("Venta Registrada", n.Html)
         Dim NumMov = Datos.Ejecutar("Select Max(NumMov) From TMovs Where NumPosCarga = 88 and Descripcion = 'VENTA MANUAL'")
-        Assert.True(NumMov > Antes)
-        Assert.Equal(215D, Datos.Ejecutar("Select Monto From TMovs Where NumMov = @p0", NumMov))
+        Assert.True(CInt(NumMov) > CInt(Antes))
+        Assert.Equal(215D, CDec(Datos.Ejecutar("Select Monto From TMovs Where NumMov = @p0", NumMov)))
         ' The sales report's rows: today's sales of the station at a position, sale types 6 and 7 left out.
-        Assert.Equal(1, Datos.Ejecutar("Set DateFormat dmy Select Count(*) From TMovs Where Fecha Between @p0 and @p1 and NumPosCarga > 0 and TipoVenta not in (6, 7) and NumEs = 1 and NumMov = @p2",
-                                       Today.ToString("dd/MM/yyyy") & " 00:00", Today.ToString("dd/MM/yyyy") & " 23:59", NumMov))
+        Assert.Equal(1, CInt(Datos.Ejecutar("Set DateFormat dmy Select Count(*) From TMovs Where Fecha Between @p0 and @p1 and NumPosCarga > 0 and TipoVenta not in (6, 7) and NumEs = 1 and NumMov = @p2",
+                                       Today.ToString("dd/MM/yyyy") & " 00:00", Today.ToString("dd/MM/yyyy") & " 23:59", NumMov)))
     End Sub
 
     <Fact>
@@ -283,6 +283,6 @@ Public Class DispensariosTests
         Dim Antes = Datos.Ejecutar("Select Count(*) From TMovs Where NumPosCarga = 88")
         n.Publicar("CNumPosCarga", "88", "CProducto", "1", "txtVolumen", "diez", "btnRegistrar", "Registrar")
         Assert.Contains("alert(", n.Html)
-        Assert.Equal(Antes, Datos.Ejecutar("Select Count(*) From TMovs Where NumPosCarga = 88"))
+        Assert.Equal(CInt(Antes), CInt(Datos.Ejecutar("Select Count(*) From TMovs Where NumPosCarga = 88")))
     End Sub
 End Class

@@ -37,6 +37,7 @@
 	</head>
 	<body>
 		<form id="forma" name="forma" method="post" runat="server">
+			<asp:ScriptManager id="ScriptManager1" runat="server" EnablePartialRendering="False"></asp:ScriptManager>
 			<Bunny:msgBox id="Mensaje" runat="server"></Bunny:msgBox>
 			<input id="Bandera" type="hidden" value="152" runat="server"><input id="CEstado" type="hidden" runat="server"><input id="CEstaciones" type="hidden" runat="server">
 			<asp:TextBox id="CNumEs" runat="server" Visible="False"></asp:TextBox><asp:TextBox id="CNumDespachador" runat="server" Visible="False"></asp:TextBox><asp:TextBox id="CNumUsuario" runat="server" Visible="False"></asp:TextBox><asp:TextBox id="CTipoMensaje" runat="server" Visible="False"></asp:TextBox><asp:TextBox id="CIDPrepago" runat="server" Visible="False"></asp:TextBox>
