@@ -36,12 +36,12 @@ Public Class DispensariosTests
     End Sub
 
     Private Shared Sub AgregarPosicion(ByVal n As Navegador, ByVal Disp As Integer, ByVal Pos As Integer, ByVal Descripcion As String)
-        Datos.Ejecutar("If Not Exists (Select * From TImpresoras Where NumEs = 1 and NumImpresora = 9) Insert Into TImpresoras (NumEs, NumImpresora, Descripcion) Values (1, 9, 'IMPRESORA 9')")
+        Datos.Ejecutar("If Not Exists (Select * From TImpresoras Where NumEs = 1 and NumImpresora = 79) Insert Into TImpresoras (NumEs, NumImpresora, Descripcion) Values (1, 79, 'IMPRESORA 79')")
         n.Abrir(Config & "dispensario.aspx?NumDispensario=" & Disp & "&NumEs=1")
         n.Publicar("BtnAlta", "Agregar Posicion de Carga")
         Assert.Contains("alta_poscarga.aspx", n.Url)
         n.Publicar("__EVENTTARGET", "CProducto1", "CProducto1", "1")
-        n.Publicar("CNumPosCarga", Pos.ToString(), "CDescripcion", Descripcion, "CNumLadoDisp", "1", "CNumManguera1", "1", "CNumImpresora", "9", "BtnAceptar", "Aceptar")
+        n.Publicar("CNumPosCarga", Pos.ToString(), "CDescripcion", Descripcion, "CNumLadoDisp", "1", "CNumManguera1", "1", "CNumImpresora", "79", "BtnAceptar", "Aceptar")
     End Sub
 
     ' A load position as the station service leaves it.
@@ -272,6 +272,7 @@ Public Class DispensariosTests
         Dim NumMov = Datos.Ejecutar("Select Max(NumMov) From TMovs Where NumPosCarga = 88 and Descripcion = 'VENTA MANUAL'")
         Assert.True(CInt(NumMov) > CInt(Antes))
         Assert.Equal(215D, CDec(Datos.Ejecutar("Select Monto From TMovs Where NumMov = @p0", NumMov)))
+        Assert.StartsWith("Venta Manual Prod 1", CStr(Datos.Ejecutar("Select Top 1 Descripcion From TBitacoraCoves Where NumPosCarga = 88 Order By Folio Desc")))
         ' The sales report's rows: today's sales of the station at a position, sale types 6 and 7 left out.
         Assert.Equal(1, CInt(Datos.Ejecutar("Set DateFormat dmy Select Count(*) From TMovs Where Fecha Between @p0 and @p1 and NumPosCarga > 0 and TipoVenta not in (6, 7) and NumEs = 1 and NumMov = @p2",
                                        Today.ToString("dd/MM/yyyy") & " 00:00", Today.ToString("dd/MM/yyyy") & " 23:59", NumMov)))
