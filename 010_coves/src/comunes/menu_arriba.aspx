@@ -106,6 +106,7 @@
 		Connection.Close()
 
 	end if%>
+	<script language="JavaScript" src="/covesR/js/MenuArriba/mmenu.js"></script>
 	<script language="JavaScript">
 	<!--
 	with(milonic=new menuname("Gas y Mas")){
@@ -178,6 +179,7 @@ aI("text=Reportes Perzonalizados;url=/covesR/reportes/reportespersonalizados/lis
 <% end if
 
 	   if opcion91 then %>
+		  }
 		  with(milonic=new menuname("Imagen Tanques")){
 		  left=150;
 		  overflow="scroll";
@@ -193,13 +195,13 @@ aI("showmenu=estacion;text=Estacion de Servicio;");
    with(milonic=new menuname("Dispensarios")){
 	overflow="scroll";
 	style=menustyle;
-	margin=void;
-	padding=void;
-	extender=void;
-	alwaysvisible=void;
-	orientation=void;
-	overflow=void;
-	overflowy=void;
+	margin=void 0;
+	padding=void 0;
+	extender=void 0;
+	alwaysvisible=void 0;
+	orientation=void 0;
+	overflow=void 0;
+	overflowy=void 0;
 	left=150;
 	overflow="scroll";
 	top=screen.availHeight-(screen.availHeight-98);
@@ -207,7 +209,6 @@ aI("showmenu=estacion;text=Estacion de Servicio;");
 aI("text=Estado de Dispensarios;url=/covesR/dispensarios/estado_dispensarios.aspx;");
 	<% end if %>
 }
-	}
-	}
+	drawMenus();
 	//-->
 		</SCRIPT>

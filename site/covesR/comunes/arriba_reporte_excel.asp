@@ -1,0 +1,1 @@
+<img src="/covesR/design/coves.gif" width="130">

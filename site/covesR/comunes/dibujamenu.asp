@@ -1,0 +1,1 @@
+<script language="JavaScript">drawMenus();</script>

@@ -1,0 +1,1 @@
+<title>.:Control Volumetrico:.</title>
