@@ -4,13 +4,11 @@ Imports System.Text.RegularExpressions
 Public Class UsuariosTests
     Friend Const Clave As String = "ADMIN_PASSWORD_PLACEHOLDER"
 
-    ' Opens a page signed in with ?Bandera=1 (the first attempt on an empty user table only creates
-    ' Administrador, so the sign-in is made twice).
+    ' Signs in (Navegador.Entrar, through the main page) and opens a page.
     Friend Shared Function Entrar(ByVal Pagina As String, Optional ByVal Usuario As String = "Administrador", Optional ByVal Contrasena As String = Clave) As Navegador
         Dim n As New Navegador()
-        Dim Firma = If(Pagina.Contains("?"), "&", "?") & "Bandera=1&NumEs=1&CSobreNombre=" & Uri.EscapeDataString(Usuario) & "&CClave=" & Uri.EscapeDataString(Contrasena)
-        If Usuario = "Administrador" Then n.Abrir(Pagina & Firma)
-        n.Abrir(Pagina & Firma)
+        n.Entrar(Usuario, Contrasena)
+        n.Abrir(Pagina)
         Return n
     End Function
 
@@ -37,7 +35,7 @@ Public Class UsuariosTests
     Public Sub CrearEntrarModificarYEliminarUsuario()
         Dim Nuevo = CrearUsuario("Prueba", "43,55", "clave1")
 
-        ' The new user sees the menus of its options only.
+        ' Signed in, the new user sees the menus of its options only (the menu a generated page writes).
         Dim u = Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave1")
         Assert.Contains("alta_cambio_precio.aspx", u.Url)
         Assert.Contains("text=Usuarios;", u.Html)
