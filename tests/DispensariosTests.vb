@@ -6,13 +6,9 @@ Imports System.Text.RegularExpressions
 Public Class DispensariosTests
     Private Const Config As String = "gasolinera/configdispensarios/"
 
-    ' Signs in (the first sign-in on an empty user table only creates the users, so it is repeated).
     Private Shared Function Entrar(Optional ByVal Usuario As String = "Administrador", Optional ByVal Clave As String = "ADMIN_PASSWORD_PLACEHOLDER") As Navegador
         Dim n As New Navegador()
-        Dim Existia As Boolean = Datos.Ejecutar("Select Count(*) From TUsuariosCoves Where SobreNombre = @p0", Usuario) > 0
-        Dim Ruta = Config & "listar_dispensarios.aspx?Bandera=1&CSobreNombre=" & Usuario & "&CClave=" & Clave & "&NumEs=1"
-        n.Abrir(Ruta)
-        If Not Existia Then n.Abrir(Ruta)
+        n.Entrar(Usuario, Clave)
         Return n
     End Function
 

@@ -20,11 +20,14 @@ Public Class Navegador
     End Function
 
     ' Signs in as Administrador through the Bandera=1 sign-in every page accepts; on an empty user table the
-    ' first attempt creates the default users, so it is made twice.
+    ' first attempt creates the default users, so it is made twice, one test at a time (tests run in parallel).
+    Private Shared ReadOnly Turno As New Object()
     Public Sub Entrar(Optional ByVal Usuario As String = "Administrador", Optional ByVal Clave As String = "ADMIN_PASSWORD_PLACEHOLDER")
-        For i As Integer = 1 To 2
-            Abrir("coves.aspx?Bandera=1&NumEs=1&CSobreNombre=" & Uri.EscapeDataString(Usuario) & "&CClave=" & Uri.EscapeDataString(Clave))
-        Next
+        SyncLock Turno
+            For i As Integer = 1 To 2
+                Abrir("coves.aspx?Bandera=1&NumEs=1&CSobreNombre=" & Uri.EscapeDataString(Usuario) & "&CClave=" & Uri.EscapeDataString(Clave))
+            Next
+        End SyncLock
     End Sub
 
     ' Posts the current page's form: its inputs (hidden fields included), changed by Valores.
