@@ -1,5 +1,5 @@
 <%@ Page AspCompat="true" Language="vb" EnableSessionState="True" AutoEventWireup="false" CodeBehind="cambiar_folio_recep.aspx.vb" Inherits="coves.cambiar_folio_recep"%>
-<%@ Register TagPrefix="bb" Namespace="LorleVel" Assembly="msgBox" %>
+<%@ Register TagPrefix="bb" Namespace="BunnyBear" Assembly="msgBox" %>
 <html>
 	<head>
 		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>
