@@ -145,7 +145,7 @@
             End If
         %>
 
-
+<script language="JavaScript">with(milonic=new menuname("Tanques")){
 <%if EntroA=0 And sAutoservicio Then%>
 aI("showmenu=Autoservicio;text=Autoservicio;");
 <%End If%>

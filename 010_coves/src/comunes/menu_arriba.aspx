@@ -108,7 +108,6 @@
 	end if%>
 	<script language="JavaScript" src="/covesR/js/MenuArriba/mmenu.js"></script>
 	<script language="JavaScript">
-	<!--
 	with(milonic=new menuname("Gas y Mas")){
 	alwaysvisible=1;
 	orientation="horizontal";
@@ -210,5 +209,4 @@ aI("text=Estado de Dispensarios;url=/covesR/dispensarios/estado_dispensarios.asp
 	<% end if %>
 }
 	drawMenus();
-	//-->
 		</SCRIPT>

@@ -2,12 +2,12 @@
 <html>
 	<head>
 		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>
-		<!-- #include Virtual ="~/comunes/title.asp" -->
+		<!-- #include File ="~/comunes/title.asp" -->
 	</head>
 	<body>
-		<!-- #include Virtual ="~/comunes/menu_arriba.aspx" -->
-		<!-- #include Virtual ="~/comunes/arriba.asp" --><form id="forma" name="forma" action="coves.aspx" method="post" runat="server">
-			<!-- #include Virtual = "~/comunes/session_coves.asp" -->
+		<!-- #include File ="~/comunes/menu_arriba.aspx" -->
+		<!-- #include File ="~/comunes/arriba.asp" --><form id="forma" name="forma" action="coves.aspx" method="post" runat="server">
+			<!-- #include File = "~/comunes/session_coves.asp" -->
 			<table class="TablaPrincipal" align="center" id="Table1">
 				<tr>
 					<td align="middle"><asp:label id="Titulo" runat="server"> Configuracion de Estacion de Servicio</asp:label></td>
