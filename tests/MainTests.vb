@@ -12,6 +12,7 @@ Public Class MainTests
         n.Entrar()
         Dim Todos = Enlaces(n.Abrir("coves.aspx"))
         Assert.Contains("/covesR/js/MenuArriba/mmenu.js", n.Html)
+        Assert.Equal("140723", CStr(Datos.Ejecutar("Select Top 1 SistemaCoves From TVersiones Order By FechaAplicacion Desc")).Trim())
         Assert.Contains("Usuarios|usuarios/listar_usuarios.aspx", Todos)
         Assert.Contains("SQL VELLARO|gasolinera/activacion/activacion.aspx", Todos)
         For Each Pagina In {"usuarios/listar_usuarios.aspx", "gasolinera/cambiosprecio/listar_cambios_precio.aspx", "dispensarios/estado_dispensarios.aspx"}
