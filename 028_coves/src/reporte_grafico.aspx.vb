@@ -17,7 +17,7 @@ Partial Public Class reporte_grafico
 #End Region
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Chart As Object = Server.CreateObject("ASPChart.Chart")
+        Dim Chart As Object = CreateObject("ASPChart.Chart")
         Chart.ChartTitleAdd("Russian Cities")
 
         ' Set font
