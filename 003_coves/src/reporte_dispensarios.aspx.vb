@@ -236,7 +236,7 @@ Partial Class reporte_dispensarios
                             "Diferencia = 1, " & _
                             "'Fecha' = Convert(Char(16), FechaRecepcion, 21) " & _
                     "From TRecepcion " & _
-                    "Where TRecepcion.FechaRecepcion Between @FechaI and @FechaF and NumEs = " & Session("NumEs").ToString & "and TipoRegistro = '0' " & _
+                    "Where TRecepcion.FechaRecepcion Between @FechaI and @FechaF and NumEs = " & Session("NumEs").ToString & " and TipoRegistro = '0' " & _
                     "Order by FechaRecepcion"
                 SQL2 = ""
                 Titulo.Text = "Documentos de Recepciones"
@@ -601,14 +601,10 @@ Partial Class reporte_dispensarios
                     LArriba.Text = "NO SE ENCONTRO NINGUNA RECEPCION EN ESE PERIODO"
                 Else
                     For i = 0 To Datos.Items.Count - 1
-                        ' Each conversion has its own Try, so a cell that is absent or not a date
-                        ' keeps its text and the loop goes on.
+                        ' Cell 5 is 'Fecha Recepcion'; a cell that is not a date keeps its text
+                        ' and the loop goes on.
                         Try
-                            Datos.Items(i).Cells(7).Text = Fechas.FechaHora(Datos.Items(i).Cells(7).Text)
-                        Catch
-                        End Try
-                        Try
-                            Datos.Items(i).Cells(8).Text = Fechas.FechaHora(Datos.Items(i).Cells(8).Text)
+                            Datos.Items(i).Cells(5).Text = Fechas.FechaHora(Datos.Items(i).Cells(5).Text)
                         Catch
                         End Try
                     Next
