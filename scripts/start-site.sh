@@ -18,9 +18,8 @@ sed -i "s/127\.0\.0\.1,[0-9A-Z_]*/127.0.0.1,$COVES_SQL_PORT/g; s/initial catalog
 export PATH="$COVES_RUN/bin:$PATH" MONO_IOMAP=all MONO_EVENTLOG_TYPE="local:$COVES_RUN/eventlog"
 # Reports 7 and 8 read the SAT files from C:\controlvolumetrico. Mono 6 takes that name as a relative path
 # (MONO_IOMAP no longer maps drive letters), so the site runs from $COVES_RUN, where a link by that name
-# points at the folder $COVES_RUN/controlvolumetrico.
-mkdir -p "$COVES_RUN/controlvolumetrico"
-ln -sfn "$COVES_RUN/controlvolumetrico" "$COVES_RUN/C:\\controlvolumetrico"
+# points at $COVES_ARCHIVOS.
+ln -sfn "$COVES_ARCHIVOS" "$COVES_RUN/C:\\controlvolumetrico"
 cd "$COVES_RUN"
 nohup fastcgi-mono-server4 /applications=/covesR:"$site" /socket=tcp:127.0.0.1:$COVES_FCGI_PORT \
   > "$COVES_RUN/fastcgi.log" 2>&1 &
