@@ -8,6 +8,7 @@ Public Class Navegador
     Public Property Html As String
     Public Property Codigo As Integer
     Public Property Redireccion As String
+    Public Property Tipo As String ' the answer's content type
 
     Public Sub New()
         Cliente = New HttpClient(New HttpClientHandler With {.AllowAutoRedirect = False, .CookieContainer = New System.Net.CookieContainer()})
@@ -70,6 +71,7 @@ Public Class Navegador
                 Continue For
             End If
             Url = Destino.ToString()
+            Tipo = If(Respuesta.Content.Headers.ContentType?.MediaType, "")
             Html = Respuesta.Content.ReadAsStringAsync().Result
             Return Html
         Next
