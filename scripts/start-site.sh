@@ -17,9 +17,11 @@ chmod +x "$COVES_RUN/bin/vbnc"
 sed -i "s/127\.0\.0\.1,[0-9A-Z_]*/127.0.0.1,$COVES_SQL_PORT/g; s/initial catalog=[a-z_]*/initial catalog=$COVES_DB/; s/\"BD\" value=\"[a-z_]*\"/\"BD\" value=\"$COVES_DB\"/" "$site/web.config"
 export PATH="$COVES_RUN/bin:$PATH" MONO_IOMAP=all MONO_EVENTLOG_TYPE="local:$COVES_RUN/eventlog"
 # Reports 7 and 8 read the SAT files from C:\controlvolumetrico. Mono 6 takes that name as a relative path
-# (MONO_IOMAP no longer maps drive letters), so the site runs from $COVES_RUN, where a link by that name
-# points at $COVES_ARCHIVOS.
+# (MONO_IOMAP no longer maps drive letters; directory listing keeps the backslash as part of the name, file
+# opening turns it into a slash), so the site runs from $COVES_RUN, where links by both names point at $COVES_ARCHIVOS.
+mkdir -p "$COVES_RUN/C:"
 ln -sfn "$COVES_ARCHIVOS" "$COVES_RUN/C:\\controlvolumetrico"
+ln -sfn "$COVES_ARCHIVOS" "$COVES_RUN/C:/controlvolumetrico"
 cd "$COVES_RUN"
 nohup fastcgi-mono-server4 /applications=/covesR:"$site" /socket=tcp:127.0.0.1:$COVES_FCGI_PORT \
   > "$COVES_RUN/fastcgi.log" 2>&1 &

@@ -3,7 +3,7 @@ Imports System.Text.RegularExpressions
 ' Sales and stock reports (reporte_ventas, reporte_dispensarios, reporte_dispensarios_excel), the SAT-file
 ' reports and the chart pages. Each test puts its rows on a day of its own, as the station service writes them.
 Public Class ReportesTests
-    ' The station's day D (06:00 to 06:00 the next day): tank readings at both ends, five sales (one cancelled,
+    ' The station's day D (from 06:00 to 06:00 the next day): tank readings at both ends, five sales (one cancelled,
     ' one of sale type 6) and one outside it, a reception (header, unloading and document) and a log entry.
     ' Returns the reception header's number.
     Private Shared Function Preparar(ByVal D As Date) As Integer
@@ -17,12 +17,12 @@ Public Class ReportesTests
                        "If Not Exists (Select * From TPosCarga Where NumEs = 1 and NumPosCarga = 81) Insert Into TPosCarga (NumEs, NumPosCarga, Descripcion, Producto1) Values (1, 81, 'PC 81', 1) " &
                        "If Not Exists (Select * From TPosCarga Where NumEs = 1 and NumPosCarga = 82) Insert Into TPosCarga (NumEs, NumPosCarga, Descripcion, Producto1) Values (1, 82, 'PC 82', 3)")
         Dim Lectura = Sub(Tanque As Integer, Volumen As Integer, h As Integer) Datos.Ejecutar("Insert Into TExistenciasTanques (NumEs, NumTanque, VolumenTotal, Temperatura, Fecha) Values (1, @p0, @p1, 20, @p2)", Tanque, Volumen, F(h))
-        Lectura(81, 5000, 0) : Lectura(82, 3000, 0) : Lectura(81, 5965, 24) : Lectura(82, 2970, 24)
+        Lectura(81, 5000, 6) : Lectura(82, 3000, 6) : Lectura(81, 5965, 30) : Lectura(82, 2970, 30)
         Dim Venta = Sub(h As Integer, PC As Integer, Producto As Integer, Volumen As Integer, Monto As Integer, IEPS As Decimal, Totalizador As Integer, TipoVenta As Integer, Cancelado As Integer) _
             Datos.Ejecutar("Insert Into TMovs (Fecha, NumEs, NumPosCarga, Producto, Volumen, Monto, IEPS, Totalizador, TipoVenta, Cancelado, TipoMov) " &
                            "Values (@p0, 1, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, 2)", F(h), PC, Producto, Volumen, Monto, IEPS, Totalizador, TipoVenta, Cancelado)
         Venta(8, 81, 1, 10, 200, 0.5D, 1010, 0, 0) : Venta(9, 81, 1, 20, 400, 0.5D, 1030, 0, 0) : Venta(10, 82, 3, 30, 660, 0.3D, 530, 0, 0)
-        Venta(11, 82, 3, 5, 110, 0.3D, 0, 0, 2) : Venta(12, 81, 1, 7, 140, 0.5D, 0, 6, 0) : Venta(25, 81, 1, 50, 1000, 0.5D, 1080, 0, 0)
+        Venta(11, 82, 3, 5, 110, 0.3D, 0, 0, 2) : Venta(12, 81, 1, 7, 140, 0.5D, 0, 6, 0) : Venta(31, 81, 1, 50, 1000, 0.5D, 1080, 0, 0)
         Dim Rec = CInt(Datos.Ejecutar("Insert Into TRecepcion (NumEs, NumTanque, TipoRegistro, FechaRecepcion) Values (1, 81, '0', @p0) Select @@IDENTITY", F(13)))
         Datos.Ejecutar("Insert Into TRecepcion (NumEs, NumTanque, TipoRegistro, NumRelacion, VolumenRecepcion, FechaRecepcion) Values (1, 81, 'DR', @p0, 1000, @p1) " &
                        "Insert Into TRecepcion (NumEs, NumTanque, TipoRegistro, NumRelacion, VolumenDocumentado, FolioDocumento, FechaDocumento) Values (1, 81, 'DD', @p0, 1010, 555, @p1)", Rec, F(13))
@@ -30,11 +30,13 @@ Public Class ReportesTests
         Return Rec
     End Function
 
-    ' A browser signed in (session station 1) that has opened the report selector.
+    ' A browser signed in as Administrador (session station 1) through the report selector's own sign-in,
+    ' made twice: on a user table without Administrador the first attempt creates it.
     Private Shared Function Sesion() As Navegador
         Dim n As New Navegador()
-        n.Entrar()
-        n.Abrir("dispensarios/reporte_ventas.aspx")
+        For i As Integer = 1 To 2
+            n.Abrir("dispensarios/reporte_ventas.aspx?Bandera=1&NumEs=1&CSobreNombre=Administrador&CClave=ADMIN_PASSWORD_PLACEHOLDER")
+        Next
         Return n
     End Function
 
@@ -52,27 +54,28 @@ Public Class ReportesTests
 
     <Fact>
     Public Sub ReportesDeVentasDanSusFilasYTotales()
-        Dim D As New Date(2030, 3, 10, 6, 0, 0)
+        Dim D As New Date(2030, 3, 10)
         Preparar(D)
         Dim n = Sesion()
-        ' Through the selector: type, dates and positions; Aceptar opens the report with them.
-        n.Publicar("TipoReporte", "4")
-        n.Publicar("CFechaInicial", "10/03/2030", "CHoraInicial", "0600", "CFechaFinal", "11/03/2030", "CHoraFinal", "0600", "PosCargaAut", "81", "BtnAceptar", "Aceptar")
+        ' Through the selector: type, dates and cancelled sales too; Aceptar opens the report with them.
+        n.Publicar("TipoReporte", "3")
+        n.Publicar("CFechaInicial", "10/03/2030", "CHoraInicial", "0600", "CFechaFinal", "11/03/2030", "CHoraFinal", "0600", "RadioVentas", "on", "BtnAceptar", "Aceptar")
         Dim Url = Regex.Unescape(Regex.Match(n.Html, "window\.open\('([^']+)'").Groups(1).Value)
-        Assert.Contains("TipoReporte=4&FechaInicial=10%2f03%2f2030+06%3a00&FechaFinal=11%2f03%2f2030+06%3a00&PosCargas=81", Url)
+        Assert.EndsWith("reporte_dispensarios.aspx?TipoReporte=3&FechaInicial=10%2f03%2f2030+06%3a00&FechaFinal=11%2f03%2f2030+06%3a00&Ventas=1", Url)
         n.Abrir(Url)
+        Assert.Equal(5, Filas(n.Html, "Datos").Count)
+        Assert.Contains("|10/03/2030 08:00|1|81|MAGNA|CONTADO||10.00|$200.00", Filas(n.Html, "Datos")(1))
+        Assert.Equal({"DIESEL|35.00|$770.00", "MAGNA|30.00|$600.00", "|65.00|$1,370.00"}, Filas(n.Html, "Totales").Skip(1))
+        Reporte(n, "3", D)
+        Assert.Equal({"DIESEL|30.00|$660.00", "MAGNA|30.00|$600.00", "|60.00|$1,260.00"}, Filas(n.Html, "Totales").Skip(1))
+        Reporte(n, "4", D, "&PosCargas=81")
         Assert.Equal({"1|81|MAGNA|30.000|600.00|2"}, Filas(n.Html, "Datos").Skip(1))
         Assert.Equal({"MAGNA|30.00|$600.00", "|30.00|$600.00"}, Filas(n.Html, "Totales").Skip(1))
-
         Reporte(n, "0", D)
         Assert.Equal({"MAGNA|30.000|$600.00|2", "DIESEL|30.000|$660.00|1"}, Filas(n.Html, "Datos").Skip(1))
         Assert.Equal({"MAGNA|1|1,000.00", "|1|1,000.00"}, Filas(n.Html, "Totales").Skip(1))
         Reporte(n, "0", D, "&Ventas=1")
         Assert.Contains("DIESEL|35.000|$770.00|2", Filas(n.Html, "Datos"))
-        Reporte(n, "3", D)
-        Assert.Equal(4, Filas(n.Html, "Datos").Count)
-        Assert.Contains("|10/03/2030 08:00|1|81|MAGNA|CONTADO||10.00|$200.00", Filas(n.Html, "Datos")(1))
-        Assert.Equal({"MAGNA|30.00|$600.00", "DIESEL|30.00|$660.00", "|60.00|$1,260.00"}, Filas(n.Html, "Totales").Skip(1))
         Reporte(n, "20", D)
         Assert.Equal({"DIESEL|0.3000|30.00|9.0000|$561.21|$89.79|$660.00", "MAGNA|0.5000|30.00|15.0000|$504.31|$80.69|$600.00"}, Filas(n.Html, "Datos").Skip(1))
         Assert.Contains("<td align='right'>1,065.52</td></tr><tr><td>IVA Total</td><td align='right'>170.48</td>", n.Html)
@@ -85,7 +88,7 @@ Public Class ReportesTests
 
     <Fact>
     Public Sub ReportesDeRecepcionesYExistenciasDanSusFilasYTotales()
-        Dim D As New Date(2030, 4, 10, 6, 0, 0)
+        Dim D As New Date(2030, 4, 10)
         Dim Rec = Preparar(D)
         Dim n = Sesion()
         Reporte(n, "2", D)
@@ -122,12 +125,10 @@ Public Class ReportesTests
     Public Sub SinSubPermisosSeQuitanSusReportes()
         Dim Nombre = "rep" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim Clave = Convert.ToBase64String(System.Security.Cryptography.SHA1.HashData(System.Text.Encoding.UTF8.GetBytes("clave8")))
-        Dim n As New Navegador()
-        n.Entrar()
+        Dim n = Sesion()
         Dim Num = CInt(Datos.Ejecutar("Insert Into TUsuariosCoves (Nombre, SobreNombre, Clave, TipoUsuarioCoves) Values (@p0, @p0, @p1, 1) Select @@IDENTITY", Nombre, Clave))
         Datos.Ejecutar("Insert Into TOpcionesCovesAut (NumUsuarioCoves, Opcion) Values (@p0, 57)", Num)
         Dim Ofrecidos = Function() Regex.Matches(n.Html, "<input[^>]*name=""TipoReporte""[^>]*value=""(\d+)""").Select(Function(m) m.Groups(1).Value).Distinct().OrderBy(Function(v) CInt(v)).ToArray()
-        n.Abrir("dispensarios/reporte_ventas.aspx")
         Assert.Equal({"0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "16", "18", "19", "20", "21"}, Ofrecidos())
         ' Without 93 (positions and totalizers), 95/97 (simplified and complete reports) and 99 (differential).
         n.Abrir("dispensarios/reporte_ventas.aspx?Bandera=1&NumEs=1&CSobreNombre=" & Nombre & "&CClave=clave8")
@@ -140,7 +141,7 @@ Public Class ReportesTests
 
     <Fact>
     Public Sub ExcelDescargaElMismoReporte()
-        Dim D As New Date(2030, 5, 10, 6, 0, 0)
+        Dim D As New Date(2030, 5, 10)
         Preparar(D)
         Dim n = Sesion()
         Reporte(n, "3", D)
