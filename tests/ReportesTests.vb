@@ -84,6 +84,10 @@ Public Class ReportesTests
         Assert.Contains("DIESEL|35.00|30.00|5.00|$110.00|14.29 %", Filas(n.Html, "Datos"))
         Reporte(n, "19", D)
         Assert.Equal({"10/03/2030 06:00|72.00|67.00|5.00|1,510.00|1,400.00|110.00"}, Filas(n.Html, "Datos").Skip(1))
+        ' The selector's database link goes to the database chooser.
+        n.Abrir("dispensarios/reporte_ventas.aspx")
+        n.Publicar("__EVENTTARGET", "LBD")
+        Assert.EndsWith("/covesR/BD.aspx", n.Url)
     End Sub
 
     <Fact>
