@@ -1,6 +1,5 @@
 <%@ Page Language="vb" AutoEventWireup="true" %>
 <%@ Import Namespace="System.Drawing" %>
-<%@ Import Namespace="Microsoft.VisualBasic" %>
 <%@ Import Namespace="System.Collections.Generic" %>
 <script runat="server">
     ' Draws the bar chart a coves.Imagen control describes in its ImageUrl: background and bar colours
