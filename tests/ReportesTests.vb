@@ -30,13 +30,11 @@ Public Class ReportesTests
         Return Rec
     End Function
 
-    ' A browser signed in as Administrador (session station 1) through the report selector's own sign-in,
-    ' made twice: on a user table without Administrador the first attempt creates it.
+    ' A browser signed in (session station 1) that has opened the report selector.
     Private Shared Function Sesion() As Navegador
         Dim n As New Navegador()
-        For i As Integer = 1 To 2
-            n.Abrir("dispensarios/reporte_ventas.aspx?Bandera=1&NumEs=1&CSobreNombre=Administrador&CClave=ADMIN_PASSWORD_PLACEHOLDER")
-        Next
+        n.Entrar()
+        n.Abrir("dispensarios/reporte_ventas.aspx")
         Return n
     End Function
 
