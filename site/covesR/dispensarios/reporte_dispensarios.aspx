@@ -15,22 +15,7 @@
 		<form id="forma" method="post" runat="server">
 			<table class="TablaPrincipal" align="center">
 				<tr>
-					<td>
-						<table class="TablaAncha">
-							<tr>
-								<td><asp:label id="LRazonSocial" runat="server" Font-Bold="True"></asp:label></td>
-								<td align="right"><asp:label id="LSiglas" runat="server"></asp:label></td>
-							</tr>
-							<tr>
-								<td><asp:label id="LDireccion" runat="server"></asp:label></td>
-								<td align="right">RFC: <asp:label id="LRFC" runat="server"></asp:label></td>
-							</tr>
-							<tr>
-								<td><asp:label id="LCiudad" runat="server"></asp:label></td>
-								<td align="right">Tel: <asp:label id="LTelefono" runat="server"></asp:label> Fax: <asp:label id="LFax" runat="server"></asp:label></td>
-							</tr>
-						</table>
-					</td>
+					<td><!--#include file="../comunes/arriba_reporte_excel.asp"--></td>
 				</tr>
 				<tr>
 					<td align="middle">
