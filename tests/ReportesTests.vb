@@ -12,21 +12,21 @@ Public Class ReportesTests
             Datos.Ejecutar("Delete From " & t & " Where Fecha Between @p0 and @p1", D, D.AddDays(2))
         Next
         Datos.Ejecutar("Delete From TRecepcion Where FechaRecepcion Between @p0 and @p1 or FechaDocumento Between @p0 and @p1", D, D.AddDays(2))
-        Datos.Ejecutar("If Not Exists (Select * From TTanques Where NumEs = 1 and NumTanque = 81) Insert Into TTanques (NumEs, NumTanque, Descripcion, Producto) Values (1, 81, 'TANQUE MAGNA 81', 1) " &
-                       "If Not Exists (Select * From TTanques Where NumEs = 1 and NumTanque = 82) Insert Into TTanques (NumEs, NumTanque, Descripcion, Producto) Values (1, 82, 'TANQUE DIESEL 82', 3) " &
-                       "If Not Exists (Select * From TPosCarga Where NumEs = 1 and NumPosCarga = 81) Insert Into TPosCarga (NumEs, NumPosCarga, Descripcion, Producto1) Values (1, 81, 'PC 81', 1) " &
-                       "If Not Exists (Select * From TPosCarga Where NumEs = 1 and NumPosCarga = 82) Insert Into TPosCarga (NumEs, NumPosCarga, Descripcion, Producto1) Values (1, 82, 'PC 82', 3)")
+        Datos.Ejecutar("If Not Exists (Select * From TTanques Where NumEs = 1 and NumTanque = 71) Insert Into TTanques (NumEs, NumTanque, Descripcion, Producto) Values (1, 71, 'TANQUE MAGNA 71', 1) " &
+                       "If Not Exists (Select * From TTanques Where NumEs = 1 and NumTanque = 72) Insert Into TTanques (NumEs, NumTanque, Descripcion, Producto) Values (1, 72, 'TANQUE DIESEL 72', 3) " &
+                       "If Not Exists (Select * From TPosCarga Where NumEs = 1 and NumPosCarga = 71) Insert Into TPosCarga (NumEs, NumPosCarga, Descripcion, Producto1) Values (1, 71, 'PC 71', 1) " &
+                       "If Not Exists (Select * From TPosCarga Where NumEs = 1 and NumPosCarga = 72) Insert Into TPosCarga (NumEs, NumPosCarga, Descripcion, Producto1) Values (1, 72, 'PC 72', 3)")
         Dim Lectura = Sub(Tanque As Integer, Volumen As Integer, h As Integer) Datos.Ejecutar("Insert Into TExistenciasTanques (NumEs, NumTanque, VolumenTotal, Temperatura, Fecha) Values (1, @p0, @p1, 20, @p2)", Tanque, Volumen, F(h))
-        Lectura(81, 5000, 6) : Lectura(82, 3000, 6) : Lectura(81, 5965, 30) : Lectura(82, 2970, 30)
+        Lectura(71, 5000, 6) : Lectura(72, 3000, 6) : Lectura(71, 5965, 30) : Lectura(72, 2970, 30)
         Dim Venta = Sub(h As Integer, PC As Integer, Producto As Integer, Volumen As Integer, Monto As Integer, IEPS As Decimal, Totalizador As Integer, TipoVenta As Integer, Cancelado As Integer) _
             Datos.Ejecutar("Insert Into TMovs (Fecha, NumEs, NumPosCarga, Producto, Volumen, Monto, IEPS, Totalizador, TipoVenta, Cancelado, TipoMov) " &
                            "Values (@p0, 1, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, 2)", F(h), PC, Producto, Volumen, Monto, IEPS, Totalizador, TipoVenta, Cancelado)
-        Venta(8, 81, 1, 10, 200, 0.5D, 1010, 0, 0) : Venta(9, 81, 1, 20, 400, 0.5D, 1030, 0, 0) : Venta(10, 82, 3, 30, 660, 0.3D, 530, 0, 0)
-        Venta(11, 82, 3, 5, 110, 0.3D, 0, 0, 2) : Venta(12, 81, 1, 7, 140, 0.5D, 0, 6, 0) : Venta(31, 81, 1, 50, 1000, 0.5D, 1080, 0, 0)
-        Dim Rec = CInt(Datos.Ejecutar("Insert Into TRecepcion (NumEs, NumTanque, TipoRegistro, FechaRecepcion) Values (1, 81, '0', @p0) Select @@IDENTITY", F(13)))
-        Datos.Ejecutar("Insert Into TRecepcion (NumEs, NumTanque, TipoRegistro, NumRelacion, VolumenRecepcion, FechaRecepcion) Values (1, 81, 'DR', @p0, 1000, @p1) " &
-                       "Insert Into TRecepcion (NumEs, NumTanque, TipoRegistro, NumRelacion, VolumenDocumentado, FolioDocumento, FechaDocumento) Values (1, 81, 'DD', @p0, 1010, 555, @p1)", Rec, F(13))
-        Datos.Ejecutar("Insert Into TBitacoraCoves (Fecha, NumEs, NumTanque, Descripcion) Values (@p0, 1, 81, 'Prueba de reportes')", F(14))
+        Venta(8, 71, 1, 10, 200, 0.5D, 1010, 0, 0) : Venta(9, 71, 1, 20, 400, 0.5D, 1030, 0, 0) : Venta(10, 72, 3, 30, 660, 0.3D, 530, 0, 0)
+        Venta(11, 72, 3, 5, 110, 0.3D, 0, 0, 2) : Venta(12, 71, 1, 7, 140, 0.5D, 0, 6, 0) : Venta(31, 71, 1, 50, 1000, 0.5D, 1080, 0, 0)
+        Dim Rec = CInt(Datos.Ejecutar("Insert Into TRecepcion (NumEs, NumTanque, TipoRegistro, FechaRecepcion) Values (1, 71, '0', @p0) Select @@IDENTITY", F(13)))
+        Datos.Ejecutar("Insert Into TRecepcion (NumEs, NumTanque, TipoRegistro, NumRelacion, VolumenRecepcion, FechaRecepcion) Values (1, 71, 'DR', @p0, 1000, @p1) " &
+                       "Insert Into TRecepcion (NumEs, NumTanque, TipoRegistro, NumRelacion, VolumenDocumentado, FolioDocumento, FechaDocumento) Values (1, 71, 'DD', @p0, 1010, 555, @p1)", Rec, F(13))
+        Datos.Ejecutar("Insert Into TBitacoraCoves (Fecha, NumEs, NumTanque, Descripcion) Values (@p0, 1, 71, 'Prueba de reportes')", F(14))
         Return Rec
     End Function
 
@@ -62,12 +62,12 @@ Public Class ReportesTests
         Assert.EndsWith("reporte_dispensarios.aspx?TipoReporte=3&FechaInicial=10%2f03%2f2030+06%3a00&FechaFinal=11%2f03%2f2030+06%3a00&Ventas=1", Url)
         n.Abrir(Url)
         Assert.Equal(5, Filas(n.Html, "Datos").Count)
-        Assert.Contains("|10/03/2030 08:00|1|81|MAGNA|CONTADO||10.00|$200.00", Filas(n.Html, "Datos")(1))
+        Assert.Contains("|10/03/2030 08:00|1|71|MAGNA|CONTADO||10.00|$200.00", Filas(n.Html, "Datos")(1))
         Assert.Equal({"DIESEL|35.00|$770.00", "MAGNA|30.00|$600.00", "|65.00|$1,370.00"}, Filas(n.Html, "Totales").Skip(1))
         Reporte(n, "3", D)
         Assert.Equal({"DIESEL|30.00|$660.00", "MAGNA|30.00|$600.00", "|60.00|$1,260.00"}, Filas(n.Html, "Totales").Skip(1))
-        Reporte(n, "4", D, "&PosCargas=81")
-        Assert.Equal({"1|81|MAGNA|30.000|600.00|2"}, Filas(n.Html, "Datos").Skip(1))
+        Reporte(n, "4", D, "&PosCargas=71")
+        Assert.Equal({"1|71|MAGNA|30.000|600.00|2"}, Filas(n.Html, "Datos").Skip(1))
         Assert.Equal({"MAGNA|30.00|$600.00", "|30.00|$600.00"}, Filas(n.Html, "Totales").Skip(1))
         Reporte(n, "0", D)
         Assert.Equal({"MAGNA|30.000|$600.00|2", "DIESEL|30.000|$660.00|1"}, Filas(n.Html, "Datos").Skip(1))
@@ -95,7 +95,7 @@ Public Class ReportesTests
         Dim n = Sesion()
         Reporte(n, "2", D)
         Dim Dr = Datos.Ejecutar("Select NumRecepcion From TRecepcion Where NumRelacion = @p0 and TipoRegistro = 'DR'", Rec)
-        Assert.Equal({Dr & "|81|TANQUE MAGNA 81|MAGNA|1000.000|10/04/2030 13:00"}, Filas(n.Html, "Datos").Skip(1))
+        Assert.Equal({Dr & "|71|TANQUE MAGNA 71|MAGNA|1000.000|10/04/2030 13:00"}, Filas(n.Html, "Datos").Skip(1))
         Assert.Equal({"MAGNA|1|1,000.00", "|1|1,000.00"}, Filas(n.Html, "Totales").Skip(1))
         ' Report 18 links the reception to its detail page.
         Reporte(n, "18", D)
@@ -108,19 +108,19 @@ Public Class ReportesTests
         Assert.Contains("1,010.00", n.Html)
         Reporte(n, "9", D)
         Assert.Equal(5, Filas(n.Html, "Datos").Count)
-        Assert.Contains("1|81|TANQUE MAGNA 81|MAGNA|5000.000|20.00|10/04/2030 06:00", Filas(n.Html, "Datos")(1))
+        Assert.Contains("1|71|TANQUE MAGNA 71|MAGNA|5000.000|20.00|10/04/2030 06:00", Filas(n.Html, "Datos")(1))
         Assert.Contains("MAGNA|5,482.50", Filas(n.Html, "Totales"))
         Assert.Contains("|8,467.50", Filas(n.Html, "Totales"))
         Reporte(n, "21", D)
         Assert.Contains("|MAGNA|5000.000|1000.000|30.000|5970.000|5965.000|-5.000", String.Join(vbLf, Filas(n.Html, "Datos")))
         Assert.Contains("|DIESEL|3000.000|0.000|30.000|2970.000|2970.000|0.000", String.Join(vbLf, Filas(n.Html, "Datos")))
         Reporte(n, "1", D)
-        Assert.Equal({"10/04/2030 06:00|11/04/2030 06:00|MAGNA|5000.000|1000.000|30.000|5970.000|5965.000|-5.000",
-                      "10/04/2030 06:00|11/04/2030 06:00|DIESEL|3000.000|0.000|30.000|2970.000|2970.000|0.000"}, Filas(n.Html, "Datos").Skip(1))
-        Reporte(n, "5", D, "&PosCargas=81,82")
-        Assert.Equal({"81|MAGNA|1000.00|1030.00|30.00|30.00|0.00", "82|DIESEL|500.00|530.00|30.00|30.00|0.00"}, Filas(n.Html, "Datos").Skip(1))
+        Assert.Contains("10/04/2030 06:00|11/04/2030 06:00|MAGNA|5000.000|1000.000|30.000|5970.000|5965.000|-5.000", Filas(n.Html, "Datos"))
+        Assert.Contains("10/04/2030 06:00|11/04/2030 06:00|DIESEL|3000.000|0.000|30.000|2970.000|2970.000|0.000", Filas(n.Html, "Datos"))
+        Reporte(n, "5", D, "&PosCargas=71,72")
+        Assert.Equal({"71|MAGNA|1000.00|1030.00|30.00|30.00|0.00", "72|DIESEL|500.00|530.00|30.00|30.00|0.00"}, Filas(n.Html, "Datos").Skip(1))
         Reporte(n, "6", D)
-        Assert.Matches("\|Prueba de reportes\|2030-04-10 14:00\|\|TANQUE MAGNA 81$", Filas(n.Html, "Datos")(1))
+        Assert.Matches("\|Prueba de reportes\|2030-04-10 14:00\|\|TANQUE MAGNA 71$", Filas(n.Html, "Datos")(1))
     End Sub
 
     <Fact>
