@@ -1,6 +1,6 @@
 Imports Microsoft.Data.SqlClient
 
-' Rows the station service would write (stock readings, receptions...), put straight into the
+' Rows the station service would write (sales, stock readings, receptions...), put straight into the
 ' database through the SQL Server stand-in, as that service does.
 Public Class Datos
     Public Shared ReadOnly Conexion As String = "Server=127.0.0.1," & If(Environment.GetEnvironmentVariable("COVES_SQL_PORT"), "14330") &
