@@ -124,9 +124,11 @@ Partial Public Class recepcion
                 Comando.CommandText = SqlStr
                 Reader = Comando.ExecuteReader
                 Reader.Read()
-                ' This runs only on the first request and shows the latest 'DR' delivery. If there
-                ' is none, reading the column throws and the Catch hides both navigation buttons.
-                BuscarRecepcion(Reader("NumRecepcion"))
+                ' This runs only on the first request and shows the requested delivery, else the
+                ' latest 'DR' one. If there is none, reading the column throws and the Catch hides
+                ' both navigation buttons.
+                If CNumRecepcion.Text = "" Then CNumRecepcion.Text = Reader("NumRecepcion")
+                BuscarRecepcion(CNumRecepcion.Text)
             Catch
                 BtnAtras.Visible = False
                 BtnSiguiente.Visible = False

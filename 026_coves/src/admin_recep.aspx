@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" Src="admin_recep.aspx.vb" Inherits="coves.admin_recep" AspCompat="true" %>
+<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="admin_recep.aspx.vb" Inherits="coves.admin_recep" AspCompat="true" %>
 <%@ Reference Page="../recepciones/listar_recepciones.aspx" %>
 <%@ Register TagPrefix="Bunny" Namespace="BunnyBear" Assembly="msgBox" %>
 <%@ Import Namespace="System.Data.SqlClient" %>
@@ -15,8 +15,8 @@
 		Dim NumeroMangueras As Integer
 
 		Dim coneccion As String = Application("Conexion")
-		Dim strSQL As String
-		strSQL = ""
+		Dim strSQLOpciones As String
+		strSQLOpciones = ""
 
 		Dim MOpcionRelaciones As Boolean = False
 		Dim MOpcionActivacion As Boolean = False
@@ -67,13 +67,13 @@
 			conn.Open()
 			cmd.Connection = conn
 
-			strSQL = "Select Opcion" & _
+			strSQLOpciones = "Select Opcion" & _
 				" , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) " & _
 				"From TUsuariosCoves " & _
 				"left outer join TOpcionesCovesAut " & _
 				"on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves " & _
 				"Where TOpcionesCovesAut.NumUsuarioCoves = @Usuario"
-			cmd.CommandText = strSQL
+			cmd.CommandText = strSQLOpciones
 			cmd.Parameters.AddWithValue("@Usuario", Session("Usuario_COVES"))
 			drConsulta = cmd.ExecuteReader
 

@@ -55,4 +55,204 @@ Public Class admin_recep
 
     Protected WithEvents forma As System.Web.UI.HtmlControls.HtmlForm
 
+    Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Session("Action") = "/covesR/tanques/adminrecepciones/admin_recep.aspx?algo=0"
+        If Request("Bandera") = "1" Then
+            Dim AccesoCOVES1 As New AccesoCoves
+            AccesoCOVES1.ValidarUsuarioCOVES(CStr(Application("Conexion")), Request("CSobreNombre"), Request("CClave"), CInt(Request("NumEs")))
+            Session("Usuario_COVES") = AccesoCOVES1.NumUsuarioCOVES
+            Session("SobreNombre") = AccesoCOVES1.SobreNombre
+            Session("NumEs") = Request("NumEs")
+        End If
+        If Not IsNumeric(Session("Usuario_COVES")) Then
+            Response.Redirect("/covesR/coves.aspx?session=1")
+        End If
+        LUsuario.Text = CStr(Session("SobreNombre"))
+        Select Case New AccesoCoves().Permiso(CStr(Application("Conexion")), CInt(Session("Usuario_COVES")), 110)
+            Case 0
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + _
+                    ", Servidor: " + Application("Servidor") + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
+            Case -1
+                Session("mensaje1") = "Usuario no tiene Privilegios"
+                Session("mensaje2") = "Privilegio Denegado: Capturar Recepciones"
+                Session("mensaje3") = "Opcion: Capturar Recepciones"
+                Response.Redirect("/covesR/coves.aspx?mensaje=1")
+        End Select
+
+        If Not Page.IsPostBack Then
+            Dim Conn As New SqlConnection(CStr(Application("Conexion")))
+            Dim strSelect As String = "Select RazonSocial, Siglas, RFC, ClavePemex From TEstaciones Where NumEs = @NumEs"
+            Try
+                Conn.Open()
+                Dim Cmd As New SqlCommand(strSelect, Conn)
+                Cmd.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
+                Dim Dr As SqlDataReader = Cmd.ExecuteReader()
+                Dr.Read()
+                LRazonSocial.Text = CStr(Dr("RazonSocial"))
+                LSiglas.Text = CStr(Dr("Siglas"))
+                LRFC.Text = CStr(Dr("RFC"))
+                LClavePemex.Text = CStr(Dr("ClavePemex"))
+                Dr.Close()
+            Catch
+                Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
+            Finally
+                Conn.Close()
+            End Try
+            DoDataBind()
+            If Request("mensaje") = "1" Then Mensaje.alert(CStr(Session("mensaje1")))
+        ElseIf Request.Form("hid_f") = "1" Then
+            ' Answer to the confirm of an X: a pending unloading is deleted; a reception has its
+            ' unloadings ungrouped and is deleted with its documents.
+            If Session("Operacion") = "DR" Then
+                Ejecutar("Eliminacion de Recepcion", CNumRecepcion.Text, _
+                    "Delete TRecepcion Where NumRecepcion = @NumRecepcion and NumEs = @NumEs and TipoRegistro = 'DR'")
+            ElseIf Session("Operacion") = "0" Then
+                Ejecutar("Eliminacion de Recepcion", CNumRelacion.Text, _
+                    "Update TRecepcion Set NumRelacion = Null Where NumRelacion = @NumRecepcion and NumEs = @NumEs and TipoRegistro = 'DR'", _
+                    "Delete TRecepcion Where (NumRecepcion = @NumRecepcion or NumRelacion = @NumRecepcion) and NumEs = @NumEs")
+            End If
+            Session("Operacion") = String.Empty
+            DoDataBind()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Binds the unloadings not yet grouped (PanelRecepciones shows only when there are any) and the
+    ''' receptions; a reception with documents to send is marked green.
+    ''' </summary>
+    Protected Sub DoDataBind()
+        Dim Conn As New SqlConnection(CStr(Application("Conexion")))
+        Dim strSelect As String = ""
+        Dim Ds As New DataSet()
+        Try
+            strSelect = "Select NumRecepcion, NumEs, VolumenRecepcion, FechaRecepcion, " & _
+                "Tanque=(Select Descripcion From TTanques Where NumTanque = TRecepcion.NumTanque and NumEs = TRecepcion.NumEs), " & _
+                "Producto=(Select Descripcion From TProductos Where Producto = (Select Producto From TTanques Where NumTanque = TRecepcion.NumTanque and NumEs = TRecepcion.NumEs)) " & _
+                "From TRecepcion Where NumEs = @NumEs and TipoRegistro = 'DR' and isnull(NumRelacion, 0) = 0 Order By FechaRecepcion"
+            Dim Da As New SqlDataAdapter(strSelect, Conn)
+            Da.SelectCommand.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
+            Da.Fill(Ds, "Pendientes")
+            strSelect = "Select NumRecepcion, NumEs, FechaRegistro, " & _
+                "Producto=(Select Descripcion From TProductos Where Producto = (Select Producto From TTanques Where NumTanque = (Select Top 1 NumTanque From TRecepcion as TR1 Where TR1.NumRelacion = TRecepcion.NumRecepcion and TR1.TipoRegistro = 'DR') " & _
+                "and NumEs = TRecepcion.NumEs)), " & _
+                "Documentos=(Select Count(*) From TRecepcion as TR2 Where TR2.NumRelacion = TRecepcion.NumRecepcion and TR2.TipoRegistro = 'DD' and TR2.Enviado = 1) " & _
+                "From TRecepcion Where NumEs = @NumEs and TipoRegistro = '0' Order By FechaRegistro desc"
+            Da.SelectCommand.CommandText = strSelect
+            Da.Fill(Ds, "Recepciones")
+        Catch
+            Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
+        Finally
+            Conn.Close()
+        End Try
+        PanelRecepciones.Visible = Ds.Tables("Pendientes").Rows.Count > 0
+        DatosRecepciones.DataSource = Ds.Tables("Pendientes").DefaultView
+        DatosRecepciones.DataBind()
+        If DatosRecepcionesCompletas.CurrentPageIndex * DatosRecepcionesCompletas.PageSize >= Ds.Tables("Recepciones").Rows.Count Then
+            DatosRecepcionesCompletas.CurrentPageIndex = 0
+        End If
+        DatosRecepcionesCompletas.DataSource = Ds.Tables("Recepciones").DefaultView
+        DatosRecepcionesCompletas.DataBind()
+        For Each Item As DataGridItem In DatosRecepcionesCompletas.Items
+            If CInt(Item.Cells(5).Text) > 0 Then Item.BackColor = System.Drawing.ColorTranslator.FromHtml("#009900")
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs the statements in one transaction, with @NumEs and @NumRecepcion, and logs the change.
+    ''' </summary>
+    Private Sub Ejecutar(ByVal Descripcion As String, ByVal NumRecepcion As String, ByVal ParamArray Sentencias() As String)
+        Dim Conn As New SqlConnection(CStr(Application("Conexion")))
+        Dim Transaccion As SqlTransaction = Nothing
+        Dim strSelect As String = ""
+        Try
+            Conn.Open()
+            Transaccion = Conn.BeginTransaction()
+            Dim Cmd As New SqlCommand("", Conn, Transaccion)
+            Cmd.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
+            Cmd.Parameters.AddWithValue("@NumRecepcion", NumRecepcion)
+            Cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES").ToString)
+            Cmd.Parameters.AddWithValue("@Descripcion", Descripcion)
+            For Each Sentencia As String In Sentencias
+                strSelect = Sentencia
+                Cmd.CommandText = strSelect
+                Cmd.ExecuteNonQuery()
+            Next
+            strSelect = "Insert Into TBitacoraCoves (NumUsuarioCoves, NumEs, NumRecepcion, Descripcion) Values (@NumUsuarioCoves, @NumEs, @NumRecepcion, @Descripcion)"
+            Cmd.CommandText = strSelect
+            Cmd.ExecuteNonQuery()
+            Transaccion.Commit()
+        Catch
+            If Transaccion IsNot Nothing Then Transaccion.Rollback()
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
+        Finally
+            Conn.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Creates the reception header (TipoRegistro '0', with the tank and date of the first checked
+    ''' unloading) and relates the checked unloadings to it.
+    ''' </summary>
+    Private Sub BtnAgrupar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAgrupar.Click
+        Dim Marcadas As New ArrayList
+        For Each Item As DataGridItem In DatosRecepciones.Items
+            If CType(Item.FindControl("Chk"), CheckBox).Checked Then Marcadas.Add(Item.Cells(0).Text)
+        Next
+        If Marcadas.Count = 0 Then Exit Sub
+        Dim NumRelacion As String = ""
+        Dim Conn As New SqlConnection(CStr(Application("Conexion")))
+        Dim Transaccion As SqlTransaction = Nothing
+        Dim strSelect As String = ""
+        Try
+            Conn.Open()
+            Transaccion = Conn.BeginTransaction()
+            Dim Cmd As New SqlCommand("", Conn, Transaccion)
+            Cmd.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
+            Cmd.Parameters.AddWithValue("@NumRecepcion", Marcadas(0))
+            strSelect = "Insert Into TRecepcion (NumEs, NumTanque, FechaRecepcion, TipoRegistro) " & _
+                "Select NumEs, NumTanque, FechaRecepcion, '0' From TRecepcion Where NumRecepcion = @NumRecepcion and NumEs = @NumEs"
+            Cmd.CommandText = strSelect
+            Cmd.ExecuteNonQuery()
+            strSelect = "Select @@IDENTITY as ident"
+            Cmd.CommandText = strSelect
+            NumRelacion = CStr(Cmd.ExecuteScalar())
+            Cmd.Parameters.AddWithValue("@NumRelacion", NumRelacion)
+            strSelect = "Update TRecepcion Set NumRelacion = @NumRelacion Where NumRecepcion = @NumRecepcion and NumEs = @NumEs and TipoRegistro = 'DR'"
+            Cmd.CommandText = strSelect
+            For Each NumRecepcion As String In Marcadas
+                Cmd.Parameters("@NumRecepcion").Value = NumRecepcion
+                Cmd.ExecuteNonQuery()
+            Next
+            Transaccion.Commit()
+        Catch
+            If Transaccion IsNot Nothing Then Transaccion.Rollback()
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
+        Finally
+            Conn.Close()
+        End Try
+        Ejecutar("Agrupacion de Recepciones", NumRelacion)
+        DoDataBind()
+    End Sub
+
+    Private Sub DatosRecepciones_DeleteCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles DatosRecepciones.DeleteCommand
+        CNumRecepcion.Text = e.Item.Cells(0).Text
+        Session("Operacion") = "DR"
+        Mensaje.confirm("Esta Seguro de Eliminar esta Recepcion?", "hid_f")
+    End Sub
+
+    Private Sub DatosRecepcionesCompletas_DeleteCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles DatosRecepcionesCompletas.DeleteCommand
+        Response.Redirect("/covesR/tanques/adminrecepciones/admin_recepcion.aspx?NumRecepcion=" & e.Item.Cells(0).Text)
+    End Sub
+
+    Private Sub DatosRecepcionesCompletas_UpdateCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles DatosRecepcionesCompletas.UpdateCommand
+        CNumRelacion.Text = e.Item.Cells(0).Text
+        Session("Operacion") = "0"
+        Mensaje.confirm("Esta Seguro de Eliminar esta Recepcion y sus Documentos?", "hid_f")
+    End Sub
+
+    Private Sub DatosRecepcionesCompletas_PageIndexChanged(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridPageChangedEventArgs) Handles DatosRecepcionesCompletas.PageIndexChanged
+        DatosRecepcionesCompletas.CurrentPageIndex = e.NewPageIndex
+        DoDataBind()
+    End Sub
+
 End Class

@@ -161,4 +161,8 @@ Public Class recepcion_nueva
         Response.Redirect("/covesR/tanques/adminrecepciones/admin_recep.aspx")
     End Sub
 
+    Private Sub BtnSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSalir.Click
+        Response.Redirect("/covesR/tanques/adminrecepciones/admin_recep.aspx")
+    End Sub
+
 End Class

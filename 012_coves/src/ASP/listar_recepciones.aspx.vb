@@ -634,7 +634,7 @@ Public Class tanques_recepciones_listar_recepciones_aspx
             vbTab & vbTab & vbTab & vbTab & "</tr>" & vbCrLf & _
             vbTab & vbTab & vbTab & "</table>" & vbCrLf & _
             vbTab & vbTab & vbTab & "<script>" & vbCrLf & _
-            vbTab & vbTab & vbTab & vbTab & "document.forma.CNombre.focus();" & vbCrLf & _
+            vbTab & vbTab & vbTab & vbTab & "document.forma.CFechaInicial.focus();" & vbCrLf & _
             vbTab & vbTab & vbTab & "</script>" & vbCrLf & _
             vbTab & vbTab)
     End Sub
