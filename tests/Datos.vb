@@ -1,18 +1,21 @@
 Imports Microsoft.Data.SqlClient
 
-' Direct access to the database behind the site (the SQL Server stand-in), for rows that no page of the
-' site writes. Values go in as parameters @p0, @p1, ...
+' Rows the station service would write (stock readings, receptions...), put straight into the
+' database through the SQL Server stand-in, as that service does.
 Public Class Datos
-    Public Shared ReadOnly Conexion As String = "Data Source=127.0.0.1," & If(Environment.GetEnvironmentVariable("COVES_SQL_PORT"), "14330") &
-        ";Initial Catalog=" & If(Environment.GetEnvironmentVariable("COVES_DB"), "radec_coves") & ";User ID=coves;Password=coves;Encrypt=False"
+    Public Shared ReadOnly Conexion As String = "Server=127.0.0.1," & If(Environment.GetEnvironmentVariable("COVES_SQL_PORT"), "14330") &
+        ";Database=" & If(Environment.GetEnvironmentVariable("COVES_DB"), "radec_coves") &
+        ";User Id=" & If(Environment.GetEnvironmentVariable("COVES_SQL_USER"), "coves") &
+        ";Password=" & If(Environment.GetEnvironmentVariable("COVES_SQL_PASSWORD"), "coves") & ";Encrypt=False"
 
-    Public Shared Sub Ejecutar(ByVal Sql As String, ByVal ParamArray Valores() As Object)
+    ' Runs Sql with @p0, @p1, ... set to Valores; returns the first column of the first row, if any.
+    Public Shared Function Ejecutar(ByVal Sql As String, ParamArray Valores() As Object) As Object
         Using Conn As New SqlConnection(Conexion), Cmd As New SqlCommand(Sql, Conn)
             For i As Integer = 0 To Valores.Length - 1
-                Cmd.Parameters.AddWithValue("@p" & i, Valores(i))
+                Cmd.Parameters.AddWithValue("@p" & i, If(Valores(i), DBNull.Value))
             Next
             Conn.Open()
-            Cmd.ExecuteNonQuery()
+            Return Cmd.ExecuteScalar()
         End Using
-    End Sub
+    End Function
 End Class
