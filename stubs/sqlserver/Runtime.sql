@@ -35,6 +35,12 @@ EXCEPTION WHEN duplicate_function OR duplicate_object THEN NULL; END $$;
 DO $$ BEGIN CREATE OPERATOR tsql.- (LEFTARG = timestamp, RIGHTARG = numeric, FUNCTION = tsql.ts_minus);
 EXCEPTION WHEN duplicate_function OR duplicate_object THEN NULL; END $$;
 
+-- ISNULL(x, number): the number takes the type of x; for a datetime it counts days after 1900-01-01.
+CREATE OR REPLACE FUNCTION tsql.isnull(anyelement, anyelement) RETURNS anyelement LANGUAGE sql IMMUTABLE
+  AS $$ SELECT coalesce($1, $2) $$;
+CREATE OR REPLACE FUNCTION tsql.isnull(timestamp, numeric) RETURNS timestamp LANGUAGE sql IMMUTABLE
+  AS $$ SELECT coalesce($1, (timestamp '1900-01-01' + $2 * interval '1 day')::timestamp(3)) $$;
+
 CREATE OR REPLACE FUNCTION tsql.getdate() RETURNS timestamp LANGUAGE sql STABLE
   AS $$ SELECT statement_timestamp()::timestamp(3) $$;
 

@@ -167,7 +167,9 @@ public sealed class Translator
         string over = f.OverClause == null ? "" : " " + Over(f.OverClause);
         switch (name)
         {
-            case "isnull": return "COALESCE(" + A(0) + ", " + Adaptable(a[1]) + ")";
+            case "isnull":
+                // A number meeting a datetime is a count of days after 1900-01-01 (tsql.isnull).
+                return (Adaptable(a[1]) != Expr(a[1]) ? "tsql.isnull(" : "COALESCE(") + A(0) + ", " + Adaptable(a[1]) + ")";
             case "len": return "length(rtrim((" + A(0) + ")::text))";
             case "datalength": return "octet_length((" + A(0) + ")::text)";
             case "ltrim": return "ltrim((" + A(0) + ")::text)";
