@@ -6,18 +6,13 @@ Imports System.Text.RegularExpressions
 Public Class RecepcionesTests
     Private Shared ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
 
-    ' Signs in as Administrador (station 1) through the page's Bandera parameters; on an empty user table
-    ' the first attempt only creates the users. Makes sure tank 61 (MAGNA) exists: tanks come from the
-    ' tank pages, not from these.
+    ' Signs in as Administrador (station 1). Makes sure tank 61 (MAGNA) exists: tanks come from the tank
+    ' pages, not from these.
     Private Shared Function Entrar() As Navegador
         Datos.Ejecutar("If Not Exists (Select * From TTanques Where NumEs = 1 and NumTanque = 61) " &
             "Insert Into TTanques (NumEs, NumTanque, Descripcion, Producto, Capacidad, VolumenFondaje) Values (1, 61, 'TANQUE RECEPCIONES', 1, 40000, 1000)")
         Dim n As New Navegador()
-        For i As Integer = 1 To 2
-            n.Abrir("tanques/adminrecepciones/admin_recep.aspx?Bandera=1&CSobreNombre=Administrador&CClave=ADMIN_PASSWORD_PLACEHOLDER&NumEs=1")
-            If n.Url.Contains("admin_recep.aspx") Then Exit For
-        Next
-        Assert.Contains("admin_recep.aspx", n.Url)
+        n.Entrar()
         Return n
     End Function
 
@@ -71,9 +66,9 @@ Public Class RecepcionesTests
         n.Publicar("__EVENTTARGET", Regex.Match(Fila, "__doPostBack\(&#39;([^&]+)&#39;|__doPostBack\('([^']+)'").Groups.Cast(Of Group)().Skip(1).First(Function(g) g.Success).Value, "__EVENTARGUMENT", "")
     End Sub
 
+    ' The rows of a grid (none when the grid is not shown).
     Private Shared Function Filas(ByVal Html As String, ByVal Tabla As String) As List(Of String)
         Dim t = Regex.Match(Html, "<table[^>]*id=""" & Tabla & """.*?</table>", RegexOptions.Singleline)
-        Assert.True(t.Success, "no table " & Tabla)
         Return Regex.Matches(t.Value, "<tr.*?</tr>", RegexOptions.Singleline).Select(Function(m) m.Value).ToList()
     End Function
 
@@ -174,6 +169,7 @@ Public Class RecepcionesTests
         n.Abrir("tanques/adminrecepciones/admin_recep.aspx")
         Pulsar(n, Fila(n.Html, "DatosRecepciones", Num))
         n.Publicar("hid_f", "1")
+        Assert.EndsWith("admin_recep.aspx", n.Url)
         Assert.DoesNotContain(Filas(n.Html, "DatosRecepciones").Select(Function(f) Celdas(f)(0)), Function(c) c = Num)
     End Sub
 
@@ -198,8 +194,11 @@ Public Class RecepcionesTests
         n.Abrir("tanques/recepciones/listar_recepciones.aspx")
         Assert.Contains("document.forma.CFechaInicial.focus()", n.Html)
         n.Publicar("CFechaInicial", Dia.ToString("dd/MM/yyyy", Inv), "CHoraInicial", "0000", "CFechaFinal", Dia.ToString("dd/MM/yyyy", Inv), "CHoraFinal", "2359", "BtnBuscar", "Buscar")
-        Assert.Equal(r, Filas(n.Html, "DatosRecepciones").Select(Function(f) Celdas(f)(0)).Where(Function(c) r.Contains(c)).ToList())
-        Pulsar(n, Fila(n.Html, "DatosRecepciones", r(1)))
+        ' The list hides the reception number: its rows are told apart by their volumes.
+        Dim t = v.Select(Function(x) Texto(x)).ToList()
+        Assert.Equal(t, Filas(n.Html, "DatosRecepciones").Select(Function(f) Celdas(f)).Where(Function(c) c.Count > 3 AndAlso t.Contains(c(3))).Select(Function(c) c(3)).ToList())
+        Dim Elegir = Etiqueta(Fila(n.Html, "DatosRecepciones", t(1)), "submit")
+        n.Publicar(Atributo(Elegir, "name"), Atributo(Elegir, "value"))
         Assert.Contains("recepcion.aspx?NumRecepcion=" & r(1), n.Url)
         Assert.Equal(v(1).ToString("0.000", Inv), Etiquetado(n.Html, "LVolumenRecepcion"))
         n.Publicar("BtnSiguiente.x", "5", "BtnSiguiente.y", "5")
