@@ -99,7 +99,7 @@ Public Class admin_recep
                 Conn.Close()
             End Try
             DoDataBind()
-            If Request("mensaje") = "1" Then Mensaje.alert(CStr(Session("mensaje1")))
+            If Request("mensaje") = "1" Then Mensaje.alert(Session("mensaje1") & "")
         ElseIf Request.Form("hid_f") = "1" Then
             ' Answer to the confirm of an X: a pending unloading is deleted; a reception has its
             ' unloadings ungrouped and is deleted with its documents.
