@@ -7,10 +7,10 @@
 	Dim opcion105 As Boolean
 	Dim myReader As System.Data.SqlClient.SqlDataReader = Nothing
 	Dim opcion101, opcion57, opcion63 As Boolean
-	Dim strCve_Suc As String
+	Dim strSQL As String
 	Dim connectionString As String = CStr(Application("Conexion"))
 
-	strCve_Suc = ""
+	strSQL = ""
 	opcion11 = false
 	opcion12 = false
 	opcion13 = false
@@ -42,11 +42,11 @@
 		Connection.Open()
 		myCommand.Connection = Connection
 
-		strCve_Suc = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on " _
+		strSQL = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on " _
 		& "TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves " _
 		& "Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
 
-		myCommand.CommandText = strCve_Suc
+		myCommand.CommandText = strSQL
 		myCommand.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
 		myReader = myCommand.ExecuteReader()
 
