@@ -42,6 +42,7 @@ http {
   scgi_temp_path $COVES_RUN/nginx/scgi;
   server {
     listen 127.0.0.1:$COVES_PORT;
+    charset utf-8;  # Mono sends text/html without the charset of its responseEncoding
     root $root/out;
     location ~ ^/covesR/.*\.(aspx|ascx|asmx|axd)\$ {
       fastcgi_pass 127.0.0.1:$COVES_FCGI_PORT;
