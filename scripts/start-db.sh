@@ -6,11 +6,7 @@ ROOT="$(cd "$(dirname "$0")/.." && pwd)"
 source "$ROOT/scripts/settings.sh"
 mkdir -p "$COVES_RUN"
 
-# PostgreSQL from Debian
-if ! ls /usr/lib/postgresql/*/bin/pg_ctl >/dev/null 2>&1; then
-  export DEBIAN_FRONTEND=noninteractive
-  apt-get install -y -q postgresql >/dev/null 2>&1 || { apt-get update -q >/dev/null; apt-get install -y -q postgresql >/dev/null; }
-fi
+# PostgreSQL from Debian (scripts/install.sh, which start.sh runs first)
 PGBIN="$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -1)"
 PGDATA="$COVES_RUN/pg"
 as_pg() { runuser -u postgres -- "$@"; }

@@ -82,7 +82,8 @@ Public Class Navegador
         Throw New InvalidOperationException("too many redirects: " & Destino.ToString())
     End Function
 
-    Private Shared Function Atributo(ByVal Etiqueta As String, ByVal Nombre As String) As String
+    ' The value of an attribute of an HTML tag (Nothing when the tag has none).
+    Public Shared Function Atributo(ByVal Etiqueta As String, ByVal Nombre As String) As String
         Dim m = Regex.Match(Etiqueta, "\s" & Nombre & "\s*=\s*(""([^""]*)""|'([^']*)'|([^\s>]+))", RegexOptions.IgnoreCase)
         If Not m.Success Then Return Nothing
         Return m.Groups(2).Value & m.Groups(3).Value & m.Groups(4).Value

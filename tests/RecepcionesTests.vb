@@ -41,7 +41,7 @@ Public Class RecepcionesTests
         n.Abrir("tanques/adminrecepciones/admin_recep.aspx")
         Dim Valores As New List(Of String) From {"BtnAgrupar", "Agrupar Seleccion"}
         For Each Num As String In Nums
-            Valores.Add(Atributo(Etiqueta(Fila(n.Html, "DatosRecepciones", Num), "checkbox"), "name"))
+            Valores.Add(Navegador.Atributo(Etiqueta(Fila(n.Html, "DatosRecepciones", Num), "checkbox"), "name"))
             Valores.Add("on")
         Next
         n.Publicar(Valores.ToArray())
@@ -52,7 +52,7 @@ Public Class RecepcionesTests
     Private Shared Sub Capturar(ByVal n As Navegador, ByVal Num As String)
         n.Abrir("tanques/adminrecepciones/admin_recep.aspx")
         Dim Boton = Etiqueta(Fila(n.Html, "DatosRecepcionesCompletas", Num), "submit")
-        n.Publicar(Atributo(Boton, "name"), Atributo(Boton, "value"))
+        n.Publicar(Navegador.Atributo(Boton, "name"), Navegador.Atributo(Boton, "value"))
         Assert.Contains("admin_recepcion.aspx?NumRecepcion=" & Num, n.Url)
     End Sub
 
@@ -83,11 +83,7 @@ Public Class RecepcionesTests
     End Function
 
     Private Shared Function Etiqueta(ByVal Html As String, ByVal Tipo As String) As String
-        Return Regex.Matches(Html, "<input[^>]*>").Select(Function(m) m.Value).First(Function(i) Atributo(i, "type") = Tipo)
-    End Function
-
-    Private Shared Function Atributo(ByVal Etiqueta As String, ByVal Nombre As String) As String
-        Return Regex.Match(Etiqueta, "\s" & Nombre & "=""([^""]*)""").Groups(1).Value
+        Return Regex.Matches(Html, "<input[^>]*>").Select(Function(m) m.Value).First(Function(i) Navegador.Atributo(i, "type") = Tipo)
     End Function
 
     Private Shared Function Etiquetado(ByVal Html As String, ByVal Id As String) As String
@@ -198,7 +194,7 @@ Public Class RecepcionesTests
         Dim t = v.Select(Function(x) Texto(x)).ToList()
         Assert.Equal(t, Filas(n.Html, "DatosRecepciones").Select(Function(f) Celdas(f)).Where(Function(c) c.Count > 3 AndAlso t.Contains(c(3))).Select(Function(c) c(3)).ToList())
         Dim Elegir = Etiqueta(Fila(n.Html, "DatosRecepciones", t(1)), "submit")
-        n.Publicar(Atributo(Elegir, "name"), Atributo(Elegir, "value"))
+        n.Publicar(Navegador.Atributo(Elegir, "name"), Navegador.Atributo(Elegir, "value"))
         Assert.Contains("recepcion.aspx?NumRecepcion=" & r(1), n.Url)
         Assert.Equal(v(1).ToString("0.000", Inv), Etiquetado(n.Html, "LVolumenRecepcion"))
         n.Publicar("BtnSiguiente.x", "5", "BtnSiguiente.y", "5")
