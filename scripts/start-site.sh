@@ -34,6 +34,7 @@ error_log $COVES_RUN/nginx/error.log;
 events {}
 http {
   include /etc/nginx/mime.types;
+  types { text/html asp; }  # the shared includes and comunes/mensajes.asp are HTML
   access_log $COVES_RUN/nginx/access.log;
   client_body_temp_path $COVES_RUN/nginx/body;
   fastcgi_temp_path $COVES_RUN/nginx/fastcgi;

@@ -20,6 +20,7 @@ Public Class MainTests
             n.Abrir(Pagina)
             Assert.Equal(200, n.Codigo)
             Assert.EndsWith(Pagina, n.Url)
+            Assert.Contains("drawMenus()", n.Html) ' each carries the top menu
         Next
 
         Dim u As New Navegador()
@@ -38,6 +39,10 @@ Public Class MainTests
         u.Abrir("tanques/admintanques/tanque_nuevo.aspx")
         Assert.EndsWith("coves.aspx?mensaje=1", u.Url)
         Assert.Contains("mensaje1=Usuario no tiene Privilegios&mensaje2=Privilegio Denegado: Tanques&mensaje3=Opcion: Configuracion de estacion&mensaje4=""", u.Html)
+        ' The dialog the page opens with them is served as HTML.
+        u.Abrir("comunes/mensajes.asp?mensaje1=Usuario%20no%20tiene%20Privilegios")
+        Assert.Equal("text/html", u.Tipo)
+        Assert.Contains("[""mensaje1"", ""mensaje2"", ""mensaje3"", ""mensaje4""]", u.Html)
         u.Abrir("coves.aspx?mensaje=1")
         Assert.Contains("direccion=""mensaje1=&mensaje2=&mensaje3=&mensaje4=""", u.Html) ' shown once, then cleared
     End Sub

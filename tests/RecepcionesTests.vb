@@ -187,12 +187,14 @@ Public Class RecepcionesTests
         Dim Dia = New Date(2040, 1, 1).AddDays(Random.Shared.Next(0, 5000)).AddHours(10)
         Dim v = {Volumen(), Volumen(), Volumen()}
         Dim r = Enumerable.Range(0, 3).Select(Function(i) Registrar(n, Dia.AddHours(i), v(i))).ToList()
+        ' Grouping writes the reception's own row (TipoRegistro '0'), which the list leaves out.
+        Agrupar(n, r(0), r(1))
         n.Abrir("tanques/recepciones/listar_recepciones.aspx")
         Assert.Contains("document.forma.CFechaInicial.focus()", n.Html)
         n.Publicar("CFechaInicial", Dia.ToString("dd/MM/yyyy", Inv), "CHoraInicial", "0000", "CFechaFinal", Dia.ToString("dd/MM/yyyy", Inv), "CHoraFinal", "2359", "BtnBuscar", "Buscar")
         ' The list hides the reception number: its rows are told apart by their volumes.
         Dim t = v.Select(Function(x) Texto(x)).ToList()
-        Assert.Equal(t, Filas(n.Html, "DatosRecepciones").Select(Function(f) Celdas(f)).Where(Function(c) c.Count > 3 AndAlso t.Contains(c(3))).Select(Function(c) c(3)).ToList())
+        Assert.Equal(t, Filas(n.Html, "DatosRecepciones").Select(Function(f) Celdas(f)).Where(Function(c) c.Count > 3).Skip(1).SkipLast(1).Select(Function(c) c(3)).ToList())
         Dim Elegir = Etiqueta(Fila(n.Html, "DatosRecepciones", t(1)), "submit")
         n.Publicar(Navegador.Atributo(Elegir, "name"), Navegador.Atributo(Elegir, "value"))
         Assert.Contains("recepcion.aspx?NumRecepcion=" & r(1), n.Url)
@@ -202,6 +204,14 @@ Public Class RecepcionesTests
         n.Publicar("BtnAtras.x", "5", "BtnAtras.y", "5")
         n.Publicar("BtnAtras.x", "5", "BtnAtras.y", "5")
         Assert.Equal(v(0).ToString("0.000", Inv), Etiquetado(n.Html, "LVolumenRecepcion"))
+    End Sub
+
+    ' recepcion_default shows the chart picture of the SAT files folder, by its path from the site root.
+    <Fact>
+    Public Sub RecepcionDefaultMuestraLaGrafica()
+        Dim n As New Navegador()
+        n.Abrir("tanques/recepciones/recepcion_default.aspx")
+        Assert.Contains("<img id=""Imagen"" src=""/covesR/archivos/grafica5.jpg""", n.Html)
     End Sub
 
     <Fact>

@@ -44,7 +44,7 @@ Public Class ReportesTests
     End Function
 
     ' The rows of a grid (header and footer included), each as its cells' text joined by "|".
-    Private Shared Function Filas(ByVal Html As String, ByVal Id As String) As List(Of String)
+    Friend Shared Function Filas(ByVal Html As String, ByVal Id As String) As List(Of String)
         Dim Tabla = Regex.Match(Html, "<table[^>]*id=""" & Id & """.*?</table>", RegexOptions.Singleline).Value
         Return Regex.Matches(Tabla, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Select(Function(f) String.Join("|",
             Regex.Matches(f.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Select(Function(c) System.Net.WebUtility.HtmlDecode(Regex.Replace(c.Groups(1).Value, "<[^>]+>", "")).Trim()))).ToList()
@@ -70,6 +70,7 @@ Public Class ReportesTests
         Assert.Equal({"1|71|MAGNA|30.000|600.00|2"}, Filas(n.Html, "Datos").Skip(1))
         Assert.Equal({"MAGNA|30.00|$600.00", "|30.00|$600.00"}, Filas(n.Html, "Totales").Skip(1))
         Reporte(n, "0", D)
+        Assert.Contains("id=""LRazonSocial""", n.Html)
         Assert.Equal({"MAGNA|30.000|$600.00|2", "DIESEL|30.000|$660.00|1"}, Filas(n.Html, "Datos").Skip(1))
         Assert.Equal({"MAGNA|1|1,000.00", "|1|1,000.00"}, Filas(n.Html, "Totales").Skip(1))
         Reporte(n, "0", D, "&Ventas=1")
@@ -80,7 +81,9 @@ Public Class ReportesTests
         Reporte(n, "16", D)
         Assert.Contains("MAGNA|37.00|37.00|0.00|$0.00|0.00 %", Filas(n.Html, "Datos"))
         Assert.Contains("DIESEL|35.00|30.00|5.00|$110.00|14.29 %", Filas(n.Html, "Datos"))
-        Reporte(n, "19", D)
+        ' sinT=1 hides the title panel, station header included.
+        Reporte(n, "19", D, "&sinT=1")
+        Assert.DoesNotContain("id=""LRazonSocial""", n.Html)
         Assert.Equal({"10/03/2030 06:00|72.00|67.00|5.00|1,510.00|1,400.00|110.00"}, Filas(n.Html, "Datos").Skip(1))
         ' The selector's database link goes to the database chooser.
         n.Abrir("dispensarios/reporte_ventas.aspx")
@@ -188,5 +191,10 @@ Public Class ReportesTests
         n.Abrir("comunes/" & Src)
         Assert.Equal(200, n.Codigo)
         Assert.Equal("image/png", n.Tipo)
+        ' Nothing follows the PNG's closing IEND chunk (its type and CRC are the last 8 bytes).
+        Using Cliente As New HttpClient()
+            Dim Imagen = Cliente.GetByteArrayAsync(Navegador.Base & "comunes/" & Src).Result
+            Assert.Equal("IEND", System.Text.Encoding.ASCII.GetString(Imagen, Imagen.Length - 8, 4))
+        End Using
     End Sub
 End Class

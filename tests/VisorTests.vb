@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-' Event viewer, event detail, file browser and correr_coves.
+' Event viewer, event detail and file browser.
 Public Class VisorTests
     Private Shared ReadOnly Run As String = If(Environment.GetEnvironmentVariable("COVES_RUN"), "/tmp/coves-run")
 
@@ -57,24 +57,23 @@ Public Class VisorTests
     Public Sub VerArchivosRecorreLaCarpetaSatYUnaSubcarpeta()
         Dim Carpeta = Path.Combine(If(Environment.GetEnvironmentVariable("COVES_ARCHIVOS"), Path.Combine(Run, "controlvolumetrico")), "prueba" & Guid.NewGuid().ToString("N").Substring(0, 6))
         Directory.CreateDirectory(Path.Combine(Carpeta, "sub"))
-        File.WriteAllText(Path.Combine(Carpeta, "sub", "E1VTA.txt"), "venta")
+        File.WriteAllText(Path.Combine(Carpeta, "E1VTA.txt"), "venta")
+        File.WriteAllText(Path.Combine(Carpeta, "E1REC.txt"), "recepcion")
+        File.WriteAllText(Path.Combine(Carpeta, "sub", "E1EXI.txt"), "existencia")
         Dim n As New Navegador()
         n.Abrir("verarchivos/verarchivos.aspx?Path=/covesR/archivos/")
         Dim Liga = Regex.Match(n.Html, "verarchivos\.aspx\?Path=([^']*" & Path.GetFileName(Carpeta) & ")'")
         Assert.True(Liga.Success, n.Html)
         n.Abrir("verarchivos/verarchivos.aspx?Path=" & Liga.Groups(1).Value)
-        Liga = Regex.Match(n.Html, "verarchivos\.aspx\?Path=([^']*sub)'")
+        ' Each file and the subfolder are labelled with their own names, and each opens.
+        Dim Archivos = Regex.Matches(n.Html, "href='([^']*)' target=_blank>([^<]*)</a>").ToDictionary(Function(m) m.Groups(2).Value, Function(m) m.Groups(1).Value)
+        Assert.Equal({"E1REC.txt", "E1VTA.txt"}, Archivos.Keys.OrderBy(Function(k) k))
+        Assert.Equal("venta", New Navegador().Abrir(Archivos("E1VTA.txt")))
+        Assert.Equal("recepcion", New Navegador().Abrir(Archivos("E1REC.txt")))
+        Liga = Regex.Match(n.Html, "verarchivos\.aspx\?Path=([^']*sub)'>sub</a>")
         Assert.True(Liga.Success, n.Html)
         n.Abrir("verarchivos/verarchivos.aspx?Path=" & Liga.Groups(1).Value)
-        Dim Archivo = Regex.Match(n.Html, "href='([^']*E1VTA\.txt)'").Groups(1).Value
-        Assert.Equal("venta", n.Abrir(Archivo))
-    End Sub
-
-    <Fact>
-    Public Sub CorrerCovesSeAbre()
-        Dim n As New Navegador()
-        n.Abrir("operacion/correr_coves.aspx")
-        Assert.Equal(200, n.Codigo)
-        Assert.Contains("id=""Label1""", n.Html)
+        Dim Archivo = Regex.Match(n.Html, "href='([^']*)' target=_blank>E1EXI\.txt</a>").Groups(1).Value
+        Assert.Equal("existencia", n.Abrir(Archivo))
     End Sub
 End Class

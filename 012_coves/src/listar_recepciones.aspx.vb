@@ -76,7 +76,7 @@ Public Class recepciones
                 CHoraInicial.Text = "0000"
                 CHoraFinal.Text = "2359"
 
-                Sql = "Set DateFormat dmy Select NumRecepcion, NumEs, VolumenRecepcion, VolumenDocumentado, Producto=(Select Descripcion From TProductos Where Producto = (Select Producto From TTanques Where NumTanque = TRecepcion.NumTanque and NumEs = TRecepcion.NumEs)), Tanque=(Select Descripcion From TTanques Where NumTanque = TRecepcion.NumTanque and NumEs = TRecepcion.NumEs) From TRecepcion Where FechaRecepcion Between '" & Replace(CFechaInicial.Text, "'", "''") & " 00:00' and '" & Replace(CFechaFinal.Text, "'", "''") & " 23:59' and NumEs = " & CInt(Session("NumEs")).ToString & " Order By FechaRecepcion"
+                Sql = "Set DateFormat dmy Select NumRecepcion, NumEs, VolumenRecepcion, VolumenDocumentado, Producto=(Select Descripcion From TProductos Where Producto = (Select Producto From TTanques Where NumTanque = TRecepcion.NumTanque and NumEs = TRecepcion.NumEs)), Tanque=(Select Descripcion From TTanques Where NumTanque = TRecepcion.NumTanque and NumEs = TRecepcion.NumEs) From TRecepcion Where FechaRecepcion Between '" & Replace(CFechaInicial.Text, "'", "''") & " 00:00' and '" & Replace(CFechaFinal.Text, "'", "''") & " 23:59' and NumEs = " & CInt(Session("NumEs")).ToString & " and TipoRegistro = 'DR' Order By FechaRecepcion"
 
                 Session("Sql") = Sql
                 DoDataBind(Sql)
@@ -160,7 +160,7 @@ Public Class recepciones
 
         Dim Sql As String = ""
 
-        Sql = "Set DateFormat dmy Select NumRecepcion, NumEs, VolumenRecepcion, VolumenDocumentado, Producto=(Select Descripcion From TProductos Where Producto = (Select Producto From TTanques Where NumTanque = TRecepcion.NumTanque and NumEs = TRecepcion.NumEs)), Tanque=(Select Descripcion From TTanques Where NumTanque = TRecepcion.NumTanque and NumEs = TRecepcion.NumEs) From TRecepcion Where FechaRecepcion Between '" & Replace(CFechaInicial.Text, "'", "''") & " " & Replace(Fechas.Hora5(CHoraInicial.Text), "'", "''") & " ' and '" & Replace(CFechaFinal.Text, "'", "''") & " " & Replace(Fechas.Hora5(CHoraFinal.Text), "'", "''") & "' and NumEs = " & CInt(Session("NumEs")).ToString & " Order By FechaRecepcion"
+        Sql = "Set DateFormat dmy Select NumRecepcion, NumEs, VolumenRecepcion, VolumenDocumentado, Producto=(Select Descripcion From TProductos Where Producto = (Select Producto From TTanques Where NumTanque = TRecepcion.NumTanque and NumEs = TRecepcion.NumEs)), Tanque=(Select Descripcion From TTanques Where NumTanque = TRecepcion.NumTanque and NumEs = TRecepcion.NumEs) From TRecepcion Where FechaRecepcion Between '" & Replace(CFechaInicial.Text, "'", "''") & " " & Replace(Fechas.Hora5(CHoraInicial.Text), "'", "''") & " ' and '" & Replace(CFechaFinal.Text, "'", "''") & " " & Replace(Fechas.Hora5(CHoraFinal.Text), "'", "''") & "' and NumEs = " & CInt(Session("NumEs")).ToString & " and TipoRegistro = 'DR' Order By FechaRecepcion"
 
         Session("Sql") = Sql
         DoDataBind(Sql)

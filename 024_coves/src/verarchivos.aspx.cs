@@ -48,7 +48,7 @@ namespace coves
         }
         protected string UltimaCarpeta(string Path)
         {
-            int M1 = Strings.InStrRev(Path, "\\");
+            int M1 = Strings.InStrRev(Path.Replace("/", "\\"), "\\");
             string Nombre = Strings.Right(Path, Strings.Len(Path) - M1);
             return Nombre;
         }

@@ -33,6 +33,7 @@
             Response.Clear()
             Response.ContentType = "image/png"
             Response.BinaryWrite(Salida.ToArray())
+            Response.End()
         End Using
     End Sub
 </script>

@@ -15,11 +15,9 @@
 		<form id="forma" method="post" runat="server">
 			<table class="TablaPrincipal" align="center">
 				<tr>
-					<td><!--#include file="../comunes/arriba_reporte_excel.asp"--></td>
-				</tr>
-				<tr>
 					<td align="middle">
 						<asp:panel id="PanelTitulo" runat="server">
+							<!--#include file="../comunes/arriba_reporte_excel.asp"-->
 							<table class="TablaAncha">
 								<tr>
 									<td align="middle" colSpan="2"><asp:label id="Titulo" runat="server" ForeColor="Black"></asp:label></td>
