@@ -75,6 +75,12 @@ Public Class UsuariosTests
         Assert.Contains("coves.aspx", Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave2").Url)
     End Sub
 
+    ' With no option chosen alta_usuario inserts the option '', which SQL Server reads as 0: the user is saved.
+    <Fact>
+    Public Sub UsuarioSinOpcionesSeGuarda()
+        CrearUsuario("Zz Prueba sin opciones", "", "clave1")
+    End Sub
+
     ' Without option 43 the list shows no way to open a user, and without 42 (Enumerados.PuedeCavesE.
     ' AltaUsuarios) alta_usuario sends the user back to the main page with the denial message.
     <Fact>

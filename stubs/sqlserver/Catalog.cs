@@ -1,5 +1,5 @@
 // stand-in for SQL Server for COVES: what the translator needs to know about tables — their columns in
-// the case CREATE TABLE wrote them, the identity column, and the T-SQL types kept as domains.
+// the case CREATE TABLE wrote them, the identity column, the primary key, and the T-SQL types kept as domains.
 using System.Collections.Concurrent;
 using Npgsql;
 
@@ -21,16 +21,22 @@ public sealed class Catalog
         bool temp = name.StartsWith('#');
         if (!temp && tables.TryGetValue(name, out var t)) return t;
         using var cmd = new NpgsqlCommand(@"
-            SELECT a.attname, coalesce(c.orig, a.attname), a.attidentity <> '', ty.typname
+            SELECT a.attname, coalesce(c.orig, a.attname), a.attidentity <> '', ty.typname, array_position(k.indkey::int2[], a.attnum)
             FROM pg_attribute a JOIN pg_type ty ON ty.oid = a.atttypid
             LEFT JOIN tsql.columns c ON c.tbl = $1 AND c.col = a.attname
+            LEFT JOIN pg_index k ON k.indrelid = a.attrelid AND k.indisprimary
             WHERE a.attrelid = to_regclass($2) AND a.attnum > 0 AND NOT a.attisdropped ORDER BY a.attnum", pg);
         cmd.Parameters.AddWithValue(name);
         cmd.Parameters.AddWithValue("\"" + name.Replace("\"", "\"\"") + "\"");
         var info = new TableInfo { Name = name };
+        var key = new SortedList<int, string>();
         using (var r = cmd.ExecuteReader())
             while (r.Read())
+            {
                 info.Cols.Add(new ColInfo { Name = r.GetString(0), Orig = r.GetString(1), Identity = r.GetBoolean(2), Domain = r.GetString(3) });
+                if (!r.IsDBNull(4)) key.Add(r.GetInt32(4), r.GetString(0));
+            }
+        info.Key = key.Values.ToList();
         if (info.Cols.Count == 0) return null;
         if (!temp) tables[name] = info;
         return info;

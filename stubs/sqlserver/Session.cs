@@ -744,7 +744,7 @@ public sealed class Session : IDisposable
         }
         var assign = new List<(string var, AssignmentKind kind)>();
         var outCols = new List<OutCol>();
-        var sql = with + tr.Query(sel.QueryExpression, outCols, assign, false);
+        var sql = with + tr.Query(sel.QueryExpression, outCols, assign, false, true);
         if (assign.Count > 0)
         {
             var rows = Rows(sql, out _);

@@ -12,6 +12,8 @@ public sealed class TableInfo
 {
     public string Name = "";
     public List<ColInfo> Cols = new();
+    /// <summary>The primary key's columns, in key order.</summary>
+    public List<string> Key = new();
     public ColInfo Identity => Cols.FirstOrDefault(c => c.Identity);
 }
 
@@ -282,7 +284,8 @@ public sealed class Translator
                     BooleanComparisonType.LessThanOrEqualTo => "<=", BooleanComparisonType.NotLessThan => ">=",
                     BooleanComparisonType.NotGreaterThan => "<=", _ => throw Unsupported(c, "comparison " + c.ComparisonType)
                 };
-                return "(" + Expr(c.FirstExpression) + " " + op + " " + Expr(c.SecondExpression) + ")";
+                return "(" + Fit(Expr(c.FirstExpression), () => ColumnInfo(c.SecondExpression)) + " " + op + " "
+                    + Fit(Expr(c.SecondExpression), () => ColumnInfo(c.FirstExpression)) + ")";
             }
             case BooleanIsNullExpression isn: return "(" + Expr(isn.Expression) + (isn.IsNot ? " IS NOT NULL)" : " IS NULL)");
             case BooleanTernaryExpression t:
@@ -312,6 +315,23 @@ public sealed class Translator
         throw Unsupported(b);
     }
 
+    /// <summary>SQL Server reads '' as 0 where it meets an integer column; PostgreSQL refuses it.</summary>
+    static string Fit(string sql, Func<ColInfo> column) =>
+        sql == "''" && column()?.Domain is "int2" or "int4" or "int8" or "tinyint" ? "0" : sql;
+
+    /// <summary>The table column that a column reference names, when the query's tables are known.</summary>
+    ColInfo ColumnInfo(ScalarExpression e)
+    {
+        if (e is not ColumnReferenceExpression { ColumnType: ColumnType.Regular } c) return null;
+        var ids = c.MultiPartIdentifier.Identifiers;
+        var qual = ids.Count > 1 ? ids[^2].Value.ToLowerInvariant() : null;
+        for (int i = scopes.Count - 1; i >= 0; i--)
+            foreach (var (exposed, table) in scopes[i])
+                if ((qual == null || qual == exposed) && table != null
+                    && Table(table)?.Cols.Find(x => x.Name == ids[^1].Value.ToLowerInvariant()) is { } col) return col;
+        return null;
+    }
+
     /// <summary>LIKE patterns: T-SQL's [..] classes are kept only as literals; the rest is the same.</summary>
     string LikePattern(ScalarExpression e) => "(" + Expr(e) + ")::text";
 
@@ -319,12 +339,12 @@ public sealed class Translator
 
     /// <summary>Translates a query. cols receives the result column names; assign (when not null) receives the
     /// variables of SELECT @v = ...; aliasAll names every column (for SELECT INTO / views).</summary>
-    public string Query(QueryExpression q, List<OutCol> cols, List<(string var, AssignmentKind kind)> assign, bool aliasAll)
+    public string Query(QueryExpression q, List<OutCol> cols, List<(string var, AssignmentKind kind)> assign, bool aliasAll, bool keyOrder = false)
     {
         string sql;
         switch (q)
         {
-            case QuerySpecification s: sql = Spec(s, cols, assign, aliasAll); break;
+            case QuerySpecification s: sql = Spec(s, cols, assign, aliasAll, keyOrder); break;
             case QueryParenthesisExpression p: sql = "(" + Query(p.QueryExpression, cols, assign, aliasAll) + ")"; break;
             case BinaryQueryExpression b:
             {
@@ -343,7 +363,7 @@ public sealed class Translator
         return sql;
     }
 
-    string Spec(QuerySpecification s, List<OutCol> cols, List<(string, AssignmentKind)> assign, bool aliasAll)
+    string Spec(QuerySpecification s, List<OutCol> cols, List<(string, AssignmentKind)> assign, bool aliasAll, bool keyOrder)
     {
         var scope = new List<(string, string)>();
         scopes.Add(scope);
@@ -384,6 +404,7 @@ public sealed class Translator
                     g is ExpressionGroupingSpecification eg ? Expr(eg.Expression) : throw Unsupported(g))));
             if (s.HavingClause != null) sb.Append(" HAVING ").Append(Bool(s.HavingClause.SearchCondition));
             if (s.OrderByClause != null) sb.Append(' ').Append(OrderBy(s.OrderByClause));
+            else if (keyOrder) sb.Append(KeyOrder(s, scope));
             if (s.TopRowFilter != null)
             {
                 if (s.TopRowFilter.Percent || s.TopRowFilter.WithTies) throw Unsupported(s.TopRowFilter, "TOP PERCENT / WITH TIES");
@@ -392,6 +413,28 @@ public sealed class Translator
             return sb.ToString();
         }
         finally { scopes.RemoveAt(scopes.Count - 1); }
+    }
+
+    /// <summary>SQL Server reads one table queried without ORDER BY through its clustered primary key, so
+    /// its rows come in key order; PostgreSQL's come in storage order, which every UPDATE changes.</summary>
+    string KeyOrder(QuerySpecification s, List<(string exposed, string table)> scope)
+    {
+        if (s.GroupByClause != null || s.HavingClause != null || s.UniqueRowFilter == UniqueRowFilter.Distinct || scope.Count != 1
+            || s.FromClause.TableReferences[0] is not NamedTableReference || scope[0].table == null) return "";
+        var aggregates = new Aggregates();
+        foreach (var el in s.SelectElements) el.Accept(aggregates);
+        var info = Table(scope[0].table);
+        if (aggregates.Found || info == null || info.Key.Count == 0) return "";
+        return " ORDER BY " + string.Join(", ", info.Key.Select(k => Q(scope[0].exposed) + "." + Q(k)));
+    }
+
+    /// <summary>Finds an aggregate in a select list, outside its subqueries.</summary>
+    sealed class Aggregates : TSqlFragmentVisitor
+    {
+        public bool Found;
+        public override void ExplicitVisit(ScalarSubquery node) { }
+        public override void Visit(FunctionCall f) =>
+            Found |= f.FunctionName.Value.ToLowerInvariant() is "count" or "count_big" or "sum" or "avg" or "min" or "max" or "stdev" or "var";
     }
 
     string Where(WhereClause w)
@@ -507,7 +550,8 @@ public sealed class Translator
         {
             case ValuesInsertSource v when v.IsDefaultValues: source = " DEFAULT VALUES"; colNames = null; break;
             case ValuesInsertSource v:
-                source = " VALUES " + string.Join(", ", v.RowValues.Select(r => "(" + string.Join(", ", r.ColumnValues.Select(Expr)) + ")"));
+                source = " VALUES " + string.Join(", ", v.RowValues.Select(r => "(" + string.Join(", ", r.ColumnValues.Select((x, i) =>
+                    Fit(Expr(x), () => colNames != null && i < colNames.Count ? info?.Cols.Find(c => c.Name == colNames[i]) : null))) + ")"));
                 break;
             case SelectInsertSource s: source = " " + Query(s.Select, null, null, false); break;
             default: throw Unsupported(ins.InsertSource, "INSERT ... EXEC");
@@ -531,7 +575,7 @@ public sealed class Translator
             {
                 if (sc is not AssignmentSetClause a || a.Column == null) throw Unsupported(sc, "SET @variable = column = ... in UPDATE");
                 var col = Q(a.Column.MultiPartIdentifier.Identifiers[^1].Value);
-                var val = Expr(a.NewValue);
+                var val = Fit(Expr(a.NewValue), () => ColumnInfo(a.Column));
                 val = a.AssignmentKind switch
                 {
                     AssignmentKind.Equals => val,
@@ -589,7 +633,11 @@ public sealed class Translator
             case VariableTableReference v: target = TableVar(v.Variable.Name); targetName = v.Variable.Name.ToLowerInvariant(); break;
             default: throw Unsupported(targetRef);
         }
-        if (fromClause == null) return (target, null, null, conds, scope);
+        if (fromClause == null)
+        {
+            if (targetRef is NamedTableReference) scope.Add((targetName, targetName));
+            return (target, null, null, conds, scope);
+        }
         // Flatten the FROM list (inner joins only) and find the target in it, by alias or by name.
         var flat = new List<(TableReference t, string exposed)>();
         void Flatten(TableReference t)
