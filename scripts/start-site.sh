@@ -6,6 +6,8 @@ root=$(cd "$(dirname "$0")/.." && pwd)
 site="$root/out/covesR"
 mkdir -p "$COVES_RUN/bin" "$COVES_RUN/nginx" "$COVES_RUN/eventlog" "$site/temporales/graficos" "$COVES_ARCHIVOS" \
   "$root/out/radecred/temporales"  # the sibling application's folder where activacion logs its processes
+# /radecred/subirarchivo2.aspx, the sibling application's upload page, is a stand-in (stubs/radecred).
+cp "$root/stubs/radecred/subirarchivo2.aspx" "$root/out/radecred/"
 # /covesR/archivos is the SAT files folder, as on the station.
 ln -sfn "$COVES_ARCHIVOS" "$site/archivos"
 # Mono compiles markup with Language="vb" by running vbnc: the SDK's Roslyn VB compiler against Mono's 4.5 framework.
@@ -24,7 +26,7 @@ mkdir -p "$COVES_RUN/C:"
 ln -sfn "$COVES_ARCHIVOS" "$COVES_RUN/C:\\controlvolumetrico"
 ln -sfn "$COVES_ARCHIVOS" "$COVES_RUN/C:/controlvolumetrico"
 cd "$COVES_RUN"
-nohup fastcgi-mono-server4 /applications=/covesR:"$site" /socket=tcp:127.0.0.1:$COVES_FCGI_PORT \
+nohup fastcgi-mono-server4 /applications=/covesR:"$site",/radecred:"$root/out/radecred" /socket=tcp:127.0.0.1:$COVES_FCGI_PORT \
   > "$COVES_RUN/fastcgi.log" 2>&1 &
 echo $! > "$COVES_RUN/fastcgi.pid"
 cat > "$COVES_RUN/nginx/nginx.conf" <<NGINX
@@ -45,7 +47,7 @@ http {
     listen 127.0.0.1:$COVES_PORT;
     charset utf-8;  # Mono sends text/html without the charset of its responseEncoding
     root $root/out;
-    location ~ ^/covesR/.*\.(aspx|ascx|asmx|axd)\$ {
+    location ~ ^/(covesR|radecred)/.*\.(aspx|ascx|asmx|axd)\$ {
       fastcgi_pass 127.0.0.1:$COVES_FCGI_PORT;
       include /etc/nginx/fastcgi_params;
       fastcgi_param PATH_INFO "";

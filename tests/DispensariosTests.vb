@@ -2,7 +2,7 @@ Imports System.Text.RegularExpressions
 
 ' Dispensers, load positions and pumps, through their pages as a browser uses them. The rows only the
 ' station service writes (pump states, sales, applied prices) are put in through Datos. Each test uses
-' its own dispenser and position numbers (91-94, 81-89).
+' its own dispenser and position numbers (91-94, 81-89; EstacionTests uses 80).
 Public Class DispensariosTests
     Private Const Config As String = "gasolinera/configdispensarios/"
 
@@ -41,7 +41,7 @@ Public Class DispensariosTests
     End Sub
 
     ' A load position as the station service leaves it.
-    Private Shared Sub Posicion(ByVal Pos As Integer, ByVal Modo As Integer, ByVal Estado As Integer, ByVal Prepago As Decimal)
+    Friend Shared Sub Posicion(ByVal Pos As Integer, ByVal Modo As Integer, ByVal Estado As Integer, ByVal Prepago As Decimal)
         Datos.Ejecutar("Delete From TPosCarga Where NumEs = 1 and NumPosCarga = @p0", Pos)
         Datos.Ejecutar("Insert Into TPosCarga (NumEs, NumPosCarga, Descripcion, ModoOperacion, ModoActual, EstadoActual, Producto, Producto1, NumManguera1, Monto, Volumen, Prepago) " &
                        "Values (1, @p0, @p1, @p2, @p2, @p3, 1, 1, 1, 123.45, 5.5, @p4)", Pos, "BOMBA PRUEBA " & Pos, Modo, Estado, Prepago)
@@ -150,14 +150,30 @@ Public Class DispensariosTests
     Public Sub CambiarModoDeTodasLasPosiciones()
         Posicion(86, 2, 1, 0)
         Posicion(89, 1, 1, 0)
-        Dim n = Entrar()
-        n.Abrir(Config & "listar_modo_operacion.aspx")
-        n.Publicar("CModoOperPc", "3", "btnAplicar", "Aplicar")
-        Assert.Equal(0, CInt(Datos.Ejecutar("Select Count(*) From TPosCarga Where NumEs = 1 and NumPosCarga > 0 and ModoOperacion <> 3")))
+        ' Every position's mode, put back at the end.
+        Dim Modos As New Dictionary(Of Integer, Object)
+        Using Conn As New Microsoft.Data.SqlClient.SqlConnection(Datos.Conexion), Cmd As New Microsoft.Data.SqlClient.SqlCommand("Select NumPosCarga, ModoOperacion From TPosCarga Where NumEs = 1 and NumPosCarga > 0", Conn)
+            Conn.Open()
+            Using Dr = Cmd.ExecuteReader()
+                While Dr.Read()
+                    Modos(CInt(Dr(0))) = Dr(1)
+                End While
+            End Using
+        End Using
+        Try
+            Dim n = Entrar()
+            n.Abrir(Config & "listar_modo_operacion.aspx")
+            n.Publicar("CModoOperPc", "3", "btnAplicar", "Aplicar")
+            Assert.Equal(0, CInt(Datos.Ejecutar("Select Count(*) From TPosCarga Where NumEs = 1 and NumPosCarga > 0 and ModoOperacion <> 3")))
+        Finally
+            For Each Modo In Modos
+                Datos.Ejecutar("Update TPosCarga Set ModoOperacion = @p0 Where NumEs = 1 and NumPosCarga = @p1", Modo.Value, Modo.Key)
+            Next
+        End Try
     End Sub
 
     ' Self-service: signed in as a dispatcher (a user whose type is the dispatcher's number).
-    Private Shared Function Autoservicio() As Navegador
+    Friend Shared Function Autoservicio() As Navegador
         Entrar()
         Datos.Ejecutar("If Not Exists (Select * From TDespachadores Where NumDesp = 77) Insert Into TDespachadores (NumDesp, Nombre, SobreNombre, Identificador) Values (77, 'DESPACHADOR PRUEBA', 'DESP77', 'ID77')")
         Dim Clave = Convert.ToBase64String(Security.Cryptography.SHA1.HashData(Text.Encoding.UTF8.GetBytes("clave77")))
@@ -267,11 +283,11 @@ Public Class DispensariosTests
         Assert.Contains("Venta Registrada", n.Html)
         Dim NumMov = Datos.Ejecutar("Select Max(NumMov) From TMovs Where NumPosCarga = 88 and Descripcion = 'VENTA MANUAL'")
         Assert.True(CInt(NumMov) > CInt(Antes))
-        Assert.Equal(215D, CDec(Datos.Ejecutar("Select Monto From TMovs Where NumMov = @p0", NumMov)))
         Assert.StartsWith("Venta Manual Prod 1", CStr(Datos.Ejecutar("Select Top 1 Descripcion From TBitacoraCoves Where NumPosCarga = 88 Order By Folio Desc")))
-        ' The sales report's rows: today's sales of the station at a position, sale types 6 and 7 left out.
-        Assert.Equal(1, CInt(Datos.Ejecutar("Set DateFormat dmy Select Count(*) From TMovs Where Fecha Between @p0 and @p1 and NumPosCarga > 0 and TipoVenta not in (6, 7) and NumEs = 1 and NumMov = @p2",
-                                       Today.ToString("dd/MM/yyyy") & " 00:00", Today.ToString("dd/MM/yyyy") & " 23:59", NumMov)))
+        ' Today's sales report (type 3) lists it, priced at 21.50.
+        n.Abrir("dispensarios/reporte_dispensarios.aspx?TipoReporte=3&FechaInicial=" & Uri.EscapeDataString(Today.ToString("dd/MM/yyyy") & " 00:00") &
+                "&FechaFinal=" & Uri.EscapeDataString(Today.ToString("dd/MM/yyyy") & " 23:59"))
+        Assert.Contains(ReportesTests.Filas(n.Html, "Datos"), Function(f) f.StartsWith(NumMov & "|") AndAlso f.EndsWith("|1|88|MAGNA|CONTADO|VENTA MANUAL|10.00|$215.00"))
     End Sub
 
     <Fact>

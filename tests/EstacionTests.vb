@@ -22,16 +22,23 @@ Public Class EstacionTests
         Return "P" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpperInvariant()
     End Function
 
-    <Fact>
-    Public Sub EstacionSeDaDeAltaSeVeYSeModifica()
-        Dim n As New Navegador()
-        n.Entrar()
-        Dim NumEs = Azar.Next(1000, 999999).ToString(), Nombre = "ESTACION " & Marca()
+    ' Adds a station through alta_estacion, which then shows it; returns its number.
+    Private Shared Function AltaEstacion(ByVal n As Navegador, ByVal Nombre As String) As String
+        Dim NumEs = Azar.Next(1000, 999999).ToString()
         n.Abrir("gasolinera/estaciondeservicio/alta_estacion.aspx")
         n.Publicar("CNumEs", NumEs, "CRazonSocial", Nombre, "CSiglas", "ES" & NumEs, "CDireccion", "AV UNO 1", "CCiudad", "MONTERREY",
                    "CColonia", "CENTRO", "CEstado", "19", "CCodigoPostal", "64000", "CRFC", "XAXX010101000", "CTelefono", "8100000000",
                    "CFax", "8100000001", "CIVA", "16", "CClavePemex", "123", "BtnGuardar", "Guardar")
         Assert.EndsWith("estacionservicio.aspx?NumEs=" & NumEs, n.Url)
+        Return NumEs
+    End Function
+
+    <Fact>
+    Public Sub EstacionSeDaDeAltaSeVeYSeModifica()
+        Dim n As New Navegador()
+        n.Entrar()
+        Dim Nombre = "ESTACION " & Marca()
+        Dim NumEs = AltaEstacion(n, Nombre)
         Assert.Equal(Nombre, Etiqueta(n.Html, "LRazonSocial"))
         Assert.Equal("NUEVO LEON", Etiqueta(n.Html, "LEstado"))
         Assert.Equal("30 Segundos", Etiqueta(n.Html, "LTimeOutImpresion"))
@@ -40,6 +47,23 @@ Public Class EstacionTests
         Assert.Equal("GUADALUPE", Etiqueta(n.Html, "LCiudad"))
         Assert.Equal("45 Segundos", Etiqueta(n.Html, "LTimeOutImpresion"))
         Assert.Equal(NumEs, Etiqueta(n.Html, "LNumEs"))
+    End Sub
+
+    ' configuracion and autoservicio_visual take the first station row, which SQL Server reads in key order.
+    <Fact>
+    Public Sub LaPrimeraEstacionSigueSiendoLaUnoTrasGuardarla()
+        Dim n As New Navegador()
+        n.Entrar()
+        AltaEstacion(n, "ESTACION " & Marca())
+        n.Abrir("gasolinera/estaciondeservicio/estacionservicio.aspx?NumEs=1")
+        n.Publicar("BtnModificar", "Modificar")
+        n.Publicar("BtnGuardar", "Guardar")
+        Assert.Equal("1", Etiqueta(n.Html, "LNumEs"))
+        n.Abrir("gasolinera/estaciondeservicio/configuracion.aspx")
+        Assert.Equal(CStr(Datos.Ejecutar("Select RazonSocial From TEstaciones Where NumEs = 1")), Etiqueta(n.Html, "LRazonSocialEs"))
+        ' The self-service board lists station 1's self-service positions.
+        DispensariosTests.Posicion(80, 3, 1, 0)
+        Assert.Contains("CNumPosCarga.value=80;", DispensariosTests.Autoservicio().Html)
     End Sub
 
     <Fact>
@@ -126,6 +150,23 @@ Public Class EstacionTests
         n.Entrar("SAT", "SAT_PASSWORD_PLACEHOLDER")
         n.Abrir("gasolinera/activacion/activacion.aspx")
         Assert.Contains("coves.aspx?mensaje=1", n.Redireccion)
+    End Sub
+
+    ' The upload pages of the SQL VELLARO menu frame the sibling application's upload page, which saves the
+    ' posted file in that application's temporales folder.
+    <Fact>
+    Public Sub SubirArchivoLoGuardaEnTemporales()
+        Dim n As New Navegador()
+        n.Entrar()
+        For Each Pagina In {"comunes/subir_vellaro0.aspx", "comunes/subir_vellaro1.aspx"}
+            n.Abrir(Pagina)
+            Assert.Contains("src=""/radecred/subirarchivo2.aspx""", n.Html)
+        Next
+        Dim Nombre = Marca() & ".txt"
+        n.Abrir("/radecred/subirarchivo2.aspx")
+        n.PublicarArchivo("Archivo", Nombre, Text.Encoding.ASCII.GetBytes("1|2|3"), "BtnSubir", "Subir")
+        Assert.Contains("Archivo guardado: " & Nombre & " (5 bytes)", n.Html)
+        Assert.Equal("1|2|3", File.ReadAllText(Path.Combine(AppContext.BaseDirectory, "../../../../out/radecred/temporales", Nombre)))
     End Sub
 
     <Fact>

@@ -33,6 +33,21 @@ Public Class Navegador
 
     ' Posts the current page's form: its inputs (hidden fields included), changed by Valores.
     Public Function Publicar(ParamArray Valores As String()) As String
+        Return Enviar(Destino(), New FormUrlEncodedContent(Formulario(Valores)))
+    End Function
+
+    ' Posts the current page's form as multipart/form-data, with a file in the field Campo.
+    Public Function PublicarArchivo(ByVal Campo As String, ByVal Nombre As String, ByVal Contenido As Byte(), ParamArray Valores As String()) As String
+        Dim Partes As New MultipartFormDataContent()
+        For Each c In Formulario(Valores)
+            Partes.Add(New StringContent(c.Value), c.Key)
+        Next
+        Partes.Add(New ByteArrayContent(Contenido), Campo, Nombre)
+        Return Enviar(Destino(), Partes)
+    End Function
+
+    ' The current page's form inputs, changed by Valores.
+    Private Function Formulario(ByVal Valores As String()) As Dictionary(Of String, String)
         Dim Campos As New Dictionary(Of String, String)
         For Each m As Match In Regex.Matches(Html, "<input[^>]*>", RegexOptions.IgnoreCase)
             Dim Nombre = Atributo(m.Value, "name"), Tipo = Atributo(m.Value, "type").ToLowerInvariant()
@@ -52,21 +67,25 @@ Public Class Navegador
         For i As Integer = 0 To Valores.Length - 1 Step 2
             Campos(Valores(i)) = Valores(i + 1)
         Next
-        Dim Accion = Regex.Match(Html, "<form[^>]*action=""([^""]*)""", RegexOptions.IgnoreCase)
-        Dim Destino = If(Accion.Success, New Uri(New Uri(Url), System.Net.WebUtility.HtmlDecode(Accion.Groups(1).Value)).ToString(), Url)
-        Return Enviar(Destino, Campos)
+        Return Campos
     End Function
 
-    Private Function Enviar(ByVal Ruta As String, ByVal Campos As Dictionary(Of String, String)) As String
+    ' Where the current page's form posts.
+    Private Function Destino() As String
+        Dim Accion = Regex.Match(Html, "<form[^>]*action=""([^""]*)""", RegexOptions.IgnoreCase)
+        Return If(Accion.Success, New Uri(New Uri(Url), System.Net.WebUtility.HtmlDecode(Accion.Groups(1).Value)).ToString(), Url)
+    End Function
+
+    Private Function Enviar(ByVal Ruta As String, ByVal Contenido As HttpContent) As String
         Dim Destino As New Uri(New Uri(Base), Ruta)
         Redireccion = Nothing
         For Vuelta As Integer = 1 To 10
             Dim Respuesta As HttpResponseMessage
-            If Campos Is Nothing Then
+            If Contenido Is Nothing Then
                 Respuesta = Cliente.GetAsync(Destino).Result
             Else
-                Respuesta = Cliente.PostAsync(Destino, New FormUrlEncodedContent(Campos)).Result
-                Campos = Nothing
+                Respuesta = Cliente.PostAsync(Destino, Contenido).Result
+                Contenido = Nothing
             End If
             Codigo = CInt(Respuesta.StatusCode)
             If Codigo >= 300 AndAlso Codigo < 400 AndAlso Respuesta.Headers.Location IsNot Nothing Then

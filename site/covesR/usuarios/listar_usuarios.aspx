@@ -1,10 +1,12 @@
 <%@ Page Language="vb" AutoEventWireup="false" CodeBehind="listar_usuarios.aspx.vb" Inherits="coves.listar_usuarios" %>
 <html>
 	<head>
-		<title>.:Control Volumetrico:.</title>
+		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>
+		<!--#include file="../comunes/title.asp" --><!--#include file="../comunes/menu_arriba.aspx" -->
 	</head>
 	<body>
-		<form id="forma" name="forma" method="post" runat="server">
+		<!--#include file="../comunes/arriba.asp" --><form id="forma" name="forma" method="post" runat="server">
+			<!--#include file="../comunes/session_coves.asp" -->
 			<asp:Label ID="Titulo" runat="server">Usuarios</asp:Label>
 			<asp:TextBox ID="CPermisoConsultarUsuario" runat="server" Visible="False" Text="0" />
 			<p>Usuario: <asp:Label ID="LUsuario" runat="server" /></p>

@@ -1,10 +1,12 @@
 <%@ Page Language="vb" AutoEventWireup="false" CodeBehind="listar_cambios_precio.aspx.vb" Inherits="coves.listar_cambios_precio" %>
 <html>
 	<head>
-		<title>.:Control Volumetrico:.</title>
+		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>
+		<!--#include file="../../comunes/title.asp" --><!--#include file="../../comunes/menu_arriba.aspx" -->
 	</head>
 	<body>
-		<form id="forma" name="forma" method="post" runat="server">
+		<!--#include file="../../comunes/arriba.asp" --><form id="forma" name="forma" method="post" runat="server">
+			<!--#include file="../../comunes/session_coves.asp" -->
 			<asp:Label ID="Titulo" runat="server">Cambios de Precio</asp:Label>
 			<asp:TextBox ID="CNumCambioDePrecio" runat="server" Visible="False" />
 			<p>Usuario: <asp:Label ID="LUsuario" runat="server" /> &nbsp; <asp:Label ID="CRazonSocialES" runat="server" /></p>

@@ -3,7 +3,6 @@
 	<head>
 		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>
 		<!--#include file="../../comunes/title.asp" --><!--#include file="../../comunes/menu_arriba.aspx" -->
-		<SCRIPT language="JavaScript" src="/covesR/js/MenuArriba/mmenu.js"></SCRIPT>
 	</head>
 	<body>
 		<!--#include file="../../comunes/arriba.asp" --><form id="forma" name="forma" method="post" runat="server">
