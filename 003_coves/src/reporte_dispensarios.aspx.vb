@@ -236,7 +236,7 @@ Partial Class reporte_dispensarios
                             "Diferencia = 1, " & _
                             "'Fecha' = Convert(Char(16), FechaRecepcion, 21) " & _
                     "From TRecepcion " & _
-                    "Where TRecepcion.FechaRecepcion Between @FechaI and @FechaF and NumEs = " & Session("NumEs").ToString & " and TipoRegistro = '0' " & _
+                    "Where TRecepcion.FechaRecepcion Between @FechaI and @FechaF and NumEs = " & Session("NumEs").ToString & "and TipoRegistro = '0' " & _
                     "Order by FechaRecepcion"
                 SQL2 = ""
                 Titulo.Text = "Documentos de Recepciones"
