@@ -601,10 +601,14 @@ Partial Class reporte_dispensarios
                     LArriba.Text = "NO SE ENCONTRO NINGUNA RECEPCION EN ESE PERIODO"
                 Else
                     For i = 0 To Datos.Items.Count - 1
-                        ' Cell 5 is 'Fecha Recepcion'; a cell that is not a date keeps its text
-                        ' and the loop goes on.
+                        ' Each conversion has its own Try, so a cell that is absent or not a date
+                        ' keeps its text and the loop goes on.
                         Try
-                            Datos.Items(i).Cells(5).Text = Fechas.FechaHora(Datos.Items(i).Cells(5).Text)
+                            Datos.Items(i).Cells(7).Text = Fechas.FechaHora(Datos.Items(i).Cells(7).Text)
+                        Catch
+                        End Try
+                        Try
+                            Datos.Items(i).Cells(8).Text = Fechas.FechaHora(Datos.Items(i).Cells(8).Text)
                         Catch
                         End Try
                     Next
