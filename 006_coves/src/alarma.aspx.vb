@@ -191,7 +191,7 @@ Partial Public Class alarma
                     ColorProducto = Color.Black
             End Select
 
-            ' Both pictures share the same time-based suffix, built from the product name and
+            ' Both image URLs share the same time-based suffix, built from the product name and
             ' the current year, month, day, minute and second.
             dibujar_tanques.DibujaTanqueRecepciones(Server.MapPath(Application("FolderGraficos")) & "graficainicial" & LProducto.Text & strNombreGraficaVolumenInicial & ".jpg", Server.MapPath(Application("FolderGraficos")), LVolumenInicial.Text, 0, CVolumenFondaje.Text, ColorProducto, CCapacidad.Text, LTanque.Text, 0, LProducto.Text, Fechas.FechaHora(Datos("FechaRecepcion")))
             dibujar_tanques.DibujaTanqueRecepciones(Server.MapPath(Application("FolderGraficos")) & "graficafinal" & LProducto.Text & strNombreGraficaVolumenInicial & ".jpg", Server.MapPath(Application("FolderGraficos")), LVolumenFinal.Text, 0, CVolumenFondaje.Text, ColorProducto, CCapacidad.Text, LTanque.Text, 0, LProducto.Text, Fechas.FechaHora(Datos("FechaRecepcion")))
