@@ -1,4 +1,4 @@
-<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="estacionservicio.aspx.vb" Inherits="coves.estacionservicio" AspCompat="true" %>
+<%@ Page Language="vb" AutoEventWireup="false" CodeFile="estacionservicio.aspx.vb" Inherits="coves.estacionservicio" AspCompat="true" %>
 <html>
 	<head>
 		<LINK href="/covesR/css/Estilo1.css" rel="stylesheet"></LINK>
