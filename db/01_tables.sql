@@ -101,7 +101,8 @@ CREATE TABLE TOpcionesCovesAut (
 GO
 
 -- Audit log of the pages. NumUsuarioCoves is NULL-able: deleting a user reassigns its entries to
--- the user whose SobreNombre is 'BORRADO.' (hidden from the user list), which may not exist.
+-- the user named 'BORRADO.' (Nombre; its SobreNombre 'BORRADO.' hides it from the user list),
+-- which may not exist.
 CREATE TABLE TBitacoraCoves (
     Folio int IDENTITY(1,1) NOT NULL,
     Fecha datetime NOT NULL DEFAULT (getdate()),

@@ -59,9 +59,9 @@ Public Class UsuariosTests
         Assert.Equal(1, CInt(Datos.Ejecutar("Select Count(*) From TBitacoraCoves Where NumUsu = @p0 and Descripcion = 'Modificacion de Usuario'", Num)))
 
         ' Delete: the page asks, the answer (hid_f = 1) deletes; the user's bitacora entries pass to the
-        ' user whose SobreNombre is 'BORRADO.' (the one the list hides).
-        If CInt(Datos.Ejecutar("Select Count(*) From TUsuariosCoves Where SobreNombre = 'BORRADO.'")) = 0 Then
-            Datos.Ejecutar("Insert Into TUsuariosCoves (Nombre, SobreNombre, Clave, TipoUsuarioCoves) Values ('Usuarios borrados', 'BORRADO.', '-', 0)")
+        ' user named 'BORRADO.' (usuario finds it by Nombre, the list hides it by SobreNombre).
+        If CInt(Datos.Ejecutar("Select Count(*) From TUsuariosCoves Where Nombre = 'BORRADO.'")) = 0 Then
+            Datos.Ejecutar("Insert Into TUsuariosCoves (Nombre, SobreNombre, Clave, TipoUsuarioCoves) Values ('BORRADO.', 'BORRADO.', '-', 0)")
         End If
         AbrirFila(n, Nuevo)
         n.Publicar("BtnEliminar", "Eliminar")
@@ -70,7 +70,7 @@ Public Class UsuariosTests
         Assert.Contains("usuarios/listar_usuarios.aspx", n.Url)
         Assert.DoesNotContain(">" & Nuevo & "<", n.Html)
         Assert.DoesNotContain(">BORRADO.<", n.Html)
-        Assert.Equal(Datos.Ejecutar("Select NumUsuarioCoves From TUsuariosCoves Where SobreNombre = 'BORRADO.'"),
+        Assert.Equal(Datos.Ejecutar("Select NumUsuarioCoves From TUsuariosCoves Where Nombre = 'BORRADO.'"),
                      Datos.Ejecutar("Select Max(NumUsuarioCoves) From TBitacoraCoves Where Descripcion = @p0", " Acceso Sistema Coves: " & Num & " " & Nuevo))
         Assert.Contains("coves.aspx", Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave2").Url)
     End Sub

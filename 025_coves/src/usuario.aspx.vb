@@ -479,7 +479,7 @@ Public Class usuario
 
         Try
             comm.Parameters.AddWithValue("@NumUsuario", CNumUsuarioCoves.Text.ToString)
-            strSql = "Update TBitacoraCoves Set NumUsuarioCoves = (SELECT NumUsuarioCOVES FROM TUsuariosCoves WHERE SobreNombre = 'BORRADO.')" & "Where NumUsuarioCoves = @NumUsuario"
+            strSql = "Update TBitacoraCoves Set NumUsuarioCoves = (SELECT NumUsuarioCOVES FROM TUsuariosCoves WHERE Nombre = 'BORRADO.')" & "Where NumUsuarioCoves = @NumUsuario"
             comm.CommandText = strSql
             comm.ExecuteNonQuery()
         Catch
