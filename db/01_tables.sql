@@ -251,7 +251,8 @@ CREATE TABLE TExistenciasTanques (
 )
 GO
 
--- Tank state changes, written by the station service (reporte_tanques).
+-- Tank state changes, written by the station service and by tanque.aspx when a user changes a tank's
+-- state (reporte_tanques lists them).
 CREATE TABLE TEstadosTanques (
     NumEstadoTanque int IDENTITY(1,1) NOT NULL,
     NumEs int NOT NULL,
