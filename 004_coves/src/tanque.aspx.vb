@@ -60,16 +60,29 @@ Public Class Migrated_tanque
         CNumEs.Text = Request("NumEs")
         Try
             ' The lists of the edit panel, as tanque_nuevo fills them.
-            For Each Lista As Object() In New Object() {New Object() {CProducto, "Select * From TProductos Where Tipo = 1 and Producto > 0"}, _
-                    New Object() {CNumControladorTanques, "Select * From TControladoresTanques Where NumControladorTanques>0"}, _
-                    New Object() {CEstadoTanque, "Select EstadoPemex, Descripcion From TTEstadoPemex "}}
-                SQLSTRING = Lista(1)
-                mvarcommand.CommandText = SQLSTRING
-                thisReader = mvarcommand.ExecuteReader()
-                Lista(0).DataSource = thisReader
-                Lista(0).DataBind()
-                thisReader.Close()
-            Next
+            'Producto
+            SQLSTRING = "Select * From TProductos Where Tipo = 1 and Producto > 0"
+            mvarcommand.CommandText = SQLSTRING
+            thisReader = mvarcommand.ExecuteReader()
+            CProducto.DataSource = (thisReader)
+            CProducto.DataBind()
+            thisReader.Close()
+
+            'Controladores Tanques
+            SQLSTRING = "Select * From TControladoresTanques Where NumControladorTanques>0"
+            mvarcommand.CommandText = SQLSTRING
+            thisReader = mvarcommand.ExecuteReader()
+            CNumControladorTanques.DataSource = (thisReader)
+            CNumControladorTanques.DataBind()
+            thisReader.Close()
+
+            'Estado Tanque
+            SQLSTRING = "Select EstadoPemex, Descripcion From TTEstadoPemex "
+            mvarcommand.CommandText = SQLSTRING
+            thisReader = mvarcommand.ExecuteReader()
+            CEstadoTanque.DataSource = (thisReader)
+            CEstadoTanque.DataBind()
+            thisReader.Close()
 
             SQLSTRING = "Select RazonSocial, Siglas, RFC, ClavePemex From TEstaciones Where NumEs = @NumEs"
             mvarcommand.CommandText = SQLSTRING
