@@ -79,10 +79,28 @@ Public Class alta_estacion
             StrSQL = "Insert Into TEstaciones " &
                      "(NumEs, Siglas, RazonSocial, Direccion, Colonia, Ciudad, Estado, CodigoPostal, Telefono, Fax, RFC, DirIPCodiServer, PuertoCodiServer, PuertaEnlace, MascaraSubred, DHCPServer, IVA, MontoImpAutomatica, ClavePemex, TimeOutImpresion, PeriodoDeReintentos, IntervaloMinutosCoves) " &
                      "Values (@NumEs, @Siglas, @RazonSocial, @Direccion, @Colonia, @Ciudad, @Estado, @CodigoPostal, @Telefono, @Fax, @RFC, @DirIPCodiServer, @PuertoCodiServer, @PuertaEnlace, @MascaraSubred, @DHCPServer, @IVA, @MontoImpAutomatica, @ClavePemex, @TimeOutImpresion, @PeriodoDeReintentos, @IntervaloMinutosCoves)"
-            For Each Campo As TextBox In New TextBox() {CNumEs, CSiglas, CRazonSocial, CDireccion, CColonia, CCiudad, CCodigoPostal, CTelefono, CFax, CRFC, CDirIPCodiServer, CPuertoCodiServer, CPuertaEnlace, CMascaraSubred, CDHCPServer, CIVA, CMontoImpAutomatica, CClavePemex, CTimeOutImpresion, CPeriodoDeReintentos, CIntervaloMinutosCoves}
-                cmd.Parameters.AddWithValue("@" & Campo.ID.Substring(1), Campo.Text)
-            Next
-            cmd.Parameters.AddWithValue("@Estado", CEstado.SelectedItem.Value)
+            cmd.Parameters.AddWithValue("@NumEs", CNumEs.Text)
+            cmd.Parameters.AddWithValue("@Siglas", CSiglas.Text)
+            cmd.Parameters.AddWithValue("@RazonSocial", CRazonSocial.Text)
+            cmd.Parameters.AddWithValue("@Direccion", CDireccion.Text)
+            cmd.Parameters.AddWithValue("@Colonia", CColonia.Text)
+            cmd.Parameters.AddWithValue("@Ciudad", CCiudad.Text)
+            cmd.Parameters.AddWithValue("@Estado", CEstado.SelectedItem.Value.ToString)
+            cmd.Parameters.AddWithValue("@CodigoPostal", CCodigoPostal.Text)
+            cmd.Parameters.AddWithValue("@Telefono", CTelefono.Text)
+            cmd.Parameters.AddWithValue("@Fax", CFax.Text)
+            cmd.Parameters.AddWithValue("@RFC", CRFC.Text)
+            cmd.Parameters.AddWithValue("@DirIPCodiServer", CDirIPCodiServer.Text)
+            cmd.Parameters.AddWithValue("@PuertoCodiServer", CPuertoCodiServer.Text)
+            cmd.Parameters.AddWithValue("@PuertaEnlace", CPuertaEnlace.Text)
+            cmd.Parameters.AddWithValue("@MascaraSubred", CMascaraSubred.Text)
+            cmd.Parameters.AddWithValue("@DHCPServer", CDHCPServer.Text)
+            cmd.Parameters.AddWithValue("@IVA", CIVA.Text)
+            cmd.Parameters.AddWithValue("@MontoImpAutomatica", CMontoImpAutomatica.Text)
+            cmd.Parameters.AddWithValue("@ClavePemex", CClavePemex.Text)
+            cmd.Parameters.AddWithValue("@TimeOutImpresion", CTimeOutImpresion.Text)
+            cmd.Parameters.AddWithValue("@PeriodoDeReintentos", CPeriodoDeReintentos.Text)
+            cmd.Parameters.AddWithValue("@IntervaloMinutosCoves", CIntervaloMinutosCoves.Text)
             cmd.CommandText = StrSQL
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
