@@ -5,7 +5,7 @@ Imports System.Web.UI
 Public Class PaginasCompiladas
     Implements IHttpHandlerFactory
 
-    Private Shared ReadOnly Ensamblados As String() = {"coves", "App", "ASP"}
+    Private Shared ReadOnly Ensamblados As String() = New String() {"coves", "App", "ASP"}
 
     Private Class PaginaSincrona
         Implements IHttpHandler, System.Web.SessionState.IRequiresSessionState
@@ -26,7 +26,9 @@ Public Class PaginasCompiladas
         For Each Ensamblado As String In Ensamblados
             Dim Tipo As Type = Type.GetType(Nombre & ", " & Ensamblado, False, True)
             If Tipo IsNot Nothing Then
-                Return New PaginaSincrona With {.Pagina = CType(Activator.CreateInstance(Tipo), IHttpHandler)}
+                Dim Sincrona As New PaginaSincrona
+                Sincrona.Pagina = CType(Activator.CreateInstance(Tipo), IHttpHandler)
+                Return Sincrona
             End If
         Next
         Return PageParser.GetCompiledPageInstance(url, pathTranslated, context)

@@ -13,11 +13,23 @@ Public Class RejillaDatos
 
         Public Overrides Sub InitializeCell(ByVal cell As TableCell, ByVal columnIndex As Integer, ByVal itemType As ListItemType)
             MyBase.InitializeCell(cell, columnIndex, itemType)
-            If itemType = ListItemType.Item OrElse itemType = ListItemType.AlternatingItem OrElse itemType = ListItemType.SelectedItem OrElse itemType = ListItemType.EditItem Then
-                AddHandler cell.DataBinding, Sub(sender As Object, e As EventArgs)
-                                                 Dim Valor = DataBinder.GetPropertyValue(CType(cell.NamingContainer, DataGridItem).DataItem, Campo)
-                                                 cell.Text = If(Valor Is Nothing OrElse IsDBNull(Valor) OrElse Valor.ToString() = "", "&nbsp;", Valor.ToString())
-                                             End Sub
+            If itemType = ListItemType.Item Or itemType = ListItemType.AlternatingItem Or itemType = ListItemType.SelectedItem Or itemType = ListItemType.EditItem Then
+                AddHandler cell.DataBinding, AddressOf LeerCampo
+            End If
+        End Sub
+
+        ' The cell (sender) takes the field of its row's data item; an empty or null field shows a blank.
+        Private Sub LeerCampo(ByVal sender As Object, ByVal e As EventArgs)
+            Dim Celda As TableCell = CType(sender, TableCell)
+            Dim Valor As Object = DataBinder.GetPropertyValue(CType(Celda.NamingContainer, DataGridItem).DataItem, Campo)
+            Dim Texto As String = ""
+            If Not Valor Is Nothing And Not TypeOf Valor Is DBNull Then
+                Texto = Valor.ToString()
+            End If
+            If Texto = "" Then
+                Celda.Text = "&nbsp;"
+            Else
+                Celda.Text = Texto
             End If
         End Sub
     End Class
@@ -25,9 +37,14 @@ Public Class RejillaDatos
     Protected Overrides Function CreateColumnSet(ByVal dataSource As PagedDataSource, ByVal useDataSource As Boolean) As ArrayList
         Dim Columnas As ArrayList = MyBase.CreateColumnSet(dataSource, useDataSource)
         For i As Integer = 0 To Columnas.Count - 1
-            Dim Columna = TryCast(Columnas(i), BoundColumn)
-            If i >= Columns.Count AndAlso Columna IsNot Nothing AndAlso Columna.DataField.Contains(".") Then ' auto-generated
-                Columnas(i) = New ColumnaCampo With {.Campo = Columna.DataField, .HeaderText = Columna.HeaderText}
+            If i >= Columns.Count And TypeOf Columnas(i) Is BoundColumn Then ' auto-generated
+                Dim Columna As BoundColumn = CType(Columnas(i), BoundColumn)
+                If Columna.DataField.Contains(".") Then
+                    Dim Nueva As New ColumnaCampo
+                    Nueva.Campo = Columna.DataField
+                    Nueva.HeaderText = Columna.HeaderText
+                    Columnas(i) = Nueva
+                End If
             End If
         Next
         Return Columnas
