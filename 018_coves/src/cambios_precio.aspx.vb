@@ -7,11 +7,29 @@ Public Class cambios_precio
     Inherits System.Web.UI.Page
 
     Protected WithEvents Mensaje As BunnyBear.msgBox
-    Protected WithEvents Titulo, LNumCambioDePrecio, LUsuario, LNumEs, LEstado, LFechaDeEjecucion, LTiempoLimiteEjecucion As Label
-    Protected WithEvents CProductoA, CPrecioA, CProductoB, CPrecioB, CProductoC, CPrecioC, CProductoD, CPrecioD As Label
-    Protected WithEvents CNumCambioDePrecio, CNumUsuario, CEstado, CResultados As TextBox
-    Protected WithEvents BtnActualizar, BtnEliminar, BtnSalir As Button
-    Protected WithEvents forma As HtmlForm
+    Protected WithEvents Titulo As System.Web.UI.WebControls.Label
+    Protected WithEvents LNumCambioDePrecio As System.Web.UI.WebControls.Label
+    Protected WithEvents LUsuario As System.Web.UI.WebControls.Label
+    Protected WithEvents LNumEs As System.Web.UI.WebControls.Label
+    Protected WithEvents LEstado As System.Web.UI.WebControls.Label
+    Protected WithEvents LFechaDeEjecucion As System.Web.UI.WebControls.Label
+    Protected WithEvents LTiempoLimiteEjecucion As System.Web.UI.WebControls.Label
+    Protected WithEvents CProductoA As System.Web.UI.WebControls.Label
+    Protected WithEvents CPrecioA As System.Web.UI.WebControls.Label
+    Protected WithEvents CProductoB As System.Web.UI.WebControls.Label
+    Protected WithEvents CPrecioB As System.Web.UI.WebControls.Label
+    Protected WithEvents CProductoC As System.Web.UI.WebControls.Label
+    Protected WithEvents CPrecioC As System.Web.UI.WebControls.Label
+    Protected WithEvents CProductoD As System.Web.UI.WebControls.Label
+    Protected WithEvents CPrecioD As System.Web.UI.WebControls.Label
+    Protected WithEvents CNumCambioDePrecio As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CNumUsuario As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CEstado As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CResultados As System.Web.UI.WebControls.TextBox
+    Protected WithEvents BtnActualizar As System.Web.UI.WebControls.Button
+    Protected WithEvents BtnEliminar As System.Web.UI.WebControls.Button
+    Protected WithEvents BtnSalir As System.Web.UI.WebControls.Button
+    Protected WithEvents forma As System.Web.UI.HtmlControls.HtmlForm
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Session("Action") = "/covesR/gasolinera/cambiosprecio/cambios_precio.aspx?NumCambioDePrecio=" & Request("NumCambioDePrecio")
