@@ -104,12 +104,9 @@ Public Class admin_recep
             ' Answer to the confirm of an X: a pending unloading is deleted; a reception has its
             ' unloadings ungrouped and is deleted with its documents.
             If Session("Operacion") = "DR" Then
-                Ejecutar("Eliminacion de Recepcion", CNumRecepcion.Text, _
-                    "Delete TRecepcion Where NumRecepcion = @NumRecepcion and NumEs = @NumEs and TipoRegistro = 'DR'")
+                Eliminar("DR", CNumRecepcion.Text)
             ElseIf Session("Operacion") = "0" Then
-                Ejecutar("Eliminacion de Recepcion", CNumRelacion.Text, _
-                    "Update TRecepcion Set NumRelacion = Null Where NumRelacion = @NumRecepcion and NumEs = @NumEs and TipoRegistro = 'DR'", _
-                    "Delete TRecepcion Where (NumRecepcion = @NumRecepcion or NumRelacion = @NumRecepcion) and NumEs = @NumEs")
+                Eliminar("0", CNumRelacion.Text)
             End If
             Session("Operacion") = String.Empty
             DoDataBind()
@@ -158,31 +155,79 @@ Public Class admin_recep
     End Sub
 
     ''' <summary>
-    ''' Runs the statements in one transaction, with @NumEs and @NumRecepcion, and logs the change.
+    ''' Deletes, in one transaction, a pending unloading (Operacion "DR") or a reception with its
+    ''' documents, its unloadings ungrouped first (Operacion "0"), and logs the change.
     ''' </summary>
-    Private Sub Ejecutar(ByVal Descripcion As String, ByVal NumRecepcion As String, ByVal ParamArray Sentencias() As String)
-        Dim Conn As New SqlConnection(CStr(Application("Conexion")))
+    Protected Sub Eliminar(ByVal Operacion As String, ByVal NumRecepcion As String)
+        Dim Cmd As SqlCommand
+        Dim Conn As SqlConnection = Nothing
+        Dim ConnectionString As String
+        Dim strSelect As String
+
         Dim Transaccion As SqlTransaction = Nothing
-        Dim strSelect As String = ""
+
+        Cmd = New SqlCommand()
+        strSelect = ""
+        ConnectionString = CType(Application("Conexion"), String)
         Try
+            Conn = New SqlClient.SqlConnection(ConnectionString)
             Conn.Open()
             Transaccion = Conn.BeginTransaction()
-            Dim Cmd As New SqlCommand("", Conn, Transaccion)
+            Cmd.Connection = Conn
+            Cmd.Transaction = Transaccion
+        Catch
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + _
+                ", Servidor: " + Application("Servidor") + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
+        End Try
+
+        If Operacion = "0" Then
+            Try
+                strSelect = "Update TRecepcion Set NumRelacion = Null Where NumRelacion = @NumRecepcion and NumEs = @NumEs and TipoRegistro = 'DR'"
+                Cmd.CommandText = strSelect
+                Cmd.Parameters.Clear()
+                Cmd.Parameters.AddWithValue("@NumRecepcion", NumRecepcion)
+                Cmd.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
+                Cmd.ExecuteNonQuery()
+            Catch
+                Transaccion.Rollback()
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
+            End Try
+        End If
+
+        Try
+            If Operacion = "DR" Then
+                strSelect = "Delete TRecepcion Where NumRecepcion = @NumRecepcion and NumEs = @NumEs and TipoRegistro = 'DR'"
+            Else
+                strSelect = "Delete TRecepcion Where (NumRecepcion = @NumRecepcion or NumRelacion = @NumRecepcion) and NumEs = @NumEs"
+            End If
+            Cmd.CommandText = strSelect
+            Cmd.Parameters.Clear()
+            Cmd.Parameters.AddWithValue("@NumRecepcion", NumRecepcion)
+            Cmd.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
+            Cmd.ExecuteNonQuery()
+        Catch
+            Transaccion.Rollback()
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
+        End Try
+
+        Try
+            strSelect = "Insert Into TBitacoraCoves (NumUsuarioCoves, NumEs, NumRecepcion, Descripcion) " & _
+                             "Values (@NumUsuarioCoves, @NumEs, @NumRecepcion, 'Eliminacion de Recepcion')"
+            Cmd.CommandText = strSelect
+            Cmd.Parameters.Clear()
+            Cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES").ToString)
             Cmd.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
             Cmd.Parameters.AddWithValue("@NumRecepcion", NumRecepcion)
-            Cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES").ToString)
-            Cmd.Parameters.AddWithValue("@Descripcion", Descripcion)
-            For Each Sentencia As String In Sentencias
-                strSelect = Sentencia
-                Cmd.CommandText = strSelect
-                Cmd.ExecuteNonQuery()
-            Next
-            strSelect = "Insert Into TBitacoraCoves (NumUsuarioCoves, NumEs, NumRecepcion, Descripcion) Values (@NumUsuarioCoves, @NumEs, @NumRecepcion, @Descripcion)"
-            Cmd.CommandText = strSelect
             Cmd.ExecuteNonQuery()
+        Catch
+            Transaccion.Rollback()
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
+        End Try
+
+        Try
             Transaccion.Commit()
         Catch
-            If Transaccion IsNot Nothing Then Transaccion.Rollback()
+            Transaccion.Rollback()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
         Finally
             Conn.Close()
@@ -191,7 +236,7 @@ Public Class admin_recep
 
     ''' <summary>
     ''' Creates the reception header (TipoRegistro '0', with the tank and date of the first checked
-    ''' unloading) and relates the checked unloadings to it.
+    ''' unloading), relates the checked unloadings to it and logs the grouping, in one transaction.
     ''' </summary>
     Private Sub BtnAgrupar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAgrupar.Click
         Dim Marcadas As New ArrayList
@@ -200,37 +245,81 @@ Public Class admin_recep
         Next
         If Marcadas.Count = 0 Then Exit Sub
         Dim NumRelacion As String = ""
-        Dim Conn As New SqlConnection(CStr(Application("Conexion")))
+        Dim Cmd As SqlCommand
+        Dim Conn As SqlConnection = Nothing
+        Dim ConnectionString As String
+        Dim strSelect As String
+
         Dim Transaccion As SqlTransaction = Nothing
-        Dim strSelect As String = ""
+
+        Cmd = New SqlCommand()
+        strSelect = ""
+        ConnectionString = CType(Application("Conexion"), String)
         Try
+            Conn = New SqlClient.SqlConnection(ConnectionString)
             Conn.Open()
             Transaccion = Conn.BeginTransaction()
-            Dim Cmd As New SqlCommand("", Conn, Transaccion)
-            Cmd.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
-            Cmd.Parameters.AddWithValue("@NumRecepcion", Marcadas(0))
+            Cmd.Connection = Conn
+            Cmd.Transaction = Transaccion
+        Catch
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + _
+                ", Servidor: " + Application("Servidor") + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
+        End Try
+
+        Try
             strSelect = "Insert Into TRecepcion (NumEs, NumTanque, FechaRecepcion, TipoRegistro) " & _
                 "Select NumEs, NumTanque, FechaRecepcion, '0' From TRecepcion Where NumRecepcion = @NumRecepcion and NumEs = @NumEs"
             Cmd.CommandText = strSelect
+            Cmd.Parameters.Clear()
+            Cmd.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
+            Cmd.Parameters.AddWithValue("@NumRecepcion", Marcadas(0))
             Cmd.ExecuteNonQuery()
             strSelect = "Select @@IDENTITY as ident"
             Cmd.CommandText = strSelect
             NumRelacion = CStr(Cmd.ExecuteScalar())
-            Cmd.Parameters.AddWithValue("@NumRelacion", NumRelacion)
+        Catch
+            Transaccion.Rollback()
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
+        End Try
+
+        Try
             strSelect = "Update TRecepcion Set NumRelacion = @NumRelacion Where NumRecepcion = @NumRecepcion and NumEs = @NumEs and TipoRegistro = 'DR'"
             Cmd.CommandText = strSelect
             For Each NumRecepcion As String In Marcadas
-                Cmd.Parameters("@NumRecepcion").Value = NumRecepcion
+                Cmd.Parameters.Clear()
+                Cmd.Parameters.AddWithValue("@NumRelacion", NumRelacion)
+                Cmd.Parameters.AddWithValue("@NumRecepcion", NumRecepcion)
+                Cmd.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
                 Cmd.ExecuteNonQuery()
             Next
+        Catch
+            Transaccion.Rollback()
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
+        End Try
+
+        Try
+            strSelect = "Insert Into TBitacoraCoves (NumUsuarioCoves, NumEs, NumRecepcion, Descripcion) " & _
+                             "Values (@NumUsuarioCoves, @NumEs, @NumRecepcion, 'Agrupacion de Recepciones')"
+            Cmd.CommandText = strSelect
+            Cmd.Parameters.Clear()
+            Cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES").ToString)
+            Cmd.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
+            Cmd.Parameters.AddWithValue("@NumRecepcion", NumRelacion)
+            Cmd.ExecuteNonQuery()
+        Catch
+            Transaccion.Rollback()
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
+        End Try
+
+        Try
             Transaccion.Commit()
         Catch
-            If Transaccion IsNot Nothing Then Transaccion.Rollback()
+            Transaccion.Rollback()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
         Finally
             Conn.Close()
         End Try
-        Ejecutar("Agrupacion de Recepciones", NumRelacion)
+
         DoDataBind()
     End Sub
 
