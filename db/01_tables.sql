@@ -101,7 +101,8 @@ CREATE TABLE TOpcionesCovesAut (
 GO
 
 -- Audit log of the pages. NumUsuarioCoves is NULL-able: deleting a user reassigns its entries to
--- the user whose SobreNombre is 'BORRADO.' (hidden from the user list), which may not exist.
+-- the user named 'BORRADO.' (Nombre; its SobreNombre 'BORRADO.' hides it from the user list),
+-- which may not exist.
 CREATE TABLE TBitacoraCoves (
     Folio int IDENTITY(1,1) NOT NULL,
     Fecha datetime NOT NULL DEFAULT (getdate()),
@@ -250,7 +251,8 @@ CREATE TABLE TExistenciasTanques (
 )
 GO
 
--- Tank state changes, written by the station service (reporte_tanques).
+-- Tank state changes, written by the station service and by tanque.aspx when a user changes a tank's
+-- state (reporte_tanques lists them).
 CREATE TABLE TEstadosTanques (
     NumEstadoTanque int IDENTITY(1,1) NOT NULL,
     NumEs int NOT NULL,
