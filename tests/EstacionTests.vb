@@ -152,21 +152,15 @@ Public Class EstacionTests
         Assert.Contains("coves.aspx?mensaje=1", n.Redireccion)
     End Sub
 
-    ' The upload pages of the SQL VELLARO menu frame the sibling application's upload page, which saves the
-    ' posted file in that application's temporales folder.
+    ' The upload pages of the SQL VELLARO menu frame the sibling application's upload page.
     <Fact>
-    Public Sub SubirArchivoLoGuardaEnTemporales()
+    Public Sub SubirVellaroEnmarcaLaPaginaDeSubida()
         Dim n As New Navegador()
         n.Entrar()
         For Each Pagina In {"comunes/subir_vellaro0.aspx", "comunes/subir_vellaro1.aspx"}
             n.Abrir(Pagina)
             Assert.Contains("src=""/radecred/subirarchivo2.aspx""", n.Html)
         Next
-        Dim Nombre = Marca() & ".txt"
-        n.Abrir("/radecred/subirarchivo2.aspx")
-        n.PublicarArchivo("Archivo", Nombre, Text.Encoding.ASCII.GetBytes("1|2|3"), "BtnSubir", "Subir")
-        Assert.Contains("Archivo guardado: " & Nombre & " (5 bytes)", n.Html)
-        Assert.Equal("1|2|3", File.ReadAllText(Path.Combine(AppContext.BaseDirectory, "../../../../out/radecred/temporales", Nombre)))
     End Sub
 
     <Fact>

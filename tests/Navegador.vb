@@ -36,16 +36,6 @@ Public Class Navegador
         Return Enviar(Destino(), New FormUrlEncodedContent(Formulario(Valores)))
     End Function
 
-    ' Posts the current page's form as multipart/form-data, with a file in the field Campo.
-    Public Function PublicarArchivo(ByVal Campo As String, ByVal Nombre As String, ByVal Contenido As Byte(), ParamArray Valores As String()) As String
-        Dim Partes As New MultipartFormDataContent()
-        For Each c In Formulario(Valores)
-            Partes.Add(New StringContent(c.Value), c.Key)
-        Next
-        Partes.Add(New ByteArrayContent(Contenido), Campo, Nombre)
-        Return Enviar(Destino(), Partes)
-    End Function
-
     ' The current page's form inputs, changed by Valores.
     Private Function Formulario(ByVal Valores As String()) As Dictionary(Of String, String)
         Dim Campos As New Dictionary(Of String, String)

@@ -7,14 +7,56 @@ Public Class Migrated_tanque
     Inherits tanque
 
     Protected WithEvents Mensaje As BunnyBear.msgBox
-    Protected WithEvents Titulo, LUsuario, LRazonSocial, LSiglas, LRFC, LClavePemex, LNumTanque, LNumEs, LDescripcion, LEstadoTanque, LProducto, LCapacidad, LNumTanqueVeederRoot, LVolumenFondaje, LVolumenMinimo, LNumConsolaTanques, LabelDescripcion As Label
-    Protected WithEvents CNumTanqueRequest, CNumEs, CEstadoTanqueAUX, CNumTanque, CDescripcion, CNumTanqueVeederRoot, CCapacidad, CVolumenMinimo, CVolumenFondaje, CDescripcionEstadoTanque As TextBox
-    Protected WithEvents CProducto, CEstadoTanque, CNumControladorTanques As DropDownList
-    Protected WithEvents BtnModificar, BtnSalir, BtnGuardar, BtnSalir2 As Button
-    Protected WithEvents PanelConsulta, PanelModificacion As Panel
-    Protected WithEvents VNumTanque, VDescripcion, VNumTanqueVeederRoot, VCapacidad, VVolumenMinimo, VVolumenFondaje, VDescripcionEstadoTanque As RequiredFieldValidator
-    Protected WithEvents RENumTanque, RENumTanqueVeederRoot, RECapacidad, REVolumenMinimo, REVolumenFondaje As RangeValidator
-    Protected WithEvents REDescripcion, REDescripcionEstadoTanque As RegularExpressionValidator
+    Protected WithEvents Titulo As System.Web.UI.WebControls.Label
+    Protected WithEvents LUsuario As System.Web.UI.WebControls.Label
+    Protected WithEvents LRazonSocial As System.Web.UI.WebControls.Label
+    Protected WithEvents LSiglas As System.Web.UI.WebControls.Label
+    Protected WithEvents LRFC As System.Web.UI.WebControls.Label
+    Protected WithEvents LClavePemex As System.Web.UI.WebControls.Label
+    Protected WithEvents LNumTanque As System.Web.UI.WebControls.Label
+    Protected WithEvents LNumEs As System.Web.UI.WebControls.Label
+    Protected WithEvents LDescripcion As System.Web.UI.WebControls.Label
+    Protected WithEvents LEstadoTanque As System.Web.UI.WebControls.Label
+    Protected WithEvents LProducto As System.Web.UI.WebControls.Label
+    Protected WithEvents LCapacidad As System.Web.UI.WebControls.Label
+    Protected WithEvents LNumTanqueVeederRoot As System.Web.UI.WebControls.Label
+    Protected WithEvents LVolumenFondaje As System.Web.UI.WebControls.Label
+    Protected WithEvents LVolumenMinimo As System.Web.UI.WebControls.Label
+    Protected WithEvents LNumConsolaTanques As System.Web.UI.WebControls.Label
+    Protected WithEvents LabelDescripcion As System.Web.UI.WebControls.Label
+    Protected WithEvents CNumTanqueRequest As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CNumEs As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CEstadoTanqueAUX As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CNumTanque As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CDescripcion As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CNumTanqueVeederRoot As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CCapacidad As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CVolumenMinimo As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CVolumenFondaje As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CDescripcionEstadoTanque As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CProducto As System.Web.UI.WebControls.DropDownList
+    Protected WithEvents CEstadoTanque As System.Web.UI.WebControls.DropDownList
+    Protected WithEvents CNumControladorTanques As System.Web.UI.WebControls.DropDownList
+    Protected WithEvents BtnModificar As System.Web.UI.WebControls.Button
+    Protected WithEvents BtnSalir As System.Web.UI.WebControls.Button
+    Protected WithEvents BtnGuardar As System.Web.UI.WebControls.Button
+    Protected WithEvents BtnSalir2 As System.Web.UI.WebControls.Button
+    Protected WithEvents PanelConsulta As System.Web.UI.WebControls.Panel
+    Protected WithEvents PanelModificacion As System.Web.UI.WebControls.Panel
+    Protected WithEvents VNumTanque As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VDescripcion As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VNumTanqueVeederRoot As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VCapacidad As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VVolumenMinimo As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VVolumenFondaje As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VDescripcionEstadoTanque As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents RENumTanque As System.Web.UI.WebControls.RangeValidator
+    Protected WithEvents RENumTanqueVeederRoot As System.Web.UI.WebControls.RangeValidator
+    Protected WithEvents RECapacidad As System.Web.UI.WebControls.RangeValidator
+    Protected WithEvents REVolumenMinimo As System.Web.UI.WebControls.RangeValidator
+    Protected WithEvents REVolumenFondaje As System.Web.UI.WebControls.RangeValidator
+    Protected WithEvents REDescripcion As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents REDescripcionEstadoTanque As System.Web.UI.WebControls.RegularExpressionValidator
     Protected WithEvents forma As HtmlControls.HtmlForm
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -7,13 +7,66 @@ Imports System.Data.SqlClient
 Public Class alta_estacion
     Inherits System.Web.UI.Page
 
-    Protected WithEvents Titulo, LUsuario, LabelNumEs As Label
-    Protected WithEvents CNumUsuario, CRazonSocial, CSiglas, CDireccion, CCiudad, CColonia, CCodigoPostal, CRFC, CTelefono, CFax, CIVA, CClavePemex, CNumEs As TextBox
-    Protected WithEvents CPeriodoDeReintentos, Textbox1, Textbox2, Textbox3, Textbox4, CMontoImpAutomatica, CTimeOutImpresion, CIntervaloMinutosCoves As TextBox
-    Protected WithEvents CDirIPCodiServer, CPuertoCodiServer, CDHCPServer, CMascaraSubred, CPuertaEnlace As TextBox
+    Protected WithEvents Titulo As System.Web.UI.WebControls.Label
+    Protected WithEvents LUsuario As System.Web.UI.WebControls.Label
+    Protected WithEvents LabelNumEs As System.Web.UI.WebControls.Label
+    Protected WithEvents CNumUsuario As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CRazonSocial As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CSiglas As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CDireccion As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CCiudad As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CColonia As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CCodigoPostal As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CRFC As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CTelefono As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CFax As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CIVA As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CClavePemex As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CNumEs As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CPeriodoDeReintentos As System.Web.UI.WebControls.TextBox
+    Protected WithEvents Textbox1 As System.Web.UI.WebControls.TextBox
+    Protected WithEvents Textbox2 As System.Web.UI.WebControls.TextBox
+    Protected WithEvents Textbox3 As System.Web.UI.WebControls.TextBox
+    Protected WithEvents Textbox4 As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CMontoImpAutomatica As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CTimeOutImpresion As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CIntervaloMinutosCoves As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CDirIPCodiServer As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CPuertoCodiServer As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CDHCPServer As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CMascaraSubred As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CPuertaEnlace As System.Web.UI.WebControls.TextBox
     Protected WithEvents CEstado As DropDownList
-    Protected WithEvents VRazonSocial, VSiglas, VDireccion, VCiudad, VColonia, VEstado, VCodigoPostal, VRFC, VTelefono, VFax, VIVA, Requiredfieldvalidator1, VNumEs, VPeriodoDeReintentos, VTimeOutImpresion, VIntervaloMinutosCoves As RequiredFieldValidator
-    Protected WithEvents RERazonSocial, RESiglas, REDireccion, RECiudad, REColonia, RECodigoPostal, RERFC, RETelefono, REFax, Regularexpressionvalidator1, RENumEs, REPeriodoDeReintentos, RETimeOutImpresion, REIntervaloMinutosCoves As RegularExpressionValidator
+    Protected WithEvents VRazonSocial As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VSiglas As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VDireccion As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VCiudad As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VColonia As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VEstado As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VCodigoPostal As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VRFC As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VTelefono As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VFax As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VIVA As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents Requiredfieldvalidator1 As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VNumEs As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VPeriodoDeReintentos As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VTimeOutImpresion As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents VIntervaloMinutosCoves As System.Web.UI.WebControls.RequiredFieldValidator
+    Protected WithEvents RERazonSocial As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents RESiglas As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents REDireccion As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents RECiudad As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents REColonia As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents RECodigoPostal As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents RERFC As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents RETelefono As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents REFax As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents Regularexpressionvalidator1 As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents RENumEs As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents REPeriodoDeReintentos As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents RETimeOutImpresion As System.Web.UI.WebControls.RegularExpressionValidator
+    Protected WithEvents REIntervaloMinutosCoves As System.Web.UI.WebControls.RegularExpressionValidator
     Protected WithEvents REIVA As RangeValidator
     Protected WithEvents BtnGuardar As Button
     Protected WithEvents BtnAtras As HtmlInputButton

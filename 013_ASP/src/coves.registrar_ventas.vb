@@ -11,7 +11,8 @@ Namespace coves
         Protected Titulo, LUsuario As Label
         Protected DropDownList1, CNumPosCarga, CProducto As DropDownList
         Protected txtVolumen As TextBox
-        Protected WithEvents btnRegistrar, btnCancel As Button
+        Protected WithEvents btnRegistrar As System.Web.UI.WebControls.Button
+        Protected WithEvents btnCancel As System.Web.UI.WebControls.Button
         Protected forma As HtmlForm
 
         Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

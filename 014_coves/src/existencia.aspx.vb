@@ -7,9 +7,21 @@ Imports System.Data.SqlClient
 Public Class existencia
     Inherits System.Web.UI.Page
 
-    Protected WithEvents Titulo, LUsuario, LRazonSocial, LSiglas, LRFC, LClavePemex, LHoraExistencia, LImagen As Label
-    Protected WithEvents CNumExistencia, CFechaAnterior, CFechaSiguiente, CCapacidad, CVolumenFondaje As TextBox
-    Protected WithEvents BtnAtras, BtnSiguiente As ImageButton
+    Protected WithEvents Titulo As System.Web.UI.WebControls.Label
+    Protected WithEvents LUsuario As System.Web.UI.WebControls.Label
+    Protected WithEvents LRazonSocial As System.Web.UI.WebControls.Label
+    Protected WithEvents LSiglas As System.Web.UI.WebControls.Label
+    Protected WithEvents LRFC As System.Web.UI.WebControls.Label
+    Protected WithEvents LClavePemex As System.Web.UI.WebControls.Label
+    Protected WithEvents LHoraExistencia As System.Web.UI.WebControls.Label
+    Protected WithEvents LImagen As System.Web.UI.WebControls.Label
+    Protected WithEvents CNumExistencia As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CFechaAnterior As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CFechaSiguiente As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CCapacidad As System.Web.UI.WebControls.TextBox
+    Protected WithEvents CVolumenFondaje As System.Web.UI.WebControls.TextBox
+    Protected WithEvents BtnAtras As System.Web.UI.WebControls.ImageButton
+    Protected WithEvents BtnSiguiente As System.Web.UI.WebControls.ImageButton
     Protected WithEvents forma As HtmlControls.HtmlForm
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
