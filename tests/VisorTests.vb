@@ -75,5 +75,10 @@ Public Class VisorTests
         n.Abrir("verarchivos/verarchivos.aspx?Path=" & Liga.Groups(1).Value)
         Dim Archivo = Regex.Match(n.Html, "href='([^']*)' target=_blank>E1EXI\.txt</a>").Groups(1).Value
         Assert.Equal("existencia", n.Abrir(Archivo))
+        ' Going up from the SAT folder reaches the site's folder, which lists it.
+        n.Abrir("verarchivos/verarchivos.aspx?Path=/covesR/archivos")
+        n.Abrir("verarchivos/verarchivos.aspx?Path=" & Regex.Match(n.Html, "verarchivos\.aspx\?Path=([^']*)'").Groups(1).Value)
+        Assert.Equal(200, n.Codigo)
+        Assert.Contains("'>archivos</a>", n.Html)
     End Sub
 End Class

@@ -57,7 +57,7 @@ namespace coves
         {
             string Nombre;
             string Cadena = Strings.Replace(Path, "\\", "->");
-            Nombre = Strings.Right(Cadena, Strings.Len(Cadena) - 2);
+            Nombre = Strings.Len(Cadena) >= 2 ? Strings.Right(Cadena, Strings.Len(Cadena) - 2) : "";
             return Nombre;
         }
     }
