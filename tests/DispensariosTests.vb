@@ -163,6 +163,9 @@ Public Class DispensariosTests
         Try
             Dim n = Entrar()
             n.Abrir(Config & "listar_modo_operacion.aspx")
+            ' Applying the "-Seleccione Modo-" placeholder changes no position and keeps the page.
+            n.Publicar("CModoOperPc", "-Seleccione Modo-", "btnAplicar", "Aplicar")
+            Assert.Equal(200, n.Codigo)
             n.Publicar("CModoOperPc", "3", "btnAplicar", "Aplicar")
             Assert.Equal(0, CInt(Datos.Ejecutar("Select Count(*) From TPosCarga Where NumEs = 1 and NumPosCarga > 0 and ModoOperacion <> 3")))
         Finally

@@ -101,6 +101,8 @@ Public Class listar_modo_operacion
             LRazonSocialES.Text = dr.Item("RazonSocial")
             dr.Close()
         Catch
+            If dr IsNot Nothing Then dr.Close()
+            If cnx IsNot Nothing Then cnx.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, query))
         End Try
 
@@ -219,6 +221,7 @@ Public Class listar_modo_operacion
 
         Catch
             tr.Rollback()
+            cnx.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=251&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, sVal))
         End Try
 
@@ -233,6 +236,7 @@ Public Class listar_modo_operacion
 
         Catch
             tr.Rollback()
+            cnx.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Cambio Modo Operacion: " + Request("Descripcion") + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, sVal))
         End Try
 
@@ -269,6 +273,7 @@ Public Class listar_modo_operacion
 
     Protected Sub btnAplicar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAplicar.Click
 
+        If Not IsNumeric(CModoOperPc.SelectedItem.Value) Then Exit Sub
         CambiarEstacion(CModoOperPc.SelectedItem.Value, CModoOperPc.SelectedItem.Text.Trim)
 
     End Sub
