@@ -548,6 +548,7 @@ Namespace Global.ASP
             ' False and only the unconditional menu items are written.
             If IsNumeric(Session("Usuario_COVES")) Then
                 cn = New SqlConnection(Conn)
+                Try
                 cn.Open()
                 cm.Connection = cn
                 sql = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
@@ -609,9 +610,11 @@ Namespace Global.ASP
                             MenuActivacion = True
                     End Select
                 End While
-                ' The reader is closed before the connection.
-                dr.Close()
-                cn.Close()
+                Finally
+                    ' The reader is closed before the connection.
+                    If dr IsNot Nothing Then dr.Close()
+                    cn.Close()
+                End Try
             End If
             ' The fixed resource slices are consecutive: each offset is the previous offset plus
             ' its length (6769 + 729 = 7498, 7835 + 2180 = 10015, 12690 + 285 = 12975). The
