@@ -86,6 +86,8 @@ Partial Class config_veeder
                 LClavePemex.Text = CType(cs_consulta("ClavePemex"), String)
                 cs_consulta.Close()
             Catch
+                If cs_consulta IsNot Nothing Then cs_consulta.Close()
+                conexion.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-2&err=-1&error=" & encripta.QuitarCambioDeLinea(Err.Description, sSQL))
             End Try
 
@@ -222,6 +224,7 @@ Partial Class config_veeder
             cs.ExecuteNonQuery()
         Catch
             t.Rollback()
+            conexion.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=El Numero de Tanque no pude ser Modificaco, ya que hay registros relacionados con el&error=" & encripta.QuitarCambioDeLinea(Err.Description, sSQL))
         End Try
 
@@ -254,6 +257,7 @@ Partial Class config_veeder
             cs.ExecuteNonQuery()
         Catch
             t.Rollback()
+            conexion.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & encripta.QuitarCambioDeLinea(Err.Description, sSQL))
         End Try
 
