@@ -159,6 +159,7 @@ Partial Class veeder_root_listar_veeder_roots
         Catch ex As Exception
             ' Redirect ends the request after the rollback, so the log insert is not reached.
             DtrTran.Rollback()
+            Cnx.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=200&ref=" + Me.CNumControladorTanque.Text.ToString)
         End Try
 
@@ -178,7 +179,8 @@ Partial Class veeder_root_listar_veeder_roots
             Cmd.ExecuteNonQuery()
         Catch ex As Exception
             DtrTran.Rollback()
-            Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&ref=&error=" + Err.Description + "&sql" + tmpSQL)
+            Cnx.Close()
+            Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&ref=&error=" + Server.UrlEncode(Err.Description) + "&sql=" + Server.UrlEncode(tmpSQL))
         End Try
 
         Try
