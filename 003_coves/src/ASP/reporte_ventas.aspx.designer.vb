@@ -1103,6 +1103,7 @@ Namespace Global.ASP
             bOpc110 = False
             bOpc109 = False
             If IsNumeric(Session("Usuario_COVES")) Then
+              Try
                 cn = New SqlConnection(strConexion)
                 cn.Open()
                 cmd.Connection = cn
@@ -1162,8 +1163,10 @@ Namespace Global.ASP
                             bOpc120 = True
                     End Select
                 End While
-                dr.Close()
-                cn.Close()
+              Finally
+                If dr IsNot Nothing Then dr.Close()
+                If cn IsNot Nothing Then cn.Close()
+              End Try
             End If
             Me.WriteUTF8ResourceString(__w, 22681, 2180, True)
             If iNivel = 0 And bOpc67 Then
