@@ -105,6 +105,7 @@ Partial Public Class estado_dispensarios
 					'MontoAut, NumManguera, NumMov, FechaMov Despachador
 
 					Tempo = Tempo + "Monto Aut.: "+FormatCurrency(Data.Item("MontoAut"),2)+vbCr & "Folio: "+Data.Item("NumMov").ToString+vbCr & "Fecha: "+Fechas.FechaHora(Data.Item("FechaMov"))+vbCr & "Despachador: " + Data.Item("Despachador")
+					Tempo = Replace(Server.HtmlEncode(Tempo), "'", "&#39;")
 
 					NumPosCarga = LlenarCeros(Data.Item("NumPosCarga").ToString , 2).ToCharArray
 					NumPosCargaActual = Data.Item("NumPosCarga")
