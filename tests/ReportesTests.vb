@@ -96,10 +96,10 @@ Public Class ReportesTests
         Dim D As New Date(2030, 4, 10)
         Dim Rec = Preparar(D)
         Dim n = Sesion()
-        ' Report 2's date cell (5) keeps the text the grid gives it; the page formats cells 7 and 8 alone.
+        ' Report 2 shows the reception's date (cell 5) as date and time.
         Reporte(n, "2", D)
         Dim Dr = Datos.Ejecutar("Select NumRecepcion From TRecepcion Where NumRelacion = @p0 and TipoRegistro = 'DR'", Rec)
-        Assert.Equal({Dr & "|71|TANQUE MAGNA 71|MAGNA|1000.000|10/04/2030 01:00:00 p. m."}, Filas(n.Html, "Datos").Skip(1))
+        Assert.Equal({Dr & "|71|TANQUE MAGNA 71|MAGNA|1000.000|10/04/2030 13:00"}, Filas(n.Html, "Datos").Skip(1))
         Assert.Equal({"MAGNA|1|1,000.00", "|1|1,000.00"}, Filas(n.Html, "Totales").Skip(1))
         ' Report 18 links the reception to its detail page.
         Reporte(n, "18", D)

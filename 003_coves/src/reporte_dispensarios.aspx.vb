@@ -604,7 +604,7 @@ Partial Class reporte_dispensarios
                         ' Each conversion has its own Try, so a cell that is absent or not a date
                         ' keeps its text and the loop goes on.
                         Try
-                            Datos.Items(i).Cells(7).Text = Fechas.FechaHora(Datos.Items(i).Cells(7).Text)
+                            Datos.Items(i).Cells(5).Text = Fechas.FechaHora(Datos.Items(i).Cells(5).Text)
                         Catch
                         End Try
                         Try
@@ -783,6 +783,7 @@ Partial Class reporte_dispensarios
                     LAbajo.Text = "NO SE ENCONTRO NINGUNA RECEPCION EN ESE PERIODO"
                 End If
         End Select
+        CONN.Close()
     End Sub
 
     ''' <summary>
@@ -898,6 +899,7 @@ Partial Class reporte_dispensarios
                 Catch
                     ' A short or non-numeric line ends the whole request on the error page, and no
                     ' partial result is shown.
+                    Archivo.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=1106&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
                 End Try
             Loop
@@ -968,6 +970,7 @@ Partial Class reporte_dispensarios
                         End If
                     End If
                 Catch
+                    Archivo.Close()
                     Response.Redirect(Application("PaginaError") + "?back=-1&err=1106&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
                 End Try
             Loop
@@ -1147,14 +1150,15 @@ Partial Class reporte_dispensarios
         Try
             SQL = "Set Dateformat dmy " & _
                 "Select Descripcion, " & _
-                "VolumenTotal=isnull((Select Sum(Volumen) From TMovs Where 	Producto = TProductos.Producto and NumPosCarga > 0 and Fecha Between @FechaI and @FechaF), 0), " & _
-                "VolumenSAT=isnull((Select Sum(Volumen) From TMovs Where 	Producto = TProductos.Producto and NumPosCarga > 0 and Fecha Between @FechaI and @FechaF and Cancelado <= 1), 0), " & _
-                "Diferencia=isnull((Select Sum(Monto) From TMovs Where 	Producto = TProductos.Producto and NumPosCarga > 0 and Fecha Between @FechaI and @FechaF and Cancelado = 2), 0) " & _
+                "VolumenTotal=isnull((Select Sum(Volumen) From TMovs Where 	Producto = TProductos.Producto and NumPosCarga > 0 and Fecha Between @FechaI and @FechaF and NumEs = @NumEs), 0), " & _
+                "VolumenSAT=isnull((Select Sum(Volumen) From TMovs Where 	Producto = TProductos.Producto and NumPosCarga > 0 and Fecha Between @FechaI and @FechaF and Cancelado <= 1 and NumEs = @NumEs), 0), " & _
+                "Diferencia=isnull((Select Sum(Monto) From TMovs Where 	Producto = TProductos.Producto and NumPosCarga > 0 and Fecha Between @FechaI and @FechaF and Cancelado = 2 and NumEs = @NumEs), 0) " & _
                 "From TProductos " & _
                 "Where Tipo = 1 and Producto > 0 Order by Producto"
             CMD.CommandText = SQL
             CMD.Parameters.AddWithValue("@FechaI", If(FechaInicial, ""))
             CMD.Parameters.AddWithValue("@FechaF", If(FechaFinal, ""))
+            CMD.Parameters.AddWithValue("@NumEs", Session("NumEs"))
             R = CMD.ExecuteReader
         Catch
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, SQL))
@@ -1178,6 +1182,8 @@ Partial Class reporte_dispensarios
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, SQL))
         End Try
 
+        R.Close()
+        CONN.Close()
         Dim R1 As New DataView(TotalVentas)
         ResumenVentas = R1
     End Function
