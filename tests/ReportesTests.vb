@@ -161,6 +161,9 @@ Public Class ReportesTests
         Assert.Equal("application/vnd.ms-excel", n.Tipo)
         Assert.Contains("ESTACION DE SERVICIO", n.Html)
         Assert.Equal({"MAGNA|37.000|$740.00|3", "DIESEL|35.000|$770.00|2"}, Filas(n.Html, "Datos").Skip(1))
+        ' Its sales summary (11) also lists a product without sales.
+        Reporte(n, "11", D, "&NumEs=1", "reporte_dispensarios_excel")
+        Assert.Contains("PREMIUM|0.00|0.00|0.00|NaN %", Filas(n.Html, "Datos"))
     End Sub
 
     <Fact>

@@ -655,6 +655,8 @@ Partial Class reporte_dispensarios_excel
                 End If
         End Select
 
+        Cnn.Close()
+
         ' Set last so the page's HTML is delivered as a spreadsheet download. Any earlier redirect
         ' ends the request before this point.
         Response.ContentType = "application/vnd.ms-excel"
@@ -768,6 +770,7 @@ Partial Class reporte_dispensarios_excel
                 Catch
                     ' One malformed line, with too few fields or a non-numeric value, sends the
                     ' whole page to the error page.
+                    r.Close()
                     Response.Redirect(CStr(Application("PaginaError") + "?back=-1&err=1106&error=" + QuitarCambioDeLinea(Err.Description, "")))
                 End Try
             End While
@@ -835,6 +838,7 @@ Partial Class reporte_dispensarios_excel
                         End If
                     End If
                 Catch
+                    r.Close()
                     Response.Redirect(CStr(Application("PaginaError") + "?back=-1&err=1106&error=" + QuitarCambioDeLinea(Err.Description, "")))
                 End Try
             End While
@@ -1014,9 +1018,9 @@ Partial Class reporte_dispensarios_excel
             StrSQL = "Set Dateformat dmy " & _
                      "Select Descripcion, " & _
                      "VolumenTotal=(Select Sum(Volumen) From TMovs Where 	Producto = TProductos.Producto and NumPosCarga > 0 and Fecha Between " & _
-                     "@FechaInicial and @FechaFinal), " & _
+                     "@FechaInicial and @FechaFinal and NumEs = @NumEs), " & _
                      "VolumenSAT=(Select Sum(Volumen) From TMovs Where 	Producto = TProductos.Producto and NumPosCarga > 0 and Fecha Between " & _
-                            "@FechaInicial and @FechaFinal and Cancelado = 0) From TProductos Where Tipo = 1 and Producto > 0 Order by Producto"
+                            "@FechaInicial and @FechaFinal and Cancelado = 0 and NumEs = @NumEs) From TProductos Where Tipo = 1 and Producto > 0 Order by Producto"
             Cmd2.CommandText = StrSQL
             Drd = Cmd2.ExecuteReader
         Catch
@@ -1027,8 +1031,8 @@ Partial Class reporte_dispensarios_excel
             While Drd.Read
                 dr = Datos.NewRow
                 dr(0) = Drd("Descripcion")
-                dr(1) = FormatNumber(Drd("VolumenTotal"), 2)
-                dr(2) = FormatNumber(Drd("VolumenSAT"), 2)
+                dr(1) = FormatNumber(If(IsDBNull(Drd("VolumenTotal")), 0, Drd("VolumenTotal")), 2)
+                dr(2) = FormatNumber(If(IsDBNull(Drd("VolumenSAT")), 0, Drd("VolumenSAT")), 2)
                 ' dr(1) and dr(2) already hold formatted text and are converted back for the
                 ' arithmetic. With a total of 1000 and SAT volume of 950, Diferencia is 50 and
                 ' Porcentaje is "5.00 %".
@@ -1039,6 +1043,8 @@ Partial Class reporte_dispensarios_excel
         Catch
             Response.Redirect(CStr(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + QuitarCambioDeLinea(Err.Description, StrSQL)))
         End Try
+        Drd.Close()
+        Cnn.Close()
         Dim dv As New DataView(Datos)
         Return dv
     End Function
