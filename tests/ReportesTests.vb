@@ -143,6 +143,10 @@ Public Class ReportesTests
         Datos.Ejecutar("Insert Into TOpcionesCovesAut (NumUsuarioCoves, Opcion) Values (@p0, 97)", Num)
         n.Abrir("dispensarios/reporte_ventas.aspx")
         Assert.Equal({"0", "1", "2", "3", "6", "9", "18", "21"}, Ofrecidos())
+        ' Its reports take the sales in: the report's link carries Ventas=1.
+        n.Publicar("TipoReporte", "3")
+        n.Publicar("CFechaInicial", "10/03/2030", "CHoraInicial", "0600", "CFechaFinal", "11/03/2030", "CHoraFinal", "0600", "BtnAceptar", "Aceptar")
+        Assert.EndsWith("&Ventas=1", Regex.Unescape(Regex.Match(n.Html, "window\.open\('([^']+)'").Groups(1).Value))
     End Sub
 
     <Fact>

@@ -123,11 +123,12 @@ Partial Public Class reporte_ventas
                 LRFCEs.Text = dr.Item("RFC")
 
             Catch ex As Exception
+                Connection.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1" _
                                 + "&err=19&ref=" + Session("adaptador") _
                                 + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, sQuery))
             Finally
-                dr.Close()
+                If dr IsNot Nothing Then dr.Close()
             End Try
 
 
@@ -312,8 +313,8 @@ Partial Public Class reporte_ventas
 
                 Case "1"
                     If ReportesSimplificados.Text = "0" Then
-                        ' RadioVentas is checked but hidden. BtnAceptar sends Ventas=1 only when
-                        ' the box is visible and checked, so in this branch Ventas goes out empty.
+                        ' RadioVentas is checked but hidden. BtnAceptar sends Ventas=1 when the
+                        ' box is checked and visible, or checked with complete-report permission.
                         RadioVentas.Checked = True
                         RadioVentas.Visible = False
 
@@ -483,9 +484,9 @@ Partial Public Class reporte_ventas
         End If
 
 
-        ' When the box is hidden or unchecked, Ventas stays "" rather than "0", so the report URL
-        ' carries "Ventas=" with no value.
-        If RadioVentas.Visible = True And RadioVentas.Checked = True Then
+        ' When the box is unchecked, or hidden without complete-report permission, Ventas stays ""
+        ' rather than "0", so the report URL carries "Ventas=" with no value.
+        If RadioVentas.Checked = True And (RadioVentas.Visible = True Or ReportesCompletos.Text = "1") Then
             Ventas = "1"
         End If
 
