@@ -110,6 +110,10 @@ Public Class ReportesTests
         n.Abrir("dispensarios/ver_recepcion.aspx?NumRecepcion=" & Rec)
         Assert.Matches("LNumRecepcion""[^>]*>" & Rec & "<", n.Html)
         Assert.Contains("1,010.00", n.Html)
+        ' A reception with no documents or tank rows yet is shown too.
+        Dim Sola = CInt(Datos.Ejecutar("Insert Into TRecepcion (NumEs, NumTanque, TipoRegistro, FechaRecepcion) Values (1, 71, '0', @p0) Select @@IDENTITY", D.AddDays(1).AddHours(12)))
+        n.Abrir("dispensarios/ver_recepcion.aspx?NumRecepcion=" & Sola)
+        Assert.Matches("LNumRecepcion""[^>]*>" & Sola & "<", n.Html)
         Reporte(n, "9", D)
         Assert.Equal(5, Filas(n.Html, "Datos").Count)
         Assert.Contains("1|71|TANQUE MAGNA 71|MAGNA|5000.000|20.00|10/04/2030 06:00", Filas(n.Html, "Datos")(1))

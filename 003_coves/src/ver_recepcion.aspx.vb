@@ -70,7 +70,7 @@ Public Class ver_recepcion
                 LFechaRegistro.Text = Fechas.FechaHora(Lector.Item("FechaRegistro"))
                 LVolumenRecepcion.Text = FormatNumber(Lector.Item("VolumenRecepcion"), 2)
                 LVolumenDocumentado.Text = FormatNumber(Lector.Item("VolumenDocumentado"), 2)
-                LProducto.Text = Lector.Item("Producto")
+                LProducto.Text = Lector.Item("Producto").ToString()
 
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, Cmd))
