@@ -856,11 +856,11 @@ Namespace Global.ASP
         Private Sub __Renderforma(ByVal __w As System.Web.UI.HtmlTextWriter, ByVal parameterContainer As System.Web.UI.Control)
             __w.Write(vbCrLf & vbTab & vbTab & vbTab)
             __w.Write("<input type=""hidden"" name=""CSobreNombre"" value=""")
-            __w.Write(Me.Request("CSobreNombre"))
+            __w.Write(System.Web.HttpUtility.HtmlAttributeEncode(Me.Request("CSobreNombre")))
             __w.Write(""" /> " & vbCrLf & "<input type=""hidden"" name=""CClave"" value=""")
-            __w.Write(Me.Request("CClave"))
+            __w.Write(System.Web.HttpUtility.HtmlAttributeEncode(Me.Request("CClave")))
             __w.Write(""" />" & vbCrLf & "<input type=""hidden"" name=""NumEs"" value=""")
-            __w.Write(Me.Request("NumEs"))
+            __w.Write(System.Web.HttpUtility.HtmlAttributeEncode(Me.Request("NumEs")))
             __w.Write(""" />" & vbCrLf)
             If Me.Session("Usuario_COVES") <= 0 Then
                 Me.WriteUTF8ResourceString(__w, 7296, 729, True)
@@ -947,6 +947,7 @@ Namespace Global.ASP
                 Comando.Parameters.AddWithValue("@NumUsuarioCoves", CDbl(Me.Session("Usuario_COVES")))
                 Lector = Comando.ExecuteReader()
                 While Lector.Read()
+                    PumpNumberEnabler = CInt(Lector("PumpNumberEnabler"))
                     Select Case Lector("opcion")
                         Case "11"
                             Opcion11 = True
