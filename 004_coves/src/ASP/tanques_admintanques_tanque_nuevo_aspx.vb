@@ -223,7 +223,7 @@ Public Class tanques_admintanques_tanque_nuevo_aspx
         ' The validator requires the whole value to match the pattern. Allowed characters are
         ' ASCII letters, ñ, accented vowels, digits, "[", "_", ".", "-", "#", "@", "+" and
         ' whitespace. "Tanque #2" passes and "Tanque/2" fails.
-        __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+        __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
 
         Return __ctrl
 
@@ -939,6 +939,7 @@ Public Class tanques_admintanques_tanque_nuevo_aspx
         ' value, and the menu holds only the entries written unconditionally.
         If IsNumeric(Session("Usuario_COVES")) Then
             cB = New System.Data.SqlClient.SqlConnection(StrSql)
+            Try
             cB.Open()
             cA.Connection = cB
             Strsql2 = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
@@ -1001,10 +1002,12 @@ Public Class tanques_admintanques_tanque_nuevo_aspx
                         showadm_sqlcadisa = True
                 End Select
             Loop
-            ' The reader must be closed before the connection. Both closes run only when the loop
-            ' finishes without an exception.
-            dr.Close()
+            ' The reader must be closed before the connection. Both closes run even when the query
+            ' or the loop throws.
+            Finally
+            If dr IsNot Nothing Then dr.Close()
             cB.Close()
+            End Try
         End If
 
         ' This slice starts at 14568, which is 14231 + 337, the end of the slice written before
