@@ -97,6 +97,7 @@ Public Class listar_tanques
             DatosTanques.DataSource = ds.Tables("TTanques").DefaultView
             DatosTanques.DataBind()
         Catch
+            cnSQL.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         Try
