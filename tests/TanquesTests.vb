@@ -102,6 +102,7 @@ Public Class TanquesTests
     Public Sub CreaTanqueYRechazaUnNumeroRepetido()
         Dim n = ConTanque(83, "NUEVO 83")
         Assert.Contains("<td>NUEVO 83</td>", Fila(n.Html, 83).Value)
+        Assert.Contains(" CapTot40000 CapUti39000 CapFon1000 ", CStr(Datos.Ejecutar("Select Top 1 Descripcion From TBitacoraCoves Where NumEs = 1 and NumTanque = 83 and Descripcion Like 'Alta%' Order By Folio Desc")))
         CrearTanque(n, 83, "OTRO 83", "1")
         Assert.Contains("comunes/error.aspx", n.Url)
         n.Abrir("tanques/admintanques/listar_tanques.aspx")

@@ -178,6 +178,7 @@ Partial Public Class tanque_nuevo
             mvarcommand.Transaction = myTransaction
 
         Catch
+            If myconnection IsNot Nothing Then myconnection.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & encripta.QuitarCambioDeLinea(Err.Description, ""))
         End Try
 
@@ -195,6 +196,7 @@ Partial Public Class tanque_nuevo
             thisReader.Close()
         Catch
             myTransaction.Rollback()
+            myconnection.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, SQLSTRING))
         End Try
 
@@ -220,6 +222,7 @@ Partial Public Class tanque_nuevo
             mvarcommand.ExecuteNonQuery()
         Catch
             myTransaction.Rollback()
+            myconnection.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, SQLSTRING))
         End Try
 
@@ -241,6 +244,7 @@ Partial Public Class tanque_nuevo
             thisReader.Close()
         Catch
             myTransaction.Rollback()
+            myconnection.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, SQLSTRING))
         End Try
 
@@ -248,10 +252,10 @@ Partial Public Class tanque_nuevo
         Dim Descripcion As String
 
         ' Usable capacity is capacity minus bottom volume, appended right after the label. For
-        ' example, capacity 20000 and bottom 500 give "CapTot20000 CapUti119500 CapFon500". The
+        ' example, capacity 20000 and bottom 500 give "CapTot20000 CapUti19500 CapFon500". The
         ' state is written by its displayed text, not its value.
         Descripcion = "Alta CliPem" & ClavePemexEstacion & " TQ" & CNumTanque.Text & " Prod" & ClavePemexProducto & " CapTot" & _
-                      CCapacidad.Text & " CapUti1" & (CDbl(CCapacidad.Text) - CDbl(CVolumenFondaje.Text)).ToString & " CapFon" & _
+                      CCapacidad.Text & " CapUti" & (CDbl(CCapacidad.Text) - CDbl(CVolumenFondaje.Text)).ToString & " CapFon" & _
                       CVolumenFondaje.Text & " " & CEstadoTanque.SelectedItem.Text
         'Insertar Bitácora
         Try
@@ -267,6 +271,7 @@ Partial Public Class tanque_nuevo
             mvarcommand.ExecuteNonQuery()
         Catch
             myTransaction.Rollback()
+            myconnection.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & encripta.QuitarCambioDeLinea(Err.Description, SQLSTRING))
         End Try
 
