@@ -75,6 +75,7 @@ Partial Public Class alarma
 
         Catch
             'Cuando ocurre un error redireccionamos a la siguiente página
+            If Conn IsNot Nothing Then Conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strQuery))
         End Try
 
@@ -181,7 +182,7 @@ Partial Public Class alarma
             strQuery = dibujar_tanques.BorrarGraficos(Server.MapPath(CType(Application("FolderGraficos"), String)))
 
             Dim strNombreGraficaVolumenInicial As String
-            strNombreGraficaVolumenInicial = Year(Now).ToString + Month(Now).ToString + Day(Now).ToString + Minute(Now).ToString + Second(Now).ToString
+            strNombreGraficaVolumenInicial = Now.ToString("yyyyMMddHHmmss")
             Select Case LProducto.Text
                 Case "MAGNA"
                     ColorProducto = Color.Green
@@ -192,7 +193,7 @@ Partial Public Class alarma
             End Select
 
             ' Both image URLs share the same time-based suffix, built from the product name and
-            ' the current year, month, day, minute and second.
+            ' the current year, month, day, hour, minute and second.
             dibujar_tanques.DibujaTanqueRecepciones(Server.MapPath(Application("FolderGraficos")) & "graficainicial" & LProducto.Text & strNombreGraficaVolumenInicial & ".jpg", Server.MapPath(Application("FolderGraficos")), LVolumenInicial.Text, 0, CVolumenFondaje.Text, ColorProducto, CCapacidad.Text, LTanque.Text, 0, LProducto.Text, Fechas.FechaHora(Datos("FechaRecepcion")))
             dibujar_tanques.DibujaTanqueRecepciones(Server.MapPath(Application("FolderGraficos")) & "graficafinal" & LProducto.Text & strNombreGraficaVolumenInicial & ".jpg", Server.MapPath(Application("FolderGraficos")), LVolumenFinal.Text, 0, CVolumenFondaje.Text, ColorProducto, CCapacidad.Text, LTanque.Text, 0, LProducto.Text, Fechas.FechaHora(Datos("FechaRecepcion")))
             ImgVolumenInicial.ImageUrl = Application("FolderGraficos") + "graficainicial" + LProducto.Text + strNombreGraficaVolumenInicial + ".jpg"
@@ -215,6 +216,7 @@ Partial Public Class alarma
 
         Catch
             'Cuando ocurre un error redireccionamos a la siguiente página
+            If Conn IsNot Nothing Then Conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strQuery))
         End Try
 
