@@ -45,6 +45,7 @@ Partial Class suceso
                     Tipo1 = "Security"
             End Select
 
+            Try
             For i = 0 To AL.Length - 1
                 If AL(i).LogDisplayName = Tipo2 Or AL(i).LogDisplayName = Tipo1 Then
                     For j = AL(i).Entries.Count - 1 To 0 Step -1
@@ -56,6 +57,8 @@ Partial Class suceso
                                     Imagen.ImageUrl = "/covesR/design/Informacion.gif"
                                 Case "Warning", "Advertencia"
                                     Imagen.ImageUrl = "/covesR/design/Advertencia.gif"
+                                Case Else
+                                    Imagen.ImageUrl = ""
                             End Select
                             LTipo.Text = AL(i).Entries(j).EntryType.ToString
                             LFecha.Text = AL(i).Entries(j).TimeGenerated.ToShortDateString
@@ -76,6 +79,11 @@ Partial Class suceso
                 End If
             Next
             Return False
+            Finally
+                For Each L As System.Diagnostics.EventLog In AL
+                    L.Dispose()
+                Next
+            End Try
         End If
     End Function
 
