@@ -54,7 +54,7 @@ Public Class visor_sucesos
 
         If Not Page.IsPostBack Then
             Dim Sql As String = ""
-            ' Any failure on the first load is swallowed, and the page then renders without rows.
+            ' Any failure on the first load sends the user to the error page.
             Try
                 CFechaInicial.Text = FormatDateTime(Now, DateFormat.ShortDate)
                 CFechaFinal.Text = FormatDateTime(Now, DateFormat.ShortDate)
@@ -65,6 +65,7 @@ Public Class visor_sucesos
                 DatosSucesos.DataSource = CreateDataSource()
                 DatosSucesos.DataBind()
             Catch
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=Visor de Sucesos&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
             End Try
         End If
     End Sub
@@ -108,6 +109,7 @@ Public Class visor_sucesos
         dt.Columns.Add(New DataColumn("IDSuceso", GetType(String)))
 
         Dim EventLogs As EventLog() = EventLog.GetEventLogs        'Arreglo de Logs
+        Try
         Dim LogIndex, EntryIndex As Integer
         Dim TipoEvento, TipoSuceso As String
 
@@ -128,10 +130,9 @@ Public Class visor_sucesos
                 ' Walks from the last entry to the first, so the grid lists the newest entries
                 ' first.
                 For EntryIndex = EventLogs(LogIndex).Entries.Count - 1 To 0 Step -1
-                    ' Both bounds are strict, so an entry stamped exactly at the start or end
-                    ' instant is left out. The bounds are reparsed for every entry with the
-                    ' server's culture settings.
-                    If CDate(CFechaInicial.Text & " " & Fechas.Hora5(CHoraInicial.Text)) < EventLogs(LogIndex).Entries(EntryIndex).TimeGenerated And CDate(CFechaFinal.Text & " " & Fechas.Hora5(CHoraFinal.Text)) > EventLogs(LogIndex).Entries(EntryIndex).TimeGenerated Then
+                    ' The start instant is included and the end minute is included whole. The
+                    ' bounds are reparsed for every entry with the server's culture settings.
+                    If CDate(CFechaInicial.Text & " " & Fechas.Hora5(CHoraInicial.Text)) <= EventLogs(LogIndex).Entries(EntryIndex).TimeGenerated And CDate(CFechaFinal.Text & " " & Fechas.Hora5(CHoraFinal.Text)).AddMinutes(1) > EventLogs(LogIndex).Entries(EntryIndex).TimeGenerated Then
                         dr = dt.NewRow
                         ' EntryType.ToString gives the enum name, so the Security log's
                         ' SuccessAudit and FailureAudit entries match no case and get no icon.
@@ -162,6 +163,11 @@ Public Class visor_sucesos
                 Next
             End If
         Next
+        Finally
+            For Each UnLog As EventLog In EventLogs
+                UnLog.Dispose()
+            Next
+        End Try
         ' A blank row is always appended, so the grid never binds to an empty source.
         dr = dt.NewRow
         dr(0) = ""
@@ -183,7 +189,7 @@ Public Class visor_sucesos
 
     Private Sub DatosSucesos_DeleteCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles DatosSucesos.DeleteCommand
         ' Only a positive id opens the detail window.
-        If CDbl(e.Item.Cells(9).Text) > 0 Then
+        If IsNumeric(e.Item.Cells(9).Text) AndAlso CDbl(e.Item.Cells(9).Text) > 0 Then
             Response.Write("<script>window.open('/covesR/gasolinera/visor/suceso.aspx?TipoSuceso=" & RadioTipoSuceso.SelectedItem.Value.ToString & "&IDSuceso=" & e.Item.Cells(9).Text & "','Sucesos','resizable=no,width=550,height=350,left=0,top=0');</script>")
         End If
     End Sub
