@@ -74,6 +74,8 @@ Public Class BD
             MiLector.Close()
 
         Catch
+            If MiLector IsNot Nothing Then MiLector.Close()
+            MiConexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, SQL))
         End Try
         Try
