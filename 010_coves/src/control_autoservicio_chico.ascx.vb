@@ -113,7 +113,7 @@ Public Class control_autoservicio_chico
             ' This replaces the label text, so no sound plays after a failure.
             LNoAut.Text = Err.Description
         Finally
-            myReader.Close()
+            If Not myReader Is Nothing Then myReader.Close()
             Connection.Close()
         End Try
     End Sub
