@@ -1,5 +1,6 @@
 Imports System.Data
 Imports System.Data.SqlClient
+Imports System.Text.RegularExpressions
 
 Public Class sqlsat
     Inherits System.Web.UI.Page
@@ -61,6 +62,13 @@ Public Class sqlsat
                 Dim Adp As New SqlDataAdapter(CSQL.Text, Conn)
                 Dim Ds As New DataSet
                 Adp.Fill(Ds, "TablaSQL")
+                If Not Ds.Tables.Contains("TablaSQL") Then
+                    GResultados.Visible = False
+                    LErrores.Text = "The command(s) completed successfully."
+                    LErrores.ForeColor = System.Drawing.Color.Black
+                    Conn.Close()
+                    Exit Sub
+                End If
                 GResultados.DataSource = Ds.Tables("TablaSQL").DefaultView
                 GResultados.DataBind()
                 LErrores.Text = Ds.Tables("TablaSQL").Rows.Count.ToString & " row(s) affected"
@@ -103,7 +111,7 @@ Public Class sqlsat
         SQL = UCase(SQL)
 
         For Aint = 0 To PlabrasNoPermitidas.Count - 1
-            If InStr(SQL, PlabrasNoPermitidas.Item(Aint)) > 0 Then
+            If Regex.IsMatch(SQL, "\b" & Regex.Escape(CStr(PlabrasNoPermitidas.Item(Aint))) & "\b") Then
                 LErrores.Text = "No esta permitida las Instrucciones con: " + PlabrasNoPermitidas.Item(Aint)
 
                 Return False
