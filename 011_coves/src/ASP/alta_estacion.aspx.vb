@@ -1218,6 +1218,7 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
             Comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
             Lector = Comando.ExecuteReader()
             While Lector.Read()
+                PumpNumberEnabler = CInt(Lector("PumpNumberEnabler"))
                 ' Each returned row grants one menu option by its code. Codes not listed here are
                 ' ignored, and a code that appears twice only sets its flag again.
                 Select Case Lector("opcion")
