@@ -85,6 +85,12 @@ Public Class EstacionTests
         n.Publicar("__EVENTTARGET", Enlace(n.Html, Opcion, "Actualizar"), Editar.Substring(0, Editar.LastIndexOf("$"c) + 1) & "txtValor", Nuevo)
         n.Abrir("gasolinera/estaciondeservicio/configuracion.aspx")
         Assert.Matches(Regex.Escape(Opcion) & "</td><td>\s*<span[^>]*>" & Nuevo & "</span>", n.Html)
+        ' A cleared value leaves the option string as long as it was.
+        Dim Opciones = CStr(Datos.Ejecutar("Select OpcionesEstacion From TEstaciones Where NumEs = 1"))
+        Editar = Enlace(n.Html, Opcion, "Modificar")
+        n.Publicar("__EVENTTARGET", Editar)
+        n.Publicar("__EVENTTARGET", Enlace(n.Html, Opcion, "Actualizar"), Editar.Substring(0, Editar.LastIndexOf("$"c) + 1) & "txtValor", "")
+        Assert.Equal(Opciones.Length, CStr(Datos.Ejecutar("Select OpcionesEstacion From TEstaciones Where NumEs = 1")).Length)
     End Sub
 
     <Fact>

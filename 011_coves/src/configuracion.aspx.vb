@@ -299,6 +299,9 @@ Public Class gasolinera_estaciondeservicio_configuracion
         ' COpciones holds the full option string loaded by DoDataBindOpciones. The new string is
         ' built from that loaded value, not from a fresh read.
         ValorTotal = COpciones.Text
+        If Valor.Length <> 1 Then
+            Exit Sub
+        End If
 
         Try
             Conn = New SqlConnection(Conexion)
