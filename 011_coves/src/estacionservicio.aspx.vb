@@ -148,10 +148,12 @@ Public Class estacionservicio1
                 CNumEs.Text = dr("NumEs")
                 dr.Close()
             Catch
+                If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             End Try
         End If
         ' "NUEVA" means there is no stored row to show yet.
         If CNUEVA.Text = "NUEVA" Then
+            cnn.Close()
         Else
             Try
                 ' Removes @Identificador, which the first-load lookup added to the same command.
@@ -351,6 +353,7 @@ Public Class estacionservicio1
                 Next
             Catch
                 trans.Rollback()
+                CNE.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
             End Try
         End If
@@ -432,6 +435,8 @@ Public Class estacionservicio1
             cmd.ExecuteNonQuery()
             cmd.Parameters.Clear()
         Catch
+            trans.Rollback()
+            CNE.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
         End Try
 
@@ -477,6 +482,7 @@ Public Class estacionservicio1
                 dr.Close()
             Catch
                 trans.Rollback()
+                CNE.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
             End Try
 
@@ -490,6 +496,7 @@ Public Class estacionservicio1
                 dr.Close()
             Catch
                 trans.Rollback()
+                CNE.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
             End Try
 
@@ -502,14 +509,20 @@ Public Class estacionservicio1
                     ' the station's highest shift number. For example, station max 120 and PC max
                     ' 95 gives a PC row numbered 120. This only happens when the station counter
                     ' is ahead. Entries with NumCorteTurno 0 are then marked -1.
-                    StrSQL = "SET IDENTITY_INSERT dbo.TCortesTurnoPC ON " & _
-                             "Insert Into TCortesTurnoPC (NumCorteTurno, Descripcion, VentaTotal) " & _
-                             "Values (" & NumCorteTurnoEstacion.ToString & ", 'AVANCE FOLIO', 0) " & _
-                             "SET IDENTITY_INSERT dbo.TMovs OFF " & _
-                             "Update TEntradasSalidas Set NumCorteTurno = -1 Where NumCorteTurno = 0 "
+                    Try
+                        StrSQL = "SET IDENTITY_INSERT dbo.TCortesTurnoPC ON " & _
+                                 "Insert Into TCortesTurnoPC (NumCorteTurno, Descripcion, VentaTotal) " & _
+                                 "Values (" & NumCorteTurnoEstacion.ToString & ", 'AVANCE FOLIO', 0) " & _
+                                 "SET IDENTITY_INSERT dbo.TCortesTurnoPC OFF " & _
+                                 "Update TEntradasSalidas Set NumCorteTurno = -1 Where NumCorteTurno = 0 "
 
-                    cmd.CommandText = StrSQL
-                    cmd.ExecuteNonQuery()
+                        cmd.CommandText = StrSQL
+                        cmd.ExecuteNonQuery()
+                    Catch
+                        trans.Rollback()
+                        CNE.Close()
+                        Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
+                    End Try
                 End If
 
                 Try
@@ -540,6 +553,7 @@ Public Class estacionservicio1
 
                 Catch
                     trans.Rollback()
+                    CNE.Close()
                     Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
                 End Try
 
@@ -554,6 +568,7 @@ Public Class estacionservicio1
                 Catch
 
                     trans.Rollback()
+                    CNE.Close()
                     Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
                 End Try
 
@@ -564,15 +579,21 @@ Public Class estacionservicio1
                 If NumCorteTurnoPC > NumCorteTurnoEstacion Then
                     ' The reverse switch: when the PC counter is ahead, TCortesTurno gets an
                     ' 'AVANCE FOLIO' row with that number for this station.
-                    StrSQL = "SET IDENTITY_INSERT dbo.TCortesTurnoPC ON " & _
-                             "Insert Into TCortesTurno (NumCorteTurno, NumEs, Descripcion, NumDespachador) " & _
-                             "Values (" & NumCorteTurnoPC.ToString & ", @NumEs, 'AVANCE FOLIO', 0) " & _
-                             "SET IDENTITY_INSERT dbo.TMovs OFF"
+                    Try
+                        StrSQL = "SET IDENTITY_INSERT dbo.TCortesTurnoPC ON " & _
+                                 "Insert Into TCortesTurno (NumCorteTurno, NumEs, Descripcion, NumDespachador) " & _
+                                 "Values (" & NumCorteTurnoPC.ToString & ", @NumEs, 'AVANCE FOLIO', 0) " & _
+                                 "SET IDENTITY_INSERT dbo.TCortesTurnoPC OFF"
 
-                    cmd.CommandText = StrSQL
-                    cmd.Parameters.AddWithValue("@NumEs", CNumEs.Text)
-                    cmd.ExecuteNonQuery()
-                    cmd.Parameters.Clear()
+                        cmd.CommandText = StrSQL
+                        cmd.Parameters.AddWithValue("@NumEs", CNumEs.Text)
+                        cmd.ExecuteNonQuery()
+                        cmd.Parameters.Clear()
+                    Catch
+                        trans.Rollback()
+                        CNE.Close()
+                        Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
+                    End Try
                 End If
             End If
         End If
@@ -588,6 +609,7 @@ Public Class estacionservicio1
             cmd.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            CNE.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=118&ref=" & "Modificacion de Estacion de Servicio: " & CRazonSocial.Text & "&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
         End Try
 
@@ -597,6 +619,7 @@ Public Class estacionservicio1
             trans.Commit()
         Catch
             trans.Rollback()
+            CNE.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & encripta.QuitarCambioDeLinea(Err.Description, StrSQL))
         End Try
 
