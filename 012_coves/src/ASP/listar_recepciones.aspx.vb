@@ -706,6 +706,7 @@ Public Class tanques_recepciones_listar_recepciones_aspx
         ' False and the menu keeps only its fixed entries.
         If IsNumeric(Session("Usuario_COVES")) Then
             Dim ConAdmin As New SqlConnection(CadenaConexion)
+            Try
             ConAdmin.Open()
             cmdToCOVES.Connection = ConAdmin
             strCve_Suc = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
@@ -770,7 +771,9 @@ Public Class tanques_recepciones_listar_recepciones_aspx
                 End Select
             End While
             drToCOVES.Close()
+            Finally
             ConAdmin.Close()
+            End Try
         End If
         ' Opens the menu script. The items from here to the "Cerrar Session" entry go into the
         ' menu block that this slice starts.
