@@ -648,6 +648,7 @@ Namespace Global.ASP
             ' and only the fixed menu entries are written.
             If IsNumeric(Session("Usuario_COVES")) Then
                 Conexion = New SqlConnection(CadenaConexion)
+                Try
                 Conexion.Open()
                 Comando.Connection = Conexion
                 ' The WHERE condition on TOpcionesCovesAut drops users with no option rows. Such a
@@ -660,6 +661,7 @@ Namespace Global.ASP
                 Comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 Lector = Comando.ExecuteReader()
                 While Lector.Read()
+                    PumpNumberEnabler = CInt(Lector("PumpNumberEnabler"))
                     ' Codes are matched as strings. A code not listed here is ignored, and a code
                     ' repeated across rows just sets the same flag again. The column is selected
                     ' as Opcion; SqlDataReader falls back to a case-insensitive name match, so
@@ -715,8 +717,11 @@ Namespace Global.ASP
                             OpcionActivacion = True
                     End Select
                 End While
-                Lector.Close()
-                Conexion.Close()
+                Finally
+                    If Lector IsNot Nothing Then Lector.Close()
+                    Conexion.Close()
+                    Comando.Dispose()
+                End Try
             End If
 
             ' Each aI call below adds one item to whichever menu block the preceding slice or
