@@ -117,6 +117,7 @@ Public Class recepciones
 
         Catch
 
+            Conexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
 
         End Try
