@@ -107,6 +107,7 @@ Partial Public Class recepcion
             ' connection.
             Reader.Close()
         Catch
+            Conexion.Close()
             Response.Redirect("/covesR/coves.aspx")
         End Try
 
@@ -128,6 +129,7 @@ Partial Public Class recepcion
                 ' latest 'DR' one. If there is none, reading the column throws and the Catch hides
                 ' both navigation buttons.
                 If CNumRecepcion.Text = "" Then CNumRecepcion.Text = Reader("NumRecepcion")
+                Conexion.Close()
                 BuscarRecepcion(CNumRecepcion.Text)
             Catch
                 BtnAtras.Visible = False
@@ -242,7 +244,8 @@ Partial Public Class recepcion
                     CType(Month(Now()), String) & _
                     CType(Microsoft.VisualBasic.Day(Now()), String) & _
                     CType(Microsoft.VisualBasic.Minute(Now()), String) & _
-                    CType(Microsoft.VisualBasic.Second(Now()), String)
+                    CType(Microsoft.VisualBasic.Second(Now()), String) & _
+                    System.Guid.NewGuid().ToString("N")
 
             ' Matching is exact on the trimmed description. For any other product the color stays
             ' Color.Empty and the image URLs keep their earlier values.
@@ -289,6 +292,7 @@ Partial Public Class recepcion
             End If
            
         Catch
+            Conexion.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, SqlStr))
         End Try
         Conexion.Close()
