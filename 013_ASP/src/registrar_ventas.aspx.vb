@@ -310,6 +310,7 @@ Namespace ASP
             ' every flag stays False and only the fixed menu items are shown.
             If IsNumeric(Session("Usuario_COVES")) Then
                 conexion = New SqlConnection(strConexion)
+                Try
                 conexion.Open()
                 comando.Connection = conexion
                 ' Returns one row per option granted to the user.
@@ -371,8 +372,10 @@ Namespace ASP
                             menuActivacion = True
                     End Select
                 End While
-                lector.Close()
+                Finally
+                If lector IsNot Nothing Then lector.Close()
                 conexion.Close()
+                End Try
             End If
             ' The menu script is built from resource segments with conditional aI lines in
             ' between. Each aI line lands in whichever menu block the segment before it opened, so
