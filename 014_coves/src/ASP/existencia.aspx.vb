@@ -374,6 +374,7 @@ Namespace Global.ASP
             ' stays False, and only the menu entries written unconditionally appear.
             If IsNumeric(Session("Usuario_COVES")) Then
                 ConnSql = New SqlConnection(Conexion)
+                Try
                 ConnSql.Open()
                 CmdSql.Connection = ConnSql
                 Sql = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves " &
@@ -437,9 +438,11 @@ Namespace Global.ASP
                         Menu_Empresa_Info = True
                     End If
                 End While
+                Finally
                 ' The reader is closed before the connection that it reads from.
-                dr.Close()
+                If dr IsNot Nothing Then dr.Close()
                 ConnSql.Close()
+                End Try
             End If
             ' Each WriteUTF8ResourceString call writes a slice of the page's string resource,
             ' given as an offset and a length. The slices run back to back: 15101 + 2180 = 17281,
