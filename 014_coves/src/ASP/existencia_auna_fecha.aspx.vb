@@ -455,6 +455,7 @@ Namespace Global.ASP
             ' stays False. The menu then holds only the entries written unconditionally.
             If IsNumeric(Session("Usuario_COVES")) Then
                 Conn = New SqlConnection(AbrirConexion)
+                Try
                 Conn.Open()
                 ComandoRecordSet.Connection = Conn
                 ' The count subquery is repeated on every returned row. Only the Opcion column is
@@ -520,10 +521,12 @@ Namespace Global.ASP
                             VPrivilegioActivacion = True
                     End Select
                 End While
+                Finally
                 ' Closes the reader before the connection. While the reader is open, the
                 ' connection cannot run another command.
-                rsOpciones.Close()
+                If rsOpciones IsNot Nothing Then rsOpciones.Close()
                 Conn.Close()
+                End Try
             End If
 
             Me.WriteUTF8ResourceString(__w, 1836, 2180, True)
