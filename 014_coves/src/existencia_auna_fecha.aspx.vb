@@ -108,6 +108,7 @@ Public Class existencia_auna_fecha
             DatosExistencias.DataSource = dr
             DatosExistencias.DataBind()
         Catch
+            If conn IsNot Nothing Then conn.Close()
             Response.Redirect(Application.Item("PaginaError") & "?back=-2&err=-1&error=" & encripta.QuitarCambioDeLinea(Err.Description, sSQL))
         Finally
             If dr IsNot Nothing Then dr.Close()
