@@ -259,6 +259,7 @@ Namespace Global.ASP
             Dim opcion120 As Boolean = False
             If IsNumeric(Session("Usuario_COVES")) Then
                 conexion = New SqlConnection(cadenaConexion)
+                Try
                 conexion.Open()
                 comando.Connection = conexion
                 consulta = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
@@ -317,8 +318,10 @@ Namespace Global.ASP
                             opcion120 = True
                     End Select
                 End While
-                lector.Close()
-                conexion.Close()
+                Finally
+                    If lector IsNot Nothing Then lector.Close()
+                    conexion.Close()
+                End Try
             End If
             Me.WriteUTF8ResourceString(__w, 8444, 2180, True)
             If numMenu = 0 And opcion67 Then
