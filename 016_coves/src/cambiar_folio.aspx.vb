@@ -85,6 +85,7 @@ Public Class cambiar_folio
                 RangeValidator1.ErrorMessage = "El Numero de Folio se puede Ajustar entre " & (rs.Item("Maximo") + 1).ToString & " y 2147483647"
                 rs.Close()
             Catch
+                Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, sql))
             Finally
                 con.Close()
             End Try
@@ -122,14 +123,19 @@ Public Class cambiar_folio
         Catch
             Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & encripta.QuitarCambioDeLinea(Err.Description, ""))
         End Try
+        Dim tran As SqlClient.SqlTransaction = Nothing
         '--   ELIMINA TODOS LOS MOVIMIENTOS
         Try
             ' This runs before the insert, so the adjustment row is the only movement left. The
-            ' two statements are not in a transaction. If the insert fails, the table stays empty.
+            ' two statements share one transaction. If the insert fails, closing the connection
+            ' rolls back the delete.
+            tran = con.BeginTransaction()
+            cmd.Transaction = tran
             sql = "Delete TMovs"
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
         Catch
+            con.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, sql))
         End Try
         Try
@@ -159,7 +165,10 @@ Public Class cambiar_folio
             cmd.Parameters.AddWithValue("@NumMov", Session("NumMovCAMBIAR_FOLIO").ToString)
             cmd.CommandText = sql
             cmd.ExecuteNonQuery()
+            tran.Commit()
+            cmd.Transaction = Nothing
         Catch
+            con.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, sql))
         End Try
         ' The same figures are read again so the label, the suggested folio and the validator
