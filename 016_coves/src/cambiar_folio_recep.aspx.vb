@@ -86,7 +86,7 @@ Public Class cambiar_folio_recep
                 Reader.Close()
 
             Catch
-
+                Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + QuitarCambioDeLinea(Err.Description, Cad))
             Finally
                 Con.Close()
             End Try
@@ -119,12 +119,16 @@ Public Class cambiar_folio_recep
         Catch
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application.Item("BD") + ", Servidor: " + Application.Item("Servidor") + "&error=" + QuitarCambioDeLinea(Err.Description, ""))
         End Try
+        Dim tran As SqlTransaction = Nothing
         Try
+            tran = Con.BeginTransaction()
+            Cmd.Transaction = tran
             Cad = "Delete TRecepcion"
             Cmd.CommandText = Cad
             Cmd.ExecuteNonQuery()
 
         Catch
+            Con.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + QuitarCambioDeLinea(Err.Description, Cad))
         End Try
         Try
@@ -134,7 +138,10 @@ Public Class cambiar_folio_recep
             Cmd.Parameters.AddWithValue("@NumRecepcion", Session("NumRecepcionCAMBIAR_FOLIO").ToString)
             Session.Remove("NumRecepcionCAMBIAR_FOLIO")
             Cmd.ExecuteNonQuery()
+            tran.Commit()
+            Cmd.Transaction = Nothing
         Catch
+            Con.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + QuitarCambioDeLinea(Err.Description, Cad))
         End Try
         Try
