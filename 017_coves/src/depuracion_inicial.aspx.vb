@@ -139,6 +139,7 @@ Partial Public Class depuracion_inicial
             ' A failed procedure call is rolled back before redirecting, so no partial purge is
             ' kept.
             Ta.Rollback()
+            CnTemp.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sqlt))
         End Try
         Try
