@@ -469,6 +469,7 @@ Public Class gasolinera_cambiosprecio_cambios_precio_aspx
         ' fixed entries.
         If IsNumeric(Session("Usuario_COVES")) Then
             conexion = New SqlConnection(cadenaConexion)
+            Try
             conexion.Open()
             comando.Connection = conexion
             ' The WHERE condition is on TOpcionesCovesAut, so users without option rows return no
@@ -479,6 +480,7 @@ Public Class gasolinera_cambiosprecio_cambios_precio_aspx
             comando.Parameters.AddWithValue("@NumUsuarioCoves", CDec(Session("Usuario_COVES")))
             lector = comando.ExecuteReader()
             While lector.Read()
+                numPumpNumberEnabler = CInt(lector("PumpNumberEnabler"))
                 ' The comparison is late-bound, so a row matches whether Opcion comes back as a
                 ' number or as text equal to the code. Unknown codes are ignored, and a repeated
                 ' code just sets the same flag again.
@@ -509,8 +511,10 @@ Public Class gasolinera_cambiosprecio_cambios_precio_aspx
                         opcionActivacion = True
                 End Select
             End While
-            lector.Close()
-            conexion.Close()
+            Finally
+                If lector IsNot Nothing Then lector.Close()
+                conexion.Close()
+            End Try
         End If
         ' The menu script is assembled from resource slices with conditional aI(...) entries
         ' between them. Each aI belongs to whichever menu the preceding slice or literal opened.
