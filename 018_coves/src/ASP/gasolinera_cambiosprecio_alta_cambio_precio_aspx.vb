@@ -939,6 +939,7 @@ Public Class gasolinera_cambiosprecio_alta_cambio_precio_aspx
             ado_command.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
             ado_reader = ado_command.ExecuteReader()
             While ado_reader.Read()
+                total_rows = CInt(ado_reader.Item("PumpNumberEnabler"))
                 ' Codes not listed here are ignored, and a repeated code just sets the same flag
                 ' again. Cases compare as strings, so "55" enables price changes while "055" does
                 ' not.
