@@ -70,6 +70,8 @@ Public Class alta_cambio_precio
                 lrReader.Close()
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
+            Finally
+                lcDBConn.Close()
             End Try
             DoDataBind("X")
             CFechaDeEjecucion.Text = Left(Now(), 10)
@@ -78,6 +80,7 @@ Public Class alta_cambio_precio
             If Len(Minute(Now()).ToString()) = 1 Then : CHoraDeEjecucion.Text += "0" & Minute(Now()).ToString()
             Else : CHoraDeEjecucion.Text += Minute(Now()).ToString() : End If
         End If
+        lcDBConn.Close()
         'Put user code to initialize the page here
 
     End Sub
@@ -179,6 +182,8 @@ Public Class alta_cambio_precio
 
         Catch
             Response.Redirect(Application("PaginaError") + "?back=-1&err=28&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
+        Finally
+            lcDBConnection.Close()
         End Try
     End Sub
 
@@ -228,6 +233,7 @@ Public Class alta_cambio_precio
             lcAdd.ExecuteNonQuery()
         Catch
             ltTrans.Rollback()
+            lcDBConn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=129&error=" + encripta.QuitarCambioDeLinea(Err.Description, lsSQL))
         End Try
         Try
@@ -238,6 +244,7 @@ Public Class alta_cambio_precio
             lrReader.Close()
         Catch
             ltTrans.Rollback()
+            lcDBConn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=1007&error=" + encripta.QuitarCambioDeLinea(Err.Description, lsSQL))
         End Try
         Try
@@ -252,6 +259,7 @@ Public Class alta_cambio_precio
             lcAdd.ExecuteNonQuery()
         Catch
             ltTrans.Rollback()
+            lcDBConn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=Alta Cambio de Precio: " + CNumCambioDePrecio.Text + " - " + CFechaDeEjecucion.Text + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, lsSQL))
         End Try
         Try
@@ -261,8 +269,8 @@ Public Class alta_cambio_precio
             Response.Redirect(Application("PaginaError") + "?back=-1&err=501&error=" + encripta.QuitarCambioDeLinea(Err.Description, lsSQL))
         Finally
             lcDBConn.Close()
-            Response.Redirect("/covesR/gasolinera/cambiosprecio/listar_cambios_precio.aspx")
         End Try
+        Response.Redirect("/covesR/gasolinera/cambiosprecio/listar_cambios_precio.aspx")
     End Sub
 
     Private Sub BtnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancelar.Click
