@@ -76,6 +76,8 @@ Public Class listar_cambios_precio
             CRazonSocialES.Text = Trim(DtrLector("RazonSocial"))
             DtrLector.Close()
         Catch
+            If DtrLector IsNot Nothing Then DtrLector.Close()
+            Call CieSQLCon.Close()
             Response.Redirect(CStr(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ConsultaSQL)))
         End Try
         Try
