@@ -933,7 +933,7 @@ Namespace ASP
             forma = ctrl
             ctrl.Name = "forma"
             ctrl.ID = "forma"
-            ctrl.Action = "coves.aspx"
+            ctrl.Action = "estacionservicio.aspx"
             ctrl.Method = "post"
             Dim parser As IParserAccessor = ctrl
             parser.AddParsedSubObject(Me.__BuildControlTitulo())
@@ -992,7 +992,7 @@ Namespace ASP
             Dim cmd As New SqlCommand()
             Dim cn As SqlConnection
             Dim tipoMenu As Integer
-            Dim dr As SqlDataReader
+            Dim dr As SqlDataReader = Nothing
             Dim sql As String
             Dim cadenaConexion As String = Application("Conexion")
             Dim usuarios, cambioPrecios, registroBitacora, activacion, autoservicio, reportesGenerales, reportesPersonalizados, existencias, recepciones, estadoDispensarios, capturarRecepciones, recepcionManual As Boolean
@@ -1011,6 +1011,7 @@ Namespace ASP
             recepcionManual = False
             If IsNumeric(Session("Usuario_COVES")) Then
                 cn = New SqlConnection(cadenaConexion)
+                Try
                 cn.Open()
                 cmd.Connection = cn
                 sql = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
@@ -1045,8 +1046,10 @@ Namespace ASP
                             activacion = True
                     End Select
                 End While
-                dr.Close()
-                cn.Close()
+                Finally
+                    If dr IsNot Nothing Then dr.Close()
+                    cn.Close()
+                End Try
             End If
             Me.WriteUTF8ResourceString(__w, 2388, 2180, True)
             If tipoMenu = 0 And autoservicio Then

@@ -6,7 +6,7 @@
 	</head>
 	<body>
 		<!-- #include File ="~/comunes/menu_arriba.aspx" -->
-		<!-- #include File ="~/comunes/arriba.asp" --><form id="forma" name="forma" action="coves.aspx" method="post" runat="server">
+		<!-- #include File ="~/comunes/arriba.asp" --><form id="forma" name="forma" action="estacionservicio.aspx" method="post" runat="server">
 			<!-- #include File = "~/comunes/session_coves.asp" -->
 			<table class="TablaPrincipal" align="center" id="Table1">
 				<tr>
