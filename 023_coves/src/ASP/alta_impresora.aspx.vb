@@ -209,7 +209,7 @@ Namespace Global.ASP
             ' RegularExpressionValidator, so the IP address is optional.
             __ctrl.ControlToValidate = "CDireccionIP"
             __ctrl.ErrorMessage = "Error"
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "([[a-zA-Z_.\\\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
             Return __ctrl
         End Function
 
@@ -522,6 +522,7 @@ Namespace Global.ASP
             ' stays False and the menu shows only the entries written without a condition.
             If IsNumeric(Session("Usuario_COVES")) Then
                 conn = New SqlConnection(strConexion)
+                Try
                 conn.Open()
                 cmd.Connection = conn
                 strQuery = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
@@ -585,8 +586,10 @@ Namespace Global.ASP
                 End While
                 ' The reader is closed before the connection, since the reader still uses the
                 ' connection until it is closed.
-                rs.Close()
+                Finally
+                If rs IsNot Nothing Then rs.Close()
                 conn.Close()
+                End Try
             End If
             Me.WriteUTF8ResourceString(__w, 14008, 2180, True)
             ' intMenu is not assigned in this method, so it keeps its default of 0 and only
