@@ -238,7 +238,7 @@ Namespace Global.ASP
             ctrl.ID = "RENombreODireccion"
             ctrl.ControlToValidate = "CNombreODireccion"
             ctrl.ErrorMessage = "Error"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "([[a-zA-Z_.\\\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
             Return ctrl
         End Function
 
@@ -602,6 +602,7 @@ Namespace Global.ASP
             ' The permission query runs only when the session holds a number. Otherwise every flag
             ' stays False and the menu shows only its unconditional entries.
             If IsNumeric(Session("Usuario_COVES")) Then
+                Try
                 conexion = New SqlConnection(cadenaConexion)
                 conexion.Open()
                 comando.Connection = conexion
@@ -666,8 +667,10 @@ Namespace Global.ASP
                             opcion120 = True
                     End Select
                 End While
-                lector.Close()
-                conexion.Close()
+                Finally
+                    If lector IsNot Nothing Then lector.Close()
+                    If conexion IsNot Nothing Then conexion.Close()
+                End Try
             End If
             Me.WriteUTF8ResourceString(__w, 1324, 2180, True)
             If nivel = 0 And opcion67 Then
