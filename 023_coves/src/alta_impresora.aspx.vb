@@ -77,9 +77,15 @@ Partial Public Class alta_impresora
                 If Reader IsNot Nothing Then
                     Reader.Close()
                 End If
+                If ConexionCoves IsNot Nothing Then
+                    ConexionCoves.Close()
+                End If
 
             End Try
 
+        End If
+        If ConexionCoves IsNot Nothing Then
+            ConexionCoves.Close()
         End If
 
     End Sub
@@ -105,7 +111,10 @@ Partial Public Class alta_impresora
             Comando.Transaction = TransaccionInsertarNumimpresora
 
         Catch
-
+            If ConexionCoves IsNot Nothing Then
+                ConexionCoves.Close()
+            End If
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
 
         End Try
         'TERMINA LA CONEXION
@@ -131,6 +140,7 @@ Partial Public Class alta_impresora
             ' Any failure of the first insert is reported as a duplicate printer. The rollback
             ' comes before the redirect, because the redirect ends the request.
             TransaccionInsertarNumimpresora.Rollback()
+            ConexionCoves.Close()
 
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=La Impresora que quiere dar de Alta ya Existe&error=" + encripta.QuitarCambioDeLinea(Err.Description, Resultado))
             '  Comando de registro de bitacora 
@@ -149,6 +159,7 @@ Partial Public Class alta_impresora
 
         Catch
             TransaccionInsertarNumimpresora.Rollback()
+            ConexionCoves.Close()
 
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Resultado))
 
