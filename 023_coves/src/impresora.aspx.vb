@@ -104,7 +104,14 @@ Public Class impresora
                 If myDataReader IsNot Nothing Then
                     myDataReader.Close()
                 End If
+                If Conn IsNot Nothing Then
+                    Conn.Close()
+                End If
             End Try
+        End If
+
+        If Conn IsNot Nothing Then
+            Conn.Close()
         End If
 
     End Sub
@@ -131,6 +138,10 @@ Public Class impresora
             oDataAdapter.Connection = Conn
             oDataAdapter.Transaction = oTransaction
         Catch
+            If Conn IsNot Nothing Then
+                Conn.Close()
+            End If
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=0&ref=Base Datos: " & Application("BD") & ", Servidor: " & Application("Servidor") & "&error=" & encripta.QuitarCambioDeLinea(Err.Description, ""))
         End Try
 
 
@@ -162,6 +173,7 @@ Public Class impresora
             oDataAdapter.ExecuteNonQuery()
         Catch
             oTransaction.Rollback()
+            Conn.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, strSQL))
         End Try
 
@@ -178,6 +190,7 @@ Public Class impresora
             oDataAdapter.ExecuteNonQuery()
         Catch
             oTransaction.Rollback()
+            Conn.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, strSQL))
         End Try
 
