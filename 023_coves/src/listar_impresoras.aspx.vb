@@ -153,6 +153,7 @@ Partial Public Class listar_impresoras
             cm.ExecuteNonQuery()
         Catch
             tran.Rollback()
+            Cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=200&ref=" + CNumImpresora.Text.ToString())
         End Try
 
@@ -167,7 +168,8 @@ Partial Public Class listar_impresoras
             cm.ExecuteNonQuery()
         Catch
             tran.Rollback()
-            Response.Redirect(Application("PaginaError") + "?back=-2&err=118&ref=&error=" + Err.Description + "&sql" + Sql)
+            Cn.Close()
+            Response.Redirect(Application("PaginaError") + "?back=-2&err=118&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
 
         Try
