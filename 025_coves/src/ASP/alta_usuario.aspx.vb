@@ -114,7 +114,7 @@ Namespace Global.ASP
             ' expression also matches an empty string, and the validator skips empty input anyway,
             ' so an empty field is caught only by VNombre. The class allows letters, ñ and
             ' accented vowels, digits, whitespace, '[', and _ . - # @ +.
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return __ctrl
         End Function
 
@@ -152,7 +152,7 @@ Namespace Global.ASP
             __ctrl.ID = "REClave2"
             __ctrl.ErrorMessage = "Error"
             __ctrl.ControlToValidate = "CClave2"
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             CType(__ctrl, IAttributeAccessor).SetAttribute("style", "Z-INDEX: 0")
             Return __ctrl
         End Function
@@ -187,7 +187,7 @@ Namespace Global.ASP
             __ctrl.ID = "RESobreNombre"
             __ctrl.ErrorMessage = "Error"
             __ctrl.ControlToValidate = "CSobreNombre2"
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return __ctrl
         End Function
 
@@ -222,7 +222,7 @@ Namespace Global.ASP
             __ctrl.ID = "REClave3"
             __ctrl.ErrorMessage = "Error"
             __ctrl.ControlToValidate = "CClave3"
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             CType(__ctrl, IAttributeAccessor).SetAttribute("style", "Z-INDEX: 0")
             Return __ctrl
         End Function
@@ -501,6 +501,7 @@ Namespace Global.ASP
             ' exit items, then appear.
             If IsNumeric(Session("Usuario_COVES")) Then
                 con_m = New SqlClient.SqlConnection(Conexion)
+                Try
                 con_m.Open()
                 cmdOpcond.Connection = con_m
 
@@ -570,8 +571,10 @@ Namespace Global.ASP
                 End While
                 ' The reader is closed before its connection, so the connection is not closed
                 ' while a reader is still open on it.
-                rsOpc.Close()
+                Finally
+                If rsOpc IsNot Nothing Then rsOpc.Close()
                 con_m.Close()
+                End Try
             End If
 
             Me.WriteUTF8ResourceString(__w, 22335, 2180, True)
