@@ -882,6 +882,7 @@ Public Class usuarios_usuario_aspx
         ' written.
         If IsNumeric(Session("Usuario_COVES")) Then
             ConexionCoves = New SqlConnection(strConexion)
+            Try
             ConexionCoves.Open()
             cmd.Connection = ConexionCoves
             ' The WHERE clause filters on TOpcionesCovesAut, so a user with no authorized options
@@ -954,8 +955,10 @@ Public Class usuarios_usuario_aspx
                         TienedesbloUsuario = True
                 End Select
             Loop
-            rs.Close()
+            Finally
+            If rs IsNot Nothing Then rs.Close()
             ConexionCoves.Close()
+            End Try
         End If
         ' The resource chunks and the direct writes form one script in a fixed order. Moving a
         ' conditional write to another place changes which menu it lands in.
