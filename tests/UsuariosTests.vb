@@ -75,10 +75,11 @@ Public Class UsuariosTests
         Assert.Contains("coves.aspx", Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave2").Url)
     End Sub
 
-    ' With no option chosen alta_usuario inserts the option '', which SQL Server reads as 0: the user is saved.
+    ' With no option chosen the user is saved with no option row.
     <Fact>
     Public Sub UsuarioSinOpcionesSeGuarda()
-        CrearUsuario("Zz Prueba sin opciones", "", "clave1")
+        Dim Nuevo = CrearUsuario("Zz Prueba sin opciones", "", "clave1")
+        Assert.Equal(0, CInt(Datos.Ejecutar("Select Count(*) From TOpcionesCovesAut Where NumUsuarioCoves = (Select NumUsuarioCoves From TUsuariosCoves Where SobreNombre = @p0)", Nuevo)))
     End Sub
 
     ' Without option 43 the list shows no way to open a user, and without 42 (Enumerados.PuedeCavesE.

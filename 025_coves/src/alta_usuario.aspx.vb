@@ -99,6 +99,7 @@ Partial Public Class alta_usuario
     End Sub
 
     Private Sub BtnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAceptar.Click
+        If Not Page.IsValid Then Exit Sub
 
         Dim Conn As SqlConnection = Nothing
         Dim Cmd As New SqlCommand
@@ -109,6 +110,7 @@ Partial Public Class alta_usuario
         Dim NumDatos As Integer
         Dim Datos As Array
         Dim Maximo As Integer
+        Try
         Try
             Conn = New SqlConnection(CadConexion)
             Conn.Open()
@@ -140,11 +142,12 @@ Partial Public Class alta_usuario
             Transaccion.Rollback()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
-        Datos = Split(Request("OpcionesAut"), ",")
+        Datos = CStr(Request("OpcionesAut") & "").Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
         For NumDatos = 0 To Datos.Length - 1
             Try
-                Sql = "Insert Into TOpcionesCovesAut Values (" & Maximo.ToString & ", @Opcion)"
+                Sql = "Insert Into TOpcionesCovesAut Select Distinct " & Maximo.ToString & ", Opcion From TOpcionesCovesAut Where NumUsuarioCoves = @Creador And Opcion = @Opcion"
                 Cmd.CommandText = Sql
+                Cmd.Parameters.AddWithValue("@Creador", Session("Usuario_COVES"))
                 Cmd.Parameters.AddWithValue("@Opcion", Datos.GetValue(NumDatos).ToString)
                 Cmd.ExecuteNonQuery()
                 Cmd.Parameters.Clear()
@@ -172,5 +175,10 @@ Partial Public Class alta_usuario
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         Response.Redirect("/covesR/usuarios/listar_usuarios.aspx")
+        Finally
+            If Conn IsNot Nothing Then
+                Conn.Close()
+            End If
+        End Try
     End Sub
 End Class
