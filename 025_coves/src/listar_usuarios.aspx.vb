@@ -94,13 +94,18 @@ Partial Public Class listar_usuarios
         Try
             Sql = "Select RazonSocial, Siglas, RFC, ClavePemex From TEstaciones Where NumEs = @NumEs"
             Command.CommandText = Sql
-            Command.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
+            If Session("NumEs") Is Nothing Then
+                Command.Parameters.AddWithValue("@NumEs", DBNull.Value)
+            Else
+                Command.Parameters.AddWithValue("@NumEs", Session("NumEs").ToString)
+            End If
             dr = Command.ExecuteReader()
-            dr.Read()
-            LRazonSocial.Text = dr.Item("RazonSocial")
-            LSiglas.Text = dr.Item("Siglas")
-            LRFC.Text = dr.Item("RFC")
-            LClavePemex.Text = dr.Item("ClavePemex")
+            If dr.Read() Then
+                LRazonSocial.Text = dr.Item("RazonSocial")
+                LSiglas.Text = dr.Item("Siglas")
+                LRFC.Text = dr.Item("RFC")
+                LClavePemex.Text = dr.Item("ClavePemex")
+            End If
             dr.Close()
 
             For ListItem = 0 To DatosUsuarios.Items.Count - 1
