@@ -49,6 +49,10 @@ Public Class UsuariosTests
         Dim Num = Regex.Match(n.Url, "usuario\.aspx\?NumUsuario=(\d+)").Groups(1).Value
         Assert.NotEqual("", Num)
         n.Publicar("BtnModificar", "Modificar")
+        ' New passwords that differ are not saved: the page stays and the old password still signs in.
+        n.Publicar("CClave2", "clave2", "CClave3", "clave3", "OpcionesAut", "55", "BtnGuardar", "Guardar")
+        Assert.DoesNotContain("usuarios/listar_usuarios.aspx", n.Url)
+        Assert.Contains("alta_cambio_precio.aspx", Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave1").Url)
         n.Publicar("CClave2", "clave2", "CClave3", "clave2", "OpcionesAut", "55", "BtnGuardar", "Guardar")
         Assert.Contains("usuarios/listar_usuarios.aspx", n.Url)
         Assert.Contains("coves.aspx", Entrar("gasolinera/cambiosprecio/alta_cambio_precio.aspx", Nuevo, "clave1").Url)

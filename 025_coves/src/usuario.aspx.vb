@@ -128,6 +128,7 @@ Public Class usuario
                 CNumDespachador.DataBind()
                 dr.Close()
             Catch ex As Exception
+                conn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
             End Try
 
@@ -144,6 +145,7 @@ Public Class usuario
                 LClavePemex.Text = dr("ClavePemex")
                 dr.Close()
             Catch
+                conn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
             End Try
 
@@ -161,7 +163,7 @@ Public Class usuario
 
                 CNombre.Text = Trim(dr("Nombre"))
                 CSobreNombreCoves.Text = Trim(dr("SobreNombre"))
-                CClaveAntiguaReal.Text = Trim(dr("Clave"))
+                CClaveAntiguaReal.Text = ""
 
                 If dr("TipoUsuarioCOVES") = 0 Then
                     chkManejoAutoservicio.Checked = False
@@ -176,6 +178,7 @@ Public Class usuario
                 dr.Close()
 
             Catch
+                conn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
 
             End Try
@@ -202,6 +205,7 @@ Public Class usuario
                     OpcionesAutC.Items.Add(item)
                 End While
             Catch
+                conn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=172&ref=Usuario: " + CNumUsuarioCoves.Text + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
             Finally
                 dr.Close()
@@ -223,6 +227,7 @@ Public Class usuario
                     OpcionesAut.Items.Add(txa)
                 End While
             Catch
+                conn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-2&err=172&ref=Opciones Autorizadas del Usuario Modificado&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
             Finally
                 dr.Close()
@@ -252,7 +257,7 @@ Public Class usuario
             End Try
 
         Else
-            If Request.Form("hid_f") = "1" Then
+            If Request.Form("hid_f") = "1" AndAlso BtnEliminar.Visible Then
                 Request.Form("hid_f").Replace("1", "0")
                 ' Usuario ratifica la tarea a Eliminar
                 Call EliminarUsuario()
@@ -279,6 +284,7 @@ Public Class usuario
     End Sub
 
     Private Sub BtnGuardar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGuardar.Click
+        If Not Page.IsValid Then Exit Sub
 
 
         Dim conn As SqlConnection = Nothing
@@ -300,8 +306,9 @@ Public Class usuario
             Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
         End Try
 
+        Dim ClaveNueva As String = ""
         If CClave2.Text <> "" Then
-            CClaveAntiguaReal.Text = encripta.encriptar(CClave3.Text)
+            ClaveNueva = encripta.encriptar(CClave3.Text)
         End If
 
         If chkManejoAutoservicio.Checked Then
@@ -312,12 +319,12 @@ Public Class usuario
         Try
             comm.Parameters.AddWithValue("@Nombre", CNombre.Text)
             comm.Parameters.AddWithValue("@SobreNombre", CSobreNombreCoves.Text)
-            comm.Parameters.AddWithValue("@Clave", CClaveAntiguaReal.Text)
+            comm.Parameters.AddWithValue("@Clave", ClaveNueva)
             comm.Parameters.AddWithValue("@NumUsuario", CNumUsuarioCoves.Text)
             strSql = "Update TUsuariosCoves Set  " & _
             " Nombre = @Nombre," & _
             " SobreNombre = @SobreNombre," & _
-            " Clave = @Clave," & _
+            " Clave = CASE WHEN @Clave = '' THEN Clave ELSE @Clave END," & _
             " TipoUsuarioCOVES = " & TipoUsuarioCOVES.ToString & _
             " Where NumUsuarioCoves = @NumUsuario"
 
@@ -325,6 +332,7 @@ Public Class usuario
             comm.ExecuteNonQuery()
         Catch
             sqlTransaccion.Rollback()
+            conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=El Numero de Tanque no pude ser Modificaco, <br />ya que hay registros relacionados con el&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
         End Try
 
@@ -340,14 +348,19 @@ Public Class usuario
         End If
 
 
-        strSql = "Select Opcion From TOpcionesCovesAut Where NumUsuarioCoves = @NumUsuario"
-        comm.CommandText = strSql
-        dr = comm.ExecuteReader()
+        Try
+            strSql = "Select Opcion From TOpcionesCovesAut Where NumUsuarioCoves = @NumUsuario"
+            comm.CommandText = strSql
+            dr = comm.ExecuteReader()
 
-        While dr.Read()
-            OpcionesAutorizadas += dr("Opcion").ToString + ","
-        End While
-        dr.Close()
+            While dr.Read()
+                OpcionesAutorizadas += dr("Opcion").ToString + ","
+            End While
+            dr.Close()
+        Catch
+            conn.Close()
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
+        End Try
 
 
         If ArregloOpcAut.Length <> 0 Then
@@ -355,12 +368,17 @@ Public Class usuario
 
                 If (InStr("," & OpcionesAutorizadas, "," & ArregloOpcAut.GetValue(i).ToString & ",")) = 0 Then
                     Try
-                        comm.CommandText = "Insert Into TOpcionesCovesAut Values (@NumUsuario,@Opcion)"
+                        comm.CommandText = "Insert Into TOpcionesCovesAut Select Distinct @Usuario, Opcion From TOpcionesCovesAut Where NumUsuarioCoves = @Editor And Opcion = @Opcion"
+                        comm.Parameters.AddWithValue("@Editor", Session("Usuario_COVES"))
+                        comm.Parameters.AddWithValue("@Usuario", CInt(CNumUsuarioCoves.Text))
                         comm.Parameters.AddWithValue("@Opcion", ArregloOpcAut.GetValue(i).ToString)
                         comm.ExecuteNonQuery()
                         comm.Parameters.RemoveAt("@Opcion")
+                        comm.Parameters.RemoveAt("@Editor")
+                        comm.Parameters.RemoveAt("@Usuario")
                     Catch
                         sqlTransaccion.Rollback()
+                        conn.Close()
                         Response.Redirect(Application("PaginaError") + "?back=-1&err=11900&ref=" + ArregloOpcAut.GetValue(i).ToString + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
                     End Try
                 End If
@@ -377,6 +395,7 @@ Public Class usuario
                 comm.ExecuteNonQuery()
             Catch
                 sqlTransaccion.Rollback()
+                conn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=211&ref=11&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
             End Try
 
@@ -394,6 +413,7 @@ Public Class usuario
                 comm.ExecuteNonQuery()
             Catch
                 sqlTransaccion.Rollback()
+                conn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=211&ref=" + CopiaOpcionesAut.ToString + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
             End Try
         End If
@@ -408,6 +428,7 @@ Public Class usuario
             comm.ExecuteNonQuery()
         Catch
             sqlTransaccion.Rollback()
+            conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
         End Try
 
@@ -479,21 +500,23 @@ Public Class usuario
 
         Try
             comm.Parameters.AddWithValue("@NumUsuario", CNumUsuarioCoves.Text.ToString)
-            strSql = "Update TBitacoraCoves Set NumUsuarioCoves = (SELECT NumUsuarioCOVES FROM TUsuariosCoves WHERE Nombre = 'BORRADO.')" & "Where NumUsuarioCoves = @NumUsuario"
+            strSql = "Update TBitacoraCoves Set NumUsuarioCoves = (SELECT NumUsuarioCOVES FROM TUsuariosCoves WHERE Nombre = 'BORRADO.')" & "Where NumUsuarioCoves = @NumUsuario and @NumUsuario Not In (Select NumUsuarioCoves From TUsuariosCoves Where SobreNombre = 'Administrador')"
             comm.CommandText = strSql
             comm.ExecuteNonQuery()
         Catch
             sqlTransaccion.Rollback()
+            conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
         End Try
 
         Try
             strSql = "Delete TUsuariosCoves " & _
-                     "Where NumUsuarioCOVES = @NumUsuario"
+                     "Where NumUsuarioCOVES = @NumUsuario and NumUsuarioCOVES Not In (Select NumUsuarioCoves From TUsuariosCoves Where SobreNombre = 'Administrador')"
             comm.CommandText = strSql
             comm.ExecuteNonQuery()
         Catch
             sqlTransaccion.Rollback()
+            conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
         End Try
 
@@ -502,6 +525,8 @@ Public Class usuario
         Catch
             sqlTransaccion.Rollback()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
+        Finally
+            conn.Close()
         End Try
 
         Call Salir()
