@@ -460,6 +460,7 @@ Namespace Global.ASP
             Dim permisoActivacion As Boolean = False
             If IsNumeric(Session("Usuario_COVES")) Then
                 connection = New SqlConnection(cadenaConexion)
+                Try
                 connection.Open()
                 command.Connection = connection
                 sql = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
@@ -518,8 +519,10 @@ Namespace Global.ASP
                             permisoActivacion = True
                     End Select
                 End While
-                reader.Close()
-                connection.Close()
+                Finally
+                    If reader IsNot Nothing Then reader.Close()
+                    connection.Close()
+                End Try
             End If
             Me.WriteUTF8ResourceString(__w, 8559, 2180, True)
             If modoMenu = 0 And permisoAutoservicio Then
