@@ -1116,6 +1116,7 @@ Namespace Global.ASP
                 comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 lector = comando.ExecuteReader()
                 While lector.Read()
+                    extra01 = CInt(lector("PumpNumberEnabler"))
                     ' Option values are matched as text against the codes below. A code not listed
                     ' here is read and then ignored, so adding a menu entry needs both a new flag
                     ' and a new Case.
