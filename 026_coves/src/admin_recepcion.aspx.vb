@@ -87,6 +87,8 @@ Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgS
             LClavePemex.Text = CStr(Dr("ClavePemex"))
             Dr.Close()
         Catch
+            If Dr IsNot Nothing Then Dr.Close()
+            Conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
         End Try
 
@@ -294,6 +296,7 @@ Protected Sub AgregarDocumento()
         Cmd.ExecuteNonQuery()
     Catch
         Transaccion.Rollback()
+        Conn.Close()
         Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
     End Try
 
@@ -308,6 +311,7 @@ Protected Sub AgregarDocumento()
         Cmd.ExecuteNonQuery()
     Catch
         Transaccion.Rollback()
+        Conn.Close()
         Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
     End Try
 
@@ -322,6 +326,7 @@ Protected Sub AgregarDocumento()
         Cmd.ExecuteNonQuery()
     Catch
         Transaccion.Rollback()
+        Conn.Close()
         Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
     End Try
 
@@ -376,6 +381,7 @@ Protected Sub MarcarListoParaEnviar()
         Cmd.ExecuteNonQuery()
     Catch
         Transaccion.Rollback()
+        Conn.Close()
         Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
     End Try
 
@@ -466,6 +472,7 @@ Protected Sub Confirm(ByVal Operacion As String)
             Cmd.ExecuteNonQuery()
         Catch
             Transaccion.Rollback()
+            Conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
         End Try
 
@@ -480,6 +487,7 @@ Protected Sub Confirm(ByVal Operacion As String)
             Cmd.ExecuteNonQuery()
         Catch
             Transaccion.Rollback()
+            Conn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSelect))
         End Try
 
