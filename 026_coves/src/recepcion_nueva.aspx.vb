@@ -71,6 +71,7 @@ Public Class recepcion_nueva
                 LClavePemex.Text = sqlread1("ClavePemex")
                 sqlread1.Close()
             Catch
+                sqlconn1.Close()
                 Response.Redirect(Application("PaginaError") & "?back=-2&err=-1&error=" & encripta.QuitarCambioDeLinea(Err.Description, query))
             End Try
             Try
@@ -81,8 +82,10 @@ Public Class recepcion_nueva
                 CNumTanque.DataValueField = "NumTanque"
                 CNumTanque.DataSource = sqlread1
                 CNumTanque.DataBind()
+                sqlread1.Close()
             Catch
             End Try
+            sqlconn1.Close()
             CFechaRecepcion.Text = FormatDateTime(Now, DateFormat.ShortDate)
             CHoraRecepcion.Text = Fechas.Hora4(FormatDateTime(Now, DateFormat.ShortTime))
         End If
@@ -122,6 +125,7 @@ Public Class recepcion_nueva
             sqlcmd1.ExecuteNonQuery()
         Catch
             sqltrans.Rollback()
+            sqlconn1.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&ref=&error=" & encripta.QuitarCambioDeLinea(Err.Description, query))
         End Try
 
@@ -133,6 +137,7 @@ Public Class recepcion_nueva
             sqlread1.Close()
         Catch
             sqltrans.Rollback()
+            sqlconn1.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & encripta.QuitarCambioDeLinea(Err.Description, query))
         End Try
 
@@ -147,6 +152,7 @@ Public Class recepcion_nueva
             sqlcmd1.ExecuteNonQuery()
         Catch
             sqltrans.Rollback()
+            sqlconn1.Close()
             Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & encripta.QuitarCambioDeLinea(Err.Description, query))
         End Try
 
