@@ -690,6 +690,7 @@ Namespace Global.ASP
             ' every Opcion flag stays False, and the menu shows only its fixed items.
             If IsNumeric(Session("Usuario_COVES")) Then
                 conn = New SqlConnection(conexion)
+                Try
                 conn.Open()
                 cmd.Connection = conn
                 strSql = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
@@ -750,8 +751,10 @@ Namespace Global.ASP
                             Opcion120 = True
                     End Select
                 End While
-                reader.Close()
-                conn.Close()
+                Finally
+                    If reader IsNot Nothing Then reader.Close()
+                    conn.Close()
+                End Try
             End If
             ' The string resource is read in consecutive slices, each offset being the previous
             ' offset plus its length: 0+729=729, 729+415=1144, 1144+337=1481, 1481+2180=3661, and
