@@ -754,6 +754,7 @@ Namespace Global.ASP
             Autoservicio = False
             If IsNumeric(Session("Usuario_COVES")) Then
                 BD1 = New SqlConnection(StrConexion)
+                Try
                 BD1.Open()
                 CMD1.Connection = BD1
                 StrSql1 = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
@@ -812,8 +813,10 @@ Namespace Global.ASP
                             Existencia_a_una_fecha = True
                     End Select
                 End While
-                DRA1.Close()
+                Finally
+                If DRA1 IsNot Nothing Then DRA1.Close()
                 BD1.Close()
+                End Try
             End If
             Me.WriteUTF8ResourceString(__w, 20099, 2180, True)
             If Integer_Resultado = 0 And Estacion_Servicio Then
