@@ -98,10 +98,14 @@ Partial Public Class alta_dispensario
                 RBDS = CAdo.ExecuteReader()
                 CTipoDisp.DataSource = RBDS
                 CTipoDisp.DataBind()
-            Catch Exc As Exception
+            Catch
+                CnBDS.Close()
+                Response.Redirect(CStr(Application("PaginaError") + _
+                                 "?back=-1&err=-1&ref=" + _
+                                 "&error=" + encripta.QuitarCambioDeLinea(Err.Description, CBD)))
             Finally
                 ' The reader must be closed before the next ExecuteReader on the same connection.
-                RBDS.Close()
+                If RBDS IsNot Nothing Then RBDS.Close()
             End Try
 
             Try
@@ -112,13 +116,16 @@ Partial Public Class alta_dispensario
                 CNumEs.DataSource = RBDS
                 CNumEs.DataBind()
             Catch
+                CnBDS.Close()
                 Response.Redirect(CStr(Application("PaginaError") + _
                                  "?back=-1&err=-1&ref=" + _
                                  "&error=" + encripta.QuitarCambioDeLinea(Err.Description, CBD)))
             Finally
-                RBDS.Close()
+                If RBDS IsNot Nothing Then RBDS.Close()
             End Try
         End If
+
+        CnBDS.Close()
 
     End Sub
 
@@ -146,6 +153,12 @@ Partial Public Class alta_dispensario
             CAdo.Connection = CnBDS
             CAdo.Transaction = CTraccion
         Catch
+            If CnBDS IsNot Nothing Then CnBDS.Close()
+            Response.Redirect(CStr(Application("PaginaError") + _
+                             "?back=-1&err=0&ref=" + _
+                             "Base Datos: " + Application("BD") + _
+                             ", Servidor: " + Application("Servidor") + _
+                             "&error=" + encripta.QuitarCambioDeLinea(Err.Description, "")))
         End Try
         ' An empty IP is saved as a single space, so anything that reads DireccionIP should trim
         ' it before testing for blank.
@@ -176,6 +189,7 @@ Partial Public Class alta_dispensario
             ' only in the error value. The redirect ends the response, so the audit insert and
             ' commit do not run.
             CTraccion.Rollback()
+            CnBDS.Close()
             Response.Redirect(CStr(Application("PaginaError") + _
                              "?back=-1&err=-1&ref=El Dispensario que quiere dar de Alta ya Existe" + _
                              "&error=" + encripta.QuitarCambioDeLinea(Err.Description, CBD)))
@@ -197,6 +211,7 @@ Partial Public Class alta_dispensario
             CAdo.ExecuteNonQuery()
         Catch
             CTraccion.Rollback()
+            CnBDS.Close()
             Response.Redirect(CStr(Application("PaginaError") + _
                              "?back=-1&err=-1&ref=" + _
                              "&error=" + encripta.QuitarCambioDeLinea(Err.Description, CBD)))
