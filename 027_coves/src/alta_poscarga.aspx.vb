@@ -80,6 +80,8 @@ Partial Public Class alta_poscarga
                 CProducto2.SelectedIndex = 0
                 CProducto3.SelectedIndex = 0
             Catch
+                If dr IsNot Nothing Then dr.Close()
+                If cn IsNot Nothing Then cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ssql))
             End Try
 
@@ -93,6 +95,7 @@ Partial Public Class alta_poscarga
                 dr.Close()
                 cm.Parameters.Clear()
             Catch
+                cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ssql))
             End Try
 
@@ -105,6 +108,7 @@ Partial Public Class alta_poscarga
                 dr.Close()
                 CModoOperacion.SelectedIndex = CModoOperacion.Items.IndexOf(CModoOperacion.Items.FindByText("COVES          "))
             Catch
+                cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ssql))
             End Try
             If cn IsNot Nothing Then
@@ -132,6 +136,8 @@ Partial Public Class alta_poscarga
             cm.Connection = cn
             cm.Transaction = tr
         Catch
+            If cn IsNot Nothing Then cn.Close()
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
         End Try
         If CNumManguera1.Text = "" Then
             CNumManguera1.Text = "0"
@@ -153,7 +159,9 @@ Partial Public Class alta_poscarga
             ClvePemex = dr.Item("ClavePemex")
             dr.Close()
         Catch
+            If dr IsNot Nothing Then dr.Close()
             tr.Rollback()
+            cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ssql))
         End Try
 
@@ -168,6 +176,7 @@ Partial Public Class alta_poscarga
             dr.Close()
         Catch
             tr.Rollback()
+            cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ssql))
         End Try
 
@@ -182,6 +191,7 @@ Partial Public Class alta_poscarga
             dr.Close()
         Catch
             tr.Rollback()
+            cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ssql))
         End Try
 
@@ -196,6 +206,7 @@ Partial Public Class alta_poscarga
             dr.Close()
         Catch
             tr.Rollback()
+            cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ssql))
         End Try
 
@@ -222,6 +233,7 @@ Partial Public Class alta_poscarga
             cm.ExecuteNonQuery()
         Catch
             tr.Rollback()
+            cn.Close()
             Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ssql))
         End Try
         tag = "Alta CliPem" + Trim(ClvePemex) + " Dis" + Trim(CNumDispensario.Text) + " Man" + Trim(CNumManguera1.Text) + " Prod1 " + Trim(ClvePemexProd1) + " tot1 0.0 Man" + Trim(CNumManguera2.Text) + " Prod2 " + Trim(ClvePemexProd2) + " tot2 0.0 Man" + Trim(CNumManguera3.Text) + " Prod3 " + Trim(ClvePemexProd3) + " tot3 0.0"
@@ -237,6 +249,7 @@ Partial Public Class alta_poscarga
                 cm.ExecuteNonQuery()
             Catch
                 tr.Rollback()
+                cn.Close()
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=118&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, ssql))
             End Try
             Try
