@@ -95,9 +95,11 @@ Public Class DispensariosTests
         Dim n = Entrar()
         CrearDispensario(n, 94, "DISP PRUEBA 94")
         AgregarPosicion(n, 94, 84, "POS PRUEBA 84")
-        n.Publicar("__EVENTTARGET", Enlace(n.Html, "POS PRUEBA 84", "Eliminar"))
+        ' A number typed into the dispenser box but not saved does not change the page the delete goes back to.
+        n.Publicar("__EVENTTARGET", Enlace(n.Html, "POS PRUEBA 84", "Eliminar"), "CNumDispensario", "95")
         Assert.Contains("confirm(", n.Html)
         n.Publicar("hid_f", "1")
+        Assert.Contains("dispensario.aspx?NumDispensario=94&", n.Url)
         Assert.DoesNotContain("POS PRUEBA 84", n.Html)
         Assert.Equal(0, CInt(Datos.Ejecutar("Select Count(*) From TPosCarga Where NumEs = 1 and NumPosCarga = 84")))
         n.Abrir(Config & "listar_dispensarios.aspx")

@@ -81,7 +81,7 @@ Partial Class dispensario
             Catch ex As Exception
 
             Finally
-                DrMaster.Close()
+                If DrMaster IsNot Nothing Then DrMaster.Close()
             End Try
             Try
                 Cadena = "Select NumDispensario, NumEs, Descripcion, DireccionIP, MAC, TipoDisp " & _
@@ -99,7 +99,8 @@ Partial Class dispensario
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&ref=&error=" + QuitarCambioDeLinea(Err.Description, Cadena))
             Finally
-                DrMaster.Close()
+                If DrMaster IsNot Nothing Then DrMaster.Close()
+                ConMaster.Close()
             End Try
             Try
 
@@ -116,6 +117,7 @@ Partial Class dispensario
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=165" + "&ref=Numero de Empresa: " + i.ToString + "&error=" + QuitarCambioDeLinea(Err.Description, Cadena))
             End Try
         Else
+            ConMaster.Close()
             If Request.Form("hid_f") = "1" Then
                 'Eliminar Registro
                 Request.Form("hid_f").Replace("1", "0")
@@ -177,6 +179,7 @@ Partial Class dispensario
             Cmd.Connection = Con
             Cmd.Transaction = Trans
         Catch
+            Response.Redirect(Application("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application("BD") + ", Servidor: " + Application("Servidor") + "&error=" + QuitarCambioDeLinea(Err.Description, ""))
         End Try
 
         If CDireccionIP.Text = "" Then
@@ -286,7 +289,7 @@ Partial Class dispensario
             Cmd.ExecuteNonQuery()
         Catch
             Trans.Rollback()
-            Response.Redirect(Application("PaginaError") + "?back=-2&err=118&ref=&error=" + Err.Description & "&sql" & Cadena)
+            Response.Redirect(Application("PaginaError") + "?back=-2&err=118&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Cadena))
         End Try
         'Commit
         Try
@@ -298,7 +301,7 @@ Partial Class dispensario
             Con.Close()
         End Try
 
-        Response.Redirect("/covesR/gasolinera/configdispensarios/dispensario.aspx" & "?NumDispensario=" + CNumDispensario.Text + "&NumEs=" + CNumEs.Text)
+        Response.Redirect("/covesR/gasolinera/configdispensarios/dispensario.aspx" & "?NumDispensario=" + CNumDispensarioAnt.Text + "&NumEs=" + CNumEs.Text)
 
     End Sub
 
