@@ -149,6 +149,7 @@ Public Class listar_dispensarios1
             oCommand.ExecuteNonQuery()
         Catch
             oTrans.Rollback()
+            oConnection.Close()
             Response.Redirect(Application("PaginaError") + "?back=-2&err=200&ref=" + CNumDispensario.Text.ToString)
         End Try
 
@@ -163,7 +164,8 @@ Public Class listar_dispensarios1
             oCommand.ExecuteNonQuery()
         Catch
             oTrans.Rollback()
-            Response.Redirect(Application("PaginaError") + "?back=-2&err=118&ref=" + "&error=" + Err.Description + "&sql" + strSql)
+            oConnection.Close()
+            Response.Redirect(Application("PaginaError") + "?back=-2&err=118&ref=" + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, strSql))
         End Try
 
         Try
@@ -224,6 +226,9 @@ Public Class listar_dispensarios1
                 Mensaje.alert("Archivos Generados")
             Catch
                 Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
+            Finally
+                If Not DataReaderMangueras Is Nothing Then DataReaderMangueras.Close()
+                If Not oConnection Is Nothing Then oConnection.Close()
             End Try
             '*************************************************************PRUEBA
         End If
