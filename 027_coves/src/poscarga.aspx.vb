@@ -100,6 +100,7 @@ Partial Public Class poscarga
                 CProducto2.SelectedIndex = 1
                 CProducto3.SelectedIndex = 2
             Catch
+                conn.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
             End Try
             'Combo NumImpresora
@@ -113,6 +114,7 @@ Partial Public Class poscarga
                 CNumImpresora.DataBind()
                 dtr.Close()
             Catch
+                conn.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
             End Try
             ' Combo ModoOperacion
@@ -125,6 +127,7 @@ Partial Public Class poscarga
                 dtr.Close()
                 CModoOperacion.SelectedIndex = CModoOperacion.Items.IndexOf(CModoOperacion.Items.FindByText("COVES          "))
             Catch
+                conn.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
             End Try
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -178,8 +181,11 @@ Partial Public Class poscarga
                     LManguera3.Visible = False
                 End Try
             Catch
+                conn.Close()
                 Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
             End Try
+            dtr.Close()
+            conn.Close()
         End If
         'Introducir aquí el código de usuario para inicializar la página
     End Sub
@@ -210,6 +216,8 @@ Partial Public Class poscarga
             comm_A.Connection = conn
             comm_A.Transaction = trans
         Catch
+            If conn IsNot Nothing Then conn.Close()
+            Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=0&ref=Base Datos: " + Application.Item("BD") + ", Servidor: " + Application.Item("Servidor") + "&error=" + encripta.QuitarCambioDeLinea(Err.Description, ""))
         End Try
         Try
             Sql = "Select ClavePemex From TEstaciones Where NumEs = @NumEs"
@@ -222,6 +230,7 @@ Partial Public Class poscarga
             dtr.Close()
         Catch
             trans.Rollback()
+            conn.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         Try
@@ -235,6 +244,7 @@ Partial Public Class poscarga
             dtr.Close()
         Catch
             trans.Rollback()
+            conn.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         Try
@@ -248,6 +258,7 @@ Partial Public Class poscarga
             dtr.Close()
         Catch
             trans.Rollback()
+            conn.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         Try
@@ -261,6 +272,7 @@ Partial Public Class poscarga
             dtr.Close()
         Catch
             trans.Rollback()
+            conn.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         Try
@@ -320,6 +332,7 @@ Partial Public Class poscarga
             dtr.Close()
         Catch
             trans.Rollback()
+            conn.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         Try
@@ -359,6 +372,7 @@ Partial Public Class poscarga
             comm_A.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            conn.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=-1&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         MensajeBit = "Modif CliPem" & Trim(ClavePemex) & _
@@ -387,6 +401,7 @@ Partial Public Class poscarga
             comm_A.ExecuteNonQuery()
         Catch
             trans.Rollback()
+            conn.Close()
             Response.Redirect(Application.Item("PaginaError") + "?back=-1&err=118&ref=&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
         End Try
         Try
