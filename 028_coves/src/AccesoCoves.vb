@@ -50,7 +50,10 @@ Public Class AccesoCoves
             Comando.Connection = BDCoves
 
         Catch ex As System.Exception
-
+            NumUsu = -1
+            SobreN = "-1"
+            TipoUsu = -1
+            Return
         End Try
 
         Try
@@ -68,7 +71,7 @@ Public Class AccesoCoves
         Catch
             'Se verifica que exista el usuario Administrador
             Try
-                ValoresEncontrados.Close()
+                If ValoresEncontrados IsNot Nothing Then ValoresEncontrados.Close()
                 SQLquery = "Select SobreNombre From TUsuariosCoves Where SobreNombre = 'Administrador'"
                 Comando.CommandText = SQLquery
                 Comando.Parameters.Clear()
@@ -80,7 +83,7 @@ Public Class AccesoCoves
                 TipoUsu = -1
                 Bitacora = " Acceso DENEGADO Sistema Coves: " & SobreNombre
             Catch
-                ValoresEncontrados.Close()
+                If ValoresEncontrados IsNot Nothing Then ValoresEncontrados.Close()
                 SQLquery = "Insert Into TUsuariosCoves (Nombre, SobreNombre, Clave, TipoUsuarioCOVES) Values ('Administrador COVES', 'Administrador', '" & encripta.encriptar("ADMIN_PASSWORD_PLACEHOLDER") & "', 0)"
                 Comando.CommandText = SQLquery
                 Comando.ExecuteNonQuery()
@@ -89,7 +92,7 @@ Public Class AccesoCoves
                 Comando.ExecuteNonQuery()
             End Try
         Finally
-            ValoresEncontrados.Close()
+            If ValoresEncontrados IsNot Nothing Then ValoresEncontrados.Close()
         End Try
 
         'Bitacora de acceso al sistema
@@ -120,7 +123,7 @@ Public Class AccesoCoves
             Comando.Connection = BDCoves
 
         Catch ex As System.Exception
-
+            Return
         End Try
 
         Try
