@@ -5,7 +5,7 @@ Public Module Archivos
     'cuando el archivo no existe, lo crea y escribe la cadena, cuando el archivo existe escribe la cadena valor
     ' estructura de la funcion:NombreArchivo=el nombre del archivo, cadena= el texto.
     Public Function EscribirEnArchivo(ByVal NombreArchivo As String, ByVal Cadena As String, ByVal ArchivoNuevo As Boolean) As String
-        Dim fs As FileStream
+        Dim fs As FileStream = Nothing
         Try
             If ArchivoNuevo = True Then
                 fs = File.Open(NombreArchivo, FileMode.CreateNew)
@@ -21,6 +21,8 @@ Public Module Archivos
             End If
         Catch
             Return Err.Description
+        Finally
+            If fs IsNot Nothing Then fs.Close()
         End Try
         Return "OK"
     End Function
