@@ -21,14 +21,14 @@ Public Module Bitacora
 
         ' The header goes only into a new file, so each day's file starts with one header line.
         If Not File.Exists(bitac) Then
-            Dim w As StreamWriter = File.CreateText(bitac)
-            w.WriteLine("Fecha, Accion, Usuario")
-            w.WriteLine(Cadena)
-            w.Close()
+            Using w As StreamWriter = File.CreateText(bitac)
+                w.WriteLine("Fecha, Accion, Usuario")
+                w.WriteLine(Cadena)
+            End Using
         Else
-            Dim w As StreamWriter = New StreamWriter(bitac, True)
-            w.WriteLine(Cadena)
-            w.Close()
+            Using w As StreamWriter = New StreamWriter(bitac, True)
+                w.WriteLine(Cadena)
+            End Using
         End If
 
         Return "OK"
@@ -39,7 +39,7 @@ Public Module Bitacora
         Dim path As String
         ' Folder is joined without a separator, so it must end with one. The file name has no
         ' extension.
-        path = Folder & NumEs.ToString & "\" & Year(Now).ToString & "\" & Mes(Now) & "\" & Dia(Now) & "\" & "BitCoves" & Ano(Now).ToString & Mes(Now).ToString & Dia(Now).ToString
+        path = Folder & PonerCerosIzquierda(NumEs.ToString, 4) & "\" & Year(Now).ToString & "\" & Mes(Now) & "\" & Dia(Now) & "\" & "BitCoves" & Ano(Now).ToString & Mes(Now).ToString & Dia(Now).ToString
         Return path
     End Function
 
