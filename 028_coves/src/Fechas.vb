@@ -79,7 +79,7 @@ Public Module Fechas
         Return FechaGeneracion
     End Function
     Public Function FechaDentro() As String
-        FechaDentro = Year(Now()).ToString + "-" + Mes(Now()).ToString + "-" + Dia(Now()).ToString + " " + Horas(Now()) + ":" + Minutos(Now()) + ":" + Segundos(Now()) + "." + Left(System.DateTime.Now.Millisecond.ToString, 2)
+        FechaDentro = Year(Now()).ToString + "-" + Mes(Now()).ToString + "-" + Dia(Now()).ToString + " " + Horas(Now()) + ":" + Minutos(Now()) + ":" + Segundos(Now()) + "." + Left(System.DateTime.Now.Millisecond.ToString("000"), 2)
         Return FechaDentro
     End Function
     Public Function PonerCerosIzquierda(ByVal Numero As String, ByVal Tamaño As String) As String
