@@ -67,7 +67,7 @@ Public Module Identificador
 
         Select Case Tipo
             Case 1
-                For i = 0 To UBound(TabOfIdentificadores) - 1
+                For i = 0 To UBound(TabOfIdentificadores)
                     If Not Right(Trim(TabOfIdentificadores(i)), 2) = "81" And Not Right(Trim(TabOfIdentificadores(i)), 2) = "09" Then
                         If TabOfIdentificadores(i) = Idenvalidar1 Or (Idenvalidar1 = "" And Idenvalidar2 = "") Then
                             Return TabOfIdentificadores(i)
@@ -75,7 +75,7 @@ Public Module Identificador
                     End If
                 Next
             Case 2
-                For i = 0 To UBound(TabOfIdentificadores) - 1
+                For i = 0 To UBound(TabOfIdentificadores)
                     If TabOfIdentificadores(i) <> Idenvalidar1 And Not Right(Trim(TabOfIdentificadores(i)), 2) = "81" And Not Right(Trim(TabOfIdentificadores(i)), 2) = "09" Then
                         Return TabOfIdentificadores(i)
                     End If
