@@ -93,7 +93,7 @@ Inherits System.Web.UI.WebControls.Image
             mColorGraficas.ToKnownColor.ToString() & _
             "&Ancho=" & Me.Width.Value.ToString() & "&Alto=" & Me.Height.Value.ToString() & _
             "&AnchoBarras=" & mAnchoBarras.ToString() & "&SeparacionEntreBarras=" & _
-            Me.SeparacionEntreBarras.ToString() & "&Pie=" & mPie & "&Encabezado=" & mEncabezado & _
+            Me.SeparacionEntreBarras.ToString() & "&Pie=" & HttpUtility.UrlEncode(mPie) & "&Encabezado=" & HttpUtility.UrlEncode(mEncabezado) & _
             "&mostrarValores=" & mMostrarValores & _
             "&valores=" & vsvalores
         MyBase.Render(writer)
@@ -106,7 +106,7 @@ Inherits System.Web.UI.WebControls.Image
         For index = 0 To mValores.GetUpperBound(0)
             vsCadena &= "_" & mValores(index).ToString()
         Next
-        vsCadena = vsCadena.Substring(1)
+        If vsCadena.Length > 0 Then vsCadena = vsCadena.Substring(1)
         Return vsCadena
     End Function
 
