@@ -68,12 +68,14 @@ Public Module dibujar_tanques
                          anchotanque, Altotanque)
         'Color de la letra
         MiBrocha.Color = Color.Black
+        Dim Letra As New System.Drawing.Font("Verdana", Font)
+        Dim Letra7 As New System.Drawing.Font("Verdana", 7)
         Dim ren As Integer
         For ren = 0 To 10
             Graficos.DrawString( _
                         AjustarDerecha((ren * 10000).ToString, 5) & _
                         "-", _
-                            New Font("Verdana", Font), _
+                            Letra, _
                             MiBrocha, _
                             CInt(ancho * 0.01), CSng(BordeInferior + Altotanque - CInt(valor * ren) - _
                                                      (Font / 2) - 4))
@@ -89,7 +91,7 @@ Public Module dibujar_tanques
                                                          , 10, 10)
         MiBrocha.Color = Color.Black
         Graficos.DrawString("Capacidad: " & VolumenCapacidad.ToString, _
-            New Font("Verdana", Font), MiBrocha, 12, (alto * 0.75) - 3)
+            Letra, MiBrocha, 12, (alto * 0.75) - 3)
 
         'Colocando Recepcion
         MiBrocha.Color = ColorGasolina
@@ -101,7 +103,7 @@ Public Module dibujar_tanques
                                                          10, 10)
         MiBrocha.Color = Color.Black
         Graficos.DrawString(Combustible + ": " & VolumenGasolina.ToString, _
-                                                         New Font("Verdana", Font), MiBrocha, 12, (alto * 0.75) + 15 - 3)
+                                                         Letra, MiBrocha, 12, (alto * 0.75) + 15 - 3)
 
         If VolumenAgua > 0 Then
             MiBrocha.Color = Color.FromArgb(&HA4, &HC8, &HEE)
@@ -113,7 +115,7 @@ Public Module dibujar_tanques
                                                              10, 10)
             MiBrocha.Color = Color.Black
             Graficos.DrawString("Agua: " & VolumenAgua.ToString, _
-                                                             New Font("Verdana", Font), MiBrocha, 12, (alto * 0.75) + 45 - 3)
+                                                             Letra, MiBrocha, 12, (alto * 0.75) + 45 - 3)
 
         End If
 
@@ -139,30 +141,34 @@ Public Module dibujar_tanques
                     10, 10)
         MiBrocha.Color = Color.Black
         Graficos.DrawString("Fondaje: " & VolumenFondaje.ToString, _
-                                                     New Font("Verdana", Font), MiBrocha, 12, (alto * 0.75) + 30 - 3)
+                                                     Letra, MiBrocha, 12, (alto * 0.75) + 30 - 3)
 
 
         'Dibuja el numero de tanque
         MiBrocha.Color = Color.Black
-        Graficos.DrawString(Tanque, New Font("Verdana", Font), MiBrocha, 1, 1)
-        Graficos.DrawString(Fecha, New Font("Verdana", Font), MiBrocha, 1, alto - 12)
+        Graficos.DrawString(Tanque, Letra, MiBrocha, 1, 1)
+        Graficos.DrawString(Fecha, Letra, MiBrocha, 1, alto - 12)
         If Temperatura <> 0 Then
-            Graficos.DrawString("(" & Temperatura.ToString & " °C)", New Font("Verdana", 7), MiBrocha, 1, 20)
+            Graficos.DrawString("(" & Temperatura.ToString & " °C)", Letra7, MiBrocha, 1, 20)
         End If
 
-        If Not Directory.Exists(Folder) Then
-            Try
-                Directory.CreateDirectory(Folder)
-            Catch
-                Return Err.Description
-            End Try
-        End If
-        ImagenCilindro.Save(NombreArchivo, ImageFormat.Jpeg)
-
-        MiBrocha.Dispose()
-        MiPluma.Dispose()
-        Graficos.Dispose()
-        ImagenCilindro.Dispose()
+        Try
+            If Not Directory.Exists(Folder) Then
+                Try
+                    Directory.CreateDirectory(Folder)
+                Catch
+                    Return Err.Description
+                End Try
+            End If
+            ImagenCilindro.Save(NombreArchivo, ImageFormat.Jpeg)
+        Finally
+            Letra.Dispose()
+            Letra7.Dispose()
+            MiBrocha.Dispose()
+            MiPluma.Dispose()
+            Graficos.Dispose()
+            ImagenCilindro.Dispose()
+        End Try
         Return "OK"
     End Function
     Public Function DibujaTanqueRecepciones(ByVal NombreArchivo As String, ByVal Folder As String, ByVal VolumenGasolina As Double, ByVal VolumenAgua As Double, _
@@ -233,19 +239,21 @@ Public Module dibujar_tanques
 
 
         MiBrocha.Color = Color.Black
-        If Not Directory.Exists(Folder) Then
-            Try
-                Directory.CreateDirectory(Folder)
-            Catch
-                Return Err.Description
-            End Try
-        End If
-        ImagenCilindro.Save(NombreArchivo, ImageFormat.Jpeg)
-
-        MiBrocha.Dispose()
-        MiPluma.Dispose()
-        Graficos.Dispose()
-        ImagenCilindro.Dispose()
+        Try
+            If Not Directory.Exists(Folder) Then
+                Try
+                    Directory.CreateDirectory(Folder)
+                Catch
+                    Return Err.Description
+                End Try
+            End If
+            ImagenCilindro.Save(NombreArchivo, ImageFormat.Jpeg)
+        Finally
+            MiBrocha.Dispose()
+            MiPluma.Dispose()
+            Graficos.Dispose()
+            ImagenCilindro.Dispose()
+        End Try
         Return "OK"
     End Function
     Public Function BorrarGraficos(ByVal Folder As String) As String
