@@ -34,6 +34,7 @@ Public Module transfiere_coves
             objComando.Connection = sqlConexion
 
         Catch
+            lector.Close()
             Return "0"
         End Try
 
@@ -50,11 +51,17 @@ Public Module transfiere_coves
 
 
             Catch
+                lector.Close()
+                objComando.Dispose()
+                sqlConexion.Close()
                 Return -1
             End Try
         End While
 
 
+        lector.Close()
+        objComando.Dispose()
+        sqlConexion.Close()
         Return Cadena
 
     End Function
