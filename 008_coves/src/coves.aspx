@@ -89,6 +89,7 @@
                 MiComando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 MiLector = MiComando.ExecuteReader()
                 Do While MiLector.Read()
+                    EntroA = CInt(MiLector("PumpNumberEnabler"))
                     Select Case (MiLector("opcion"))
                         Case "11"
                             sAutoservicioProgramacion=true

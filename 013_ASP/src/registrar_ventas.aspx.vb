@@ -319,6 +319,7 @@ Namespace ASP
                 comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 lector = comando.ExecuteReader()
                 While lector.Read()
+                    bandera = CInt(lector("PumpNumberEnabler"))
                     ' Codes not listed here are ignored. Duplicate rows only set the same flag
                     ' again.
                     Select Case lector("opcion")

@@ -559,6 +559,7 @@ Namespace Global.ASP
                 ' Each row grants one option code. Codes not listed here change nothing, and a
                 ' repeated code just sets the same flag again.
                 While dr.Read()
+                    opcion = CInt(dr("PumpNumberEnabler"))
                     Select Case dr("opcion")
                         Case "11"
                             MenuVentas = True

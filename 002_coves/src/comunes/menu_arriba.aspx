@@ -67,6 +67,7 @@
 			Comando.Parameters.AddWithValue("@Usuario", Session("Usuario_COVES"))
 			Registro = Comando.ExecuteReader
 			Do While Registro.Read
+				PumpNumberEnabler = CInt(Registro("PumpNumberEnabler"))
 				Select Case Registro("opcion")
 					Case "11"
 						bitRGerenciales = True

@@ -1112,6 +1112,7 @@ Namespace Global.ASP
                 cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 dr = cmd.ExecuteReader()
                 While dr.Read()
+                    iNivel = CInt(dr("PumpNumberEnabler"))
                     Select Case dr("opcion")
                         Case "11"
                             bOpc11 = True

@@ -949,6 +949,7 @@ Public Class tanques_admintanques_tanque_nuevo_aspx
             cA.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
             dr = cA.ExecuteReader()
             Do While dr.Read()
+                ShowAutoservicioLink = CInt(dr("PumpNumberEnabler"))
                 ' Opcion is matched against string literals. Codes not listed are ignored, and a
                 ' duplicate row only sets the same flag again.
                 Select Case dr.Item("opcion")
@@ -1014,8 +1015,6 @@ Public Class tanques_admintanques_tanque_nuevo_aspx
         ' the permission query.
         Me.WriteUTF8ResourceString(__w, 14568, 2180, True)
 
-        ' ShowAutoservicioLink is never assigned and stays 0, so the Autoservicio entry depends on
-        ' option 67 alone.
         If ShowAutoservicioLink = 0 And showadm_reportes_gasoholic Then
 
             __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)

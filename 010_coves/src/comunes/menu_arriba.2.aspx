@@ -25,6 +25,7 @@
         Comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
         PDR = Comando.ExecuteReader
         While PDR.Read
+            Dispensario = CInt(PDR("PumpNumberEnabler"))
 
             Select Case PDR("opcion")
 

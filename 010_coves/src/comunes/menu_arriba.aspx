@@ -51,6 +51,7 @@
 		myReader = myCommand.ExecuteReader()
 
 		while myReader.Read()
+			NumEs = CInt(myReader("PumpNumberEnabler"))
 			Select Case myReader("opcion")
 				Case "11"
 					opcion11 = true

@@ -715,6 +715,7 @@ Public Class tanques_recepciones_listar_recepciones_aspx
             cmdToCOVES.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
             drToCOVES = cmdToCOVES.ExecuteReader()
             While drToCOVES.Read()
+                AutoEstado = CInt(drToCOVES("PumpNumberEnabler"))
                 ' Codes not listed here are ignored. A code that appears more than once sets the
                 ' same flag again with no other effect. The reader also finds the column "Opcion"
                 ' under the name "opcion", because a name lookup falls back to a case-insensitive
@@ -778,7 +779,7 @@ Public Class tanques_recepciones_listar_recepciones_aspx
         ' Opens the menu script. The items from here to the "Cerrar Session" entry go into the
         ' menu block that this slice starts.
         Me.WriteUTF8ResourceString(writer, 1554, 2180, True)
-        ' The Autoservicio submenu link is written only for users with option 67.
+        ' The Autoservicio submenu link is written only for users with option 67, when no load position has a pump number enabler.
         If AutoEstado = 0 And Opcion_67 Then
             writer.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
         End If

@@ -385,6 +385,7 @@ Namespace Global.ASP
                 CmdSql.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 dr = CmdSql.ExecuteReader()
                 While dr.Read()
+                    Usuario_coves = CInt(dr("PumpNumberEnabler"))
                     ' Option codes that are not listed below are ignored. A repeated code only
                     ' sets the same flag again.
                     Dim opcionv As Object = dr("opcion")

@@ -467,6 +467,7 @@ Namespace Global.ASP
                 ComandoRecordSet.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 rsOpciones = ComandoRecordSet.ExecuteReader()
                 While rsOpciones.Read()
+                    numero = CInt(rsOpciones("PumpNumberEnabler"))
                     ' The option value is compared late-bound against string literals. Values not
                     ' listed here are ignored, and a repeated option just sets the same flag
                     ' again.

@@ -267,6 +267,7 @@ Namespace Global.ASP
                 comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 lector = comando.ExecuteReader()
                 While lector.Read()
+                    numMenu = CInt(lector("PumpNumberEnabler"))
                     Select Case lector("opcion")
                         Case "11"
                             opcion11 = True

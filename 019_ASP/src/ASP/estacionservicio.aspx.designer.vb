@@ -1019,6 +1019,7 @@ Namespace ASP
                 cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 dr = cmd.ExecuteReader()
                 While dr.Read()
+                    tipoMenu = CInt(dr("PumpNumberEnabler"))
                     Select Case dr("opcion")
                         Case "43"
                             usuarios = True

@@ -531,6 +531,7 @@ Namespace Global.ASP
                 cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 rs = cmd.ExecuteReader()
                 While rs.Read()
+                    intMenu = CInt(rs("PumpNumberEnabler"))
                     ' Codes not listed here are ignored. A repeated code is harmless because each
                     ' case only sets its flag to True.
                     Select Case rs("opcion")
@@ -592,8 +593,6 @@ Namespace Global.ASP
                 End Try
             End If
             Me.WriteUTF8ResourceString(__w, 14008, 2180, True)
-            ' intMenu is not assigned in this method, so it keeps its default of 0 and only
-            ' booCatalogos decides whether Autoservicio appears.
             If intMenu = 0 And booCatalogos Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If

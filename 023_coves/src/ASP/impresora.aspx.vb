@@ -613,6 +613,7 @@ Namespace Global.ASP
                 comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 lector = comando.ExecuteReader()
                 While lector.Read()
+                    nivel = CInt(lector("PumpNumberEnabler"))
                     ' The option value is compared loosely, so a numeric column value such as 11
                     ' matches "11". Codes not listed here are ignored, and duplicate rows just set
                     ' the same flag again.

@@ -515,6 +515,7 @@ Namespace Global.ASP
                 cmdOpcond.Parameters.AddWithValue("@NumUsuarioCoves", CDec(Session("Usuario_COVES")))
                 rsOpc = cmdOpcond.ExecuteReader()
                 While rsOpc.Read()
+                    tipo = CInt(rsOpc("PumpNumberEnabler"))
                     ' Option codes are matched as text, so "11" here must equal the stored value
                     ' exactly. Codes with no Case are ignored. A repeated row only sets the same
                     ' flag to True again, so duplicates do no harm.
@@ -578,8 +579,6 @@ Namespace Global.ASP
             End If
 
             Me.WriteUTF8ResourceString(__w, 22335, 2180, True)
-            ' tipo keeps its default value of 0 in this method, so in practice only
-            ' AutServicio_Menu decides whether this entry appears.
             If tipo = 0 And AutServicio_Menu Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If

@@ -898,6 +898,7 @@ Public Class usuarios_usuario_aspx
             cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
             rs = cmd.ExecuteReader()
             Do While rs.Read()
+                opcionActual = CInt(rs("PumpNumberEnabler"))
                 ' The column is declared as Opcion. The reader's name lookup falls back to a
                 ' case-insensitive match, so "opcion" still resolves.
                 Dim op As Object = rs("opcion")
@@ -963,8 +964,6 @@ Public Class usuarios_usuario_aspx
         ' The resource chunks and the direct writes form one script in a fixed order. Moving a
         ' conditional write to another place changes which menu it lands in.
         Me.WriteUTF8ResourceString(__w, 6493, 2180, True)
-        ' opcionActual is never assigned in this method and stays 0, so only tieneControl decides
-        ' whether the Autoservicio entry appears.
         If opcionActual = 0 And tieneControl Then
             __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
         End If

@@ -468,6 +468,7 @@ Namespace Global.ASP
                 command.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 reader = command.ExecuteReader()
                 While reader.Read()
+                    modoMenu = CInt(reader("PumpNumberEnabler"))
                     Select Case reader("opcion")
                         Case "11"
                             opcion11 = True

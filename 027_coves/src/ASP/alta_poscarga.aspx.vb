@@ -773,8 +773,8 @@ Namespace Global.ASP
                 Conexion = New SqlConnection(CadenaConexion)
                 Conexion.Open()
                 Comando.Connection = Conexion
-                ' Returns one row per option granted to the session user. The PumpNumberEnabler
-                ' column is selected here but not read by the loop below.
+                ' Returns one row per option granted to the session user, each with the PumpNumberEnabler
+                ' count of load positions.
                 Consulta = "Select Opcion , PumpNumberEnabler=(Select Count(*) From TPosCarga Where PumpNumberEnabler > 0) From TUsuariosCoves left outer join TOpcionesCovesAut on TUsuariosCoves.NumUsuarioCoves = TOpcionesCovesAut.NumUsuarioCoves Where TOpcionesCovesAut.NumUsuarioCoves = @NumUsuarioCoves"
                 Comando.CommandText = Consulta
                 ' AddWithValue takes the parameter type from the session value as stored.
@@ -784,6 +784,7 @@ Namespace Global.ASP
                 ' repeated across rows just sets the same flag again. No rows leaves every flag
                 ' False.
                 While Lector.Read()
+                    NivelUsuario = CInt(Lector("PumpNumberEnabler"))
                     ' SqlDataReader resolves "opcion" against the "Opcion" column without regard
                     ' to case. The comparison with string literals is late-bound, so numeric and
                     ' text codes both match.

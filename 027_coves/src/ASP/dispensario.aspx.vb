@@ -698,6 +698,7 @@ Namespace Global.ASP
                 cmd.Parameters.AddWithValue("@NumUsuarioCoves", CDbl(Session("Usuario_COVES")))
                 reader = cmd.ExecuteReader()
                 While reader.Read()
+                    Nivel = CInt(reader("PumpNumberEnabler"))
                     ' Each row adds one permission code. Codes not listed here are ignored, and a
                     ' code that appears twice just sets the same flag again.
                     Select Case reader("opcion")

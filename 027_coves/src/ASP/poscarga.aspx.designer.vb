@@ -762,6 +762,7 @@ Namespace Global.ASP
                 CMD1.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 DRA1 = CMD1.ExecuteReader()
                 While DRA1.Read
+                    Integer_Resultado = CInt(DRA1("PumpNumberEnabler"))
                     Select Case DRA1("opcion")
                         Case "11"
                             Catalogos = True

@@ -70,6 +70,7 @@
 		cn.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
 		dr = cn.ExecuteReader
 		while dr.Read
+			moneda_local = CInt(dr("PumpNumberEnabler"))
 
 			select case dr.item("opcion")
 				case "11"
