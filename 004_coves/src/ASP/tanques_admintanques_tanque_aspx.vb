@@ -939,6 +939,7 @@ Namespace Global.ASP
             Dim Opcion110 As Boolean = False
             Dim Opcion109 As Boolean = False
             If IsNumeric(Me.Session("Usuario_COVES")) Then
+              Try
                 Conexion = New System.Data.SqlClient.SqlConnection(StrConexion)
                 Conexion.Open()
                 Comando.Connection = Conexion
@@ -999,8 +1000,10 @@ Namespace Global.ASP
                             Opcion120 = True
                     End Select
                 End While
-                Lector.Close()
-                Conexion.Close()
+              Finally
+                If Lector IsNot Nothing Then Lector.Close()
+                If Conexion IsNot Nothing Then Conexion.Close()
+              End Try
             End If
             Me.WriteUTF8ResourceString(__w, 8362, 2180, True)
             If PumpNumberEnabler = 0 And Opcion67 Then

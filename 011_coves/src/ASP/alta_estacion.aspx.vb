@@ -1206,6 +1206,7 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
         ' then shows only its unconditional entries, such as the separator, Cerrar Session and
         ' Salir.
         If IsNumeric(Session("Usuario_COVES")) Then
+          Try
             Conexion = New SqlConnection(StrConexion)
             Conexion.Open()
             Comando.Connection = Conexion
@@ -1274,8 +1275,10 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
             End While
             ' The reader is closed before its connection. Both are opened only inside this branch,
             ' so they are closed only here.
-            Lector.Close()
-            Conexion.Close()
+          Finally
+            If Lector IsNot Nothing Then Lector.Close()
+            If Conexion IsNot Nothing Then Conexion.Close()
+          End Try
         End If
         ' The resource chunks are read as consecutive slices of one string, each starting where
         ' the previous one ended. For example, 2180 + 2180 = 4360 is where the next chunk begins,

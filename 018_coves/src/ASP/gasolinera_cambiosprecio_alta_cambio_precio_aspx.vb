@@ -928,6 +928,7 @@ Public Class gasolinera_cambiosprecio_alta_cambio_precio_aspx
         ' The query runs only when the session holds something numeric. Otherwise every flag stays
         ' False and only the unconditional menu entries appear.
         If IsNumeric(Session("Usuario_COVES")) Then
+          Try
             ado_coves = New SqlClient.SqlConnection(connCoves)
             ado_coves.Open()
             ado_command.Connection = ado_coves
@@ -995,8 +996,10 @@ Public Class gasolinera_cambiosprecio_alta_cambio_precio_aspx
                 End Select
             End While
             ' The reader is closed before its connection.
-            ado_reader.Close()
-            ado_coves.Close()
+          Finally
+            If ado_reader IsNot Nothing Then ado_reader.Close()
+            If ado_coves IsNot Nothing Then ado_coves.Close()
+          End Try
         End If
         ' The menu script is built from static chunks and conditional aI(...) entries written in
         ' sequence. An entry belongs to whichever menu block the preceding chunk opened, so

@@ -1104,6 +1104,7 @@ Namespace Global.ASP
             ' option flag stays False, and the menu shows only its unconditional entries, such as
             ' the separator, Cerrar Session and Salir.
             If IsNumeric(Session("Usuario_COVES")) Then
+              Try
                 conexion = New SqlConnection(conexionADO)
                 conexion.Open()
                 comando.Connection = conexion
@@ -1173,8 +1174,10 @@ Namespace Global.ASP
                 End While
                 ' The reader is closed before the connection because the connection is still busy
                 ' while the reader is open.
-                lector.Close()
-                conexion.Close()
+              Finally
+                If lector IsNot Nothing Then lector.Close()
+                If conexion IsNot Nothing Then conexion.Close()
+              End Try
             End If
 
             ' This slice and the ones below interleave with the conditional entries. Their offsets

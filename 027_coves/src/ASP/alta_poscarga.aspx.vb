@@ -770,6 +770,7 @@ Namespace Global.ASP
             ' IsNumeric is False for a missing session value, so without a logged-in user no query
             ' runs and every option stays False, leaving out all permission-gated menu items.
             If IsNumeric(Session("Usuario_COVES")) Then
+              Try
                 Conexion = New SqlConnection(CadenaConexion)
                 Conexion.Open()
                 Comando.Connection = Conexion
@@ -839,8 +840,10 @@ Namespace Global.ASP
                             Opcion120 = True
                     End Select
                 End While
-                Lector.Close()
-                Conexion.Close()
+              Finally
+                If Lector IsNot Nothing Then Lector.Close()
+                If Conexion IsNot Nothing Then Conexion.Close()
+              End Try
             End If
 
             ' Each WriteUTF8ResourceString call copies the chunk of the page's string resource at
