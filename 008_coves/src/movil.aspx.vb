@@ -55,7 +55,7 @@ Public Class movil
                 Me.LEstacion.Text = Read("Siglas")
                 Read.Close()
             Catch
-                Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + Err.Description + "&sql=" + Sql)
+                Response.Redirect(Application("PaginaError") + "?back=-1&err=-1&error=" + encripta.QuitarCambioDeLinea(Err.Description, Sql))
             Finally
                 Conn.Close()
             End Try
