@@ -100,7 +100,7 @@ Public Class existencia
 
             ' The file names carry the time so that the browser does not show an older picture.
             Dim Carpeta As String = Server.MapPath(Application("FolderGraficos"))
-            Dim Cadena As String = Year(Now).ToString & Month(Now).ToString & Microsoft.VisualBasic.Day(Now).ToString & Minute(Now).ToString & Second(Now).ToString
+            Dim Cadena As String = Now.ToString("yyyyMMddHHmmss")
             Dim ColorProducto As System.Drawing.Color
             dibujar_tanques.BorrarGraficos(Carpeta)
             LImagen.Text = ""
