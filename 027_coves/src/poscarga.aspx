@@ -42,7 +42,7 @@
 										</tr>
 										<TR>
 											<td>Descripcion</td>
-											<td><asp:TextBox id="CDescripcion" runat="server" Columns="20" MaxLength="20"></asp:TextBox><asp:RequiredFieldValidator id="VDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="*"></asp:RequiredFieldValidator><asp:RegularExpressionValidator id="REDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"></asp:RegularExpressionValidator></td>
+											<td><asp:TextBox id="CDescripcion" runat="server" Columns="20" MaxLength="20"></asp:TextBox><asp:RequiredFieldValidator id="VDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="*"></asp:RequiredFieldValidator><asp:RegularExpressionValidator id="REDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="Error" ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"></asp:RegularExpressionValidator></td>
 											<TD>Modo de Operacion al arranque</TD>
 											<TD><asp:DropDownList id="CModoOperacion" runat="server" DataValueField="ModoOperPC" DataTextField="Descripcion"></asp:DropDownList></TD>
 										</TR>

@@ -70,7 +70,7 @@
 												<TD>
 													<asp:textbox id="CDescripcion" runat="server" MaxLength="20"></asp:textbox>
 													<asp:requiredfieldvalidator id="VDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="*"></asp:requiredfieldvalidator>
-													<asp:regularexpressionvalidator id="REDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"></asp:regularexpressionvalidator></TD>
+													<asp:regularexpressionvalidator id="REDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="Error" ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"></asp:regularexpressionvalidator></TD>
 												<TD>Bits Stop</TD>
 												<TD>
 													<asp:dropdownlist id="CBitsStop" runat="server">

@@ -430,7 +430,7 @@ Namespace Global.ASP
             __ctrl.ID = "REDescripcion"
             __ctrl.ControlToValidate = "CDescripcion"
             __ctrl.ErrorMessage = "Error"
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return __ctrl
         End Function
 
@@ -641,7 +641,7 @@ Namespace Global.ASP
             __ctrl.ID = "REDescripcionEstadoTanque"
             __ctrl.ControlToValidate = "CDescripcionEstadoTanque"
             __ctrl.ErrorMessage = "Error"
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return __ctrl
         End Function
 

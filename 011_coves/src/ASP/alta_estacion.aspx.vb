@@ -124,7 +124,7 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
         ' The validator must match the whole input. Letters (including accented ones and ñ),
         ' digits, spaces, underscore, period, hyphen, # and a literal [ pass. A comma, slash or
         ' apostrophe fails.
-        __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+        __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"
         Return __ctrl
     End Function
 
@@ -159,7 +159,7 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
         __ctrl.ControlToValidate = "CSiglas"
         ' This uses the same pattern as Razon Social, so the two fields accept the same
         ' characters.
-        __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+        __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"
         Return __ctrl
     End Function
 
@@ -194,7 +194,7 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
         __ctrl.ErrorMessage = "Error"
         __ctrl.ControlToValidate = "CDireccion"
         ' This is the same pattern again. A comma in an address such as "Calle 5, Int 2" fails.
-        __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+        __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"
         Return __ctrl
     End Function
 
@@ -227,7 +227,7 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
         __ctrl.ID = "RECiudad"
         __ctrl.ErrorMessage = "Error"
         __ctrl.ControlToValidate = "CCiudad"
-        __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+        __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"
         Return __ctrl
     End Function
 
@@ -261,7 +261,7 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
         __ctrl.ID = "REColonia"
         __ctrl.ErrorMessage = "Error"
         __ctrl.ControlToValidate = "CColonia"
-        __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+        __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"
         Return __ctrl
     End Function
 
@@ -390,7 +390,7 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
         __ctrl.ControlToValidate = "CTelefono"
         ' Only digits and hyphens pass, for example "55-1234-5678". Spaces, parentheses and "+"
         ' fail.
-        __ctrl.ValidationExpression = "((-)*\d*)*"
+        __ctrl.ValidationExpression = "[-\d]*"
         Return __ctrl
     End Function
 
@@ -423,7 +423,7 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
         __ctrl.ID = "REFax"
         __ctrl.ErrorMessage = "Error"
         __ctrl.ControlToValidate = "CFax"
-        __ctrl.ValidationExpression = "((-)*\d*)*"
+        __ctrl.ValidationExpression = "[-\d]*"
         Return __ctrl
     End Function
 
@@ -498,7 +498,7 @@ Public Class gasolinera_estaciondeservicio_alta_estacion_aspx
         __ctrl.ControlToValidate = "CClavePemex"
         ' Digits only, up to the 10 allowed by MaxLength. Empty input is caught by
         ' Requiredfieldvalidator1.
-        __ctrl.ValidationExpression = "(\d*)*"
+        __ctrl.ValidationExpression = "\d*"
         Return __ctrl
     End Function
 

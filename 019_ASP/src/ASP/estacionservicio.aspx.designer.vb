@@ -318,7 +318,7 @@ Namespace ASP
             ctrl.ID = "RERazonSocial"
             ctrl.ErrorMessage = "Error"
             ctrl.ControlToValidate = "CRazonSocial"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"
             Return ctrl
         End Function
 
@@ -351,7 +351,7 @@ Namespace ASP
             ctrl.ID = "RESiglas"
             ctrl.ErrorMessage = "Error"
             ctrl.ControlToValidate = "CSiglas"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"
             Return ctrl
         End Function
 
@@ -385,7 +385,7 @@ Namespace ASP
             ctrl.ID = "REDireccion"
             ctrl.ErrorMessage = "Error"
             ctrl.ControlToValidate = "CDireccion"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"
             Return ctrl
         End Function
 
@@ -418,7 +418,7 @@ Namespace ASP
             ctrl.ID = "RECiudad"
             ctrl.ErrorMessage = "Error"
             ctrl.ControlToValidate = "CCiudad"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"
             Return ctrl
         End Function
 
@@ -452,7 +452,7 @@ Namespace ASP
             ctrl.ID = "REColonia"
             ctrl.ErrorMessage = "Error"
             ctrl.ControlToValidate = "CColonia"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"
             Return ctrl
         End Function
 
@@ -573,7 +573,7 @@ Namespace ASP
             ctrl.ID = "RETelefono"
             ctrl.ErrorMessage = "Error"
             ctrl.ControlToValidate = "CTelefono"
-            ctrl.ValidationExpression = "((-)*\d*)*"
+            ctrl.ValidationExpression = "[-\d]*"
             Return ctrl
         End Function
 
@@ -606,7 +606,7 @@ Namespace ASP
             ctrl.ID = "REFax"
             ctrl.ErrorMessage = "Error"
             ctrl.ControlToValidate = "CFax"
-            ctrl.ValidationExpression = "((-)*\d*)*"
+            ctrl.ValidationExpression = "[-\d]*"
             Return ctrl
         End Function
 
@@ -675,7 +675,7 @@ Namespace ASP
             ctrl.ID = "Regularexpressionvalidator1"
             ctrl.ErrorMessage = "Error"
             ctrl.ControlToValidate = "CClavePemex"
-            ctrl.ValidationExpression = "(\d*)*"
+            ctrl.ValidationExpression = "\d*"
             Return ctrl
         End Function
 

@@ -113,13 +113,13 @@
 													<asp:RequiredFieldValidator ID="VRazonSocial" Runat="server" ControlToValidate="CRazonSocial"
 														ErrorMessage="*"></asp:RequiredFieldValidator>
 													<asp:RegularExpressionValidator ID="RERazonSocial" Runat="server" ControlToValidate="CRazonSocial" ErrorMessage="Error"
-														ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:RegularExpressionValidator></TD>
+														ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"></asp:RegularExpressionValidator></TD>
 												<TD>Nombre Corto</TD>
 												<TD>
 													<asp:TextBox ID="CSiglas" Runat="server" MaxLength="15"></asp:TextBox>
 													<asp:RequiredFieldValidator ID="VSiglas" Runat="server" ControlToValidate="CSiglas" ErrorMessage="*"></asp:RequiredFieldValidator>
 													<asp:RegularExpressionValidator ID="RESiglas" Runat="server" ControlToValidate="CSiglas" ErrorMessage="Error"
-														ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:RegularExpressionValidator></TD>
+														ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"></asp:RegularExpressionValidator></TD>
 											</TR>
 											<TR>
 												<TD height="26">Direccion</TD>
@@ -127,13 +127,13 @@
 													<asp:TextBox ID="CDireccion" Runat="server" MaxLength="50" Columns="40"></asp:TextBox>
 													<asp:RequiredFieldValidator ID="VDireccion" Runat="server" ControlToValidate="CDireccion" ErrorMessage="*"></asp:RequiredFieldValidator>
 													<asp:RegularExpressionValidator ID="REDireccion" Runat="server" ControlToValidate="CDireccion" ErrorMessage="Error"
-														ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:RegularExpressionValidator></TD>
+														ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"></asp:RegularExpressionValidator></TD>
 												<TD height="26">Ciudad</TD>
 												<TD height="26">
 													<asp:TextBox ID="CCiudad" Runat="server" MaxLength="20"></asp:TextBox>
 													<asp:RequiredFieldValidator ID="VCiudad" Runat="server" ControlToValidate="CCiudad" ErrorMessage="*"></asp:RequiredFieldValidator>
 													<asp:RegularExpressionValidator ID="RECiudad" Runat="server" ControlToValidate="CCiudad" ErrorMessage="Error"
-														ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:RegularExpressionValidator></TD>
+														ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"></asp:RegularExpressionValidator></TD>
 											</TR>
 											<TR>
 												<TD height="26">Colonia</TD>
@@ -141,7 +141,7 @@
 													<asp:TextBox ID="CColonia" Runat="server" MaxLength="40" Columns="40"></asp:TextBox>
 													<asp:RequiredFieldValidator ID="VColonia" Runat="server" ControlToValidate="CColonia" ErrorMessage="*"></asp:RequiredFieldValidator>
 													<asp:RegularExpressionValidator ID="REColonia" Runat="server" ControlToValidate="CColonia" ErrorMessage="Error"
-														ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*"></asp:RegularExpressionValidator></TD>
+														ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*"></asp:RegularExpressionValidator></TD>
 												<TD height="26">Estado</TD>
 												<TD height="26">
 													<asp:DropDownList ID="CEstado" Runat="server"></asp:DropDownList>
@@ -168,12 +168,12 @@
 													<asp:TextBox ID="CTelefono" Runat="server" MaxLength="15" Columns="30"></asp:TextBox>
 													<asp:RequiredFieldValidator ID="VTelefono" Runat="server" ControlToValidate="CTelefono" ErrorMessage="*"></asp:RequiredFieldValidator>
 													<asp:RegularExpressionValidator ID="RETelefono" Runat="server" ControlToValidate="CTelefono" ErrorMessage="Error"
-														ValidationExpression="((-)*\d*)*"></asp:RegularExpressionValidator></TD>
+														ValidationExpression="[-\d]*"></asp:RegularExpressionValidator></TD>
 												<TD height="26">Fax</TD>
 												<TD height="26">
 													<asp:TextBox ID="CFax" Runat="server" MaxLength="15"></asp:TextBox>
 													<asp:RequiredFieldValidator ID="VFax" Runat="server" ControlToValidate="CFax" ErrorMessage="*"></asp:RequiredFieldValidator>
-													<asp:RegularExpressionValidator ID="REFax" Runat="server" ControlToValidate="CFax" ErrorMessage="Error" ValidationExpression="((-)*\d*)*"></asp:RegularExpressionValidator></TD>
+													<asp:RegularExpressionValidator ID="REFax" Runat="server" ControlToValidate="CFax" ErrorMessage="Error" ValidationExpression="[-\d]*"></asp:RegularExpressionValidator></TD>
 											</TR>
 											<TR>
 												<TD height="26">IVA</TD>
@@ -188,7 +188,7 @@
 													<asp:RequiredFieldValidator ID="Requiredfieldvalidator1" Runat="server" ControlToValidate="CClavePemex"
 														ErrorMessage="*"></asp:RequiredFieldValidator>
 													<asp:RegularExpressionValidator ID="Regularexpressionvalidator1" Runat="server" ControlToValidate="CClavePemex" ErrorMessage="Error"
-														ValidationExpression="(\d*)*"></asp:RegularExpressionValidator></TD>
+														ValidationExpression="\d*"></asp:RegularExpressionValidator></TD>
 													</TD>
 													<tr>
 														<td height="26">Hora actualizacion de presupuestos en camioneros

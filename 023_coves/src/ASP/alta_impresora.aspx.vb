@@ -172,7 +172,7 @@ Namespace Global.ASP
             ' letters including Spanish accented ones, digits, whitespace and _ . - # @ + [. For
             ' example, "Caja 1" passes and "Caja/1" fails. Empty input passes this check, so
             ' VDescripcion enforces presence.
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return __ctrl
         End Function
 
@@ -209,7 +209,7 @@ Namespace Global.ASP
             ' RegularExpressionValidator, so the IP address is optional.
             __ctrl.ControlToValidate = "CDireccionIP"
             __ctrl.ErrorMessage = "Error"
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\\\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\\\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return __ctrl
         End Function
 
@@ -257,7 +257,7 @@ Namespace Global.ASP
             __ctrl.ID = "REMAC"
             __ctrl.ErrorMessage = "Error"
             __ctrl.ControlToValidate = "CMAC"
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return __ctrl
         End Function
 

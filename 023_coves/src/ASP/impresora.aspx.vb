@@ -199,7 +199,7 @@ Namespace Global.ASP
             ctrl.ID = "REDescripcion"
             ctrl.ControlToValidate = "CDescripcion"
             ctrl.ErrorMessage = "Error"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return ctrl
         End Function
 
@@ -238,7 +238,7 @@ Namespace Global.ASP
             ctrl.ID = "RENombreODireccion"
             ctrl.ControlToValidate = "CNombreODireccion"
             ctrl.ErrorMessage = "Error"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\\\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\\\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return ctrl
         End Function
 
@@ -285,7 +285,7 @@ Namespace Global.ASP
             ctrl.ID = "REMAC"
             ctrl.ControlToValidate = "CMAC"
             ctrl.ErrorMessage = "Error"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return ctrl
         End Function
 

@@ -341,7 +341,7 @@ Public Class usuarios_usuario_aspx
         ctrl.ErrorMessage = "Error"
         ' The outer group is starred, so an empty value matches. Emptiness is rejected by VNombre,
         ' not by this validator.
-        ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+        ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
         Return ctrl
     End Function
 
@@ -376,7 +376,7 @@ Public Class usuarios_usuario_aspx
         ctrl.ID = "RESobreNombre"
         ctrl.ControlToValidate = "CSobreNombreCoves"
         ctrl.ErrorMessage = "Error"
-        ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+        ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
         Return ctrl
     End Function
 
@@ -457,7 +457,7 @@ Public Class usuarios_usuario_aspx
         ctrl.ErrorMessage = "Error"
         ' There is no RequiredFieldValidator on either password box. Leaving both empty passes
         ' this check and both compare validators, because a CompareValidator skips an empty field.
-        ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+        ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
         Return ctrl
     End Function
 
@@ -495,7 +495,7 @@ Public Class usuarios_usuario_aspx
         ctrl.ID = "REClave3"
         ctrl.ControlToValidate = "CClave3"
         ctrl.ErrorMessage = "Error"
-        ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+        ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
         Return ctrl
     End Function
 

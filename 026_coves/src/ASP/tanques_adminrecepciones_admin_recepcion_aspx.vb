@@ -651,7 +651,7 @@ Namespace Global.ASP
             ' RegularExpressionValidator skips empty input, so only the RequiredFieldValidator
             ' rejects a blank value. The character class also allows a literal "[" because of the
             ' doubled bracket.
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return __ctrl
         End Function
 
@@ -759,7 +759,7 @@ Namespace Global.ASP
             __ctrl.ControlToValidate = "CClaveVehiculo"
             __ctrl.ErrorMessage = "Error"
             ' This pattern is the same as the one for CTipoDocumento1, plus "&".
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#&@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#&@+0-9\d\s]*"
             Return __ctrl
         End Function
 

@@ -222,7 +222,7 @@ Namespace Global.ASP
             ' The match must cover the whole text. Allowed are letters including ñ and accented
             ' vowels, digits, whitespace and _ . - # @ + [ characters; an empty string matches,
             ' which is why VDescripcion is also needed.
-            __ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            __ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return __ctrl
         End Function
 

@@ -205,7 +205,7 @@ Namespace Global.ASP
             ' The pattern must match the whole value. It allows letters, including accented ones,
             ' digits, whitespace and the listed symbols. An empty value passes, so only the fields
             ' with a RequiredFieldValidator are mandatory.
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return ctrl
         End Function
 
@@ -225,7 +225,7 @@ Namespace Global.ASP
             ctrl.ID = "REDireccionIP"
             ctrl.ControlToValidate = "CDireccionIP"
             ctrl.ErrorMessage = "Error"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return ctrl
         End Function
 
@@ -259,7 +259,7 @@ Namespace Global.ASP
             ctrl.ID = "REMAC"
             ctrl.ControlToValidate = "CMAC"
             ctrl.ErrorMessage = "Error"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return ctrl
         End Function
 

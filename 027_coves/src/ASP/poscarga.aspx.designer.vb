@@ -212,7 +212,7 @@ Namespace Global.ASP
             ctrl.ID = "REDescripcion"
             ctrl.ControlToValidate = "CDescripcion"
             ctrl.ErrorMessage = "Error"
-            ctrl.ValidationExpression = "([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"
+            ctrl.ValidationExpression = "[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"
             Return ctrl
         End Function
 

@@ -43,15 +43,15 @@
 										</tr>
 										<tr>
 											<td>Descripcion</td>
-											<td><asp:TextBox id="CDescripcion" runat="server" Columns="40" MaxLength="20"></asp:TextBox><asp:RequiredFieldValidator id="VDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="*"></asp:RequiredFieldValidator><asp:RegularExpressionValidator id="REDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"></asp:RegularExpressionValidator></td>
+											<td><asp:TextBox id="CDescripcion" runat="server" Columns="40" MaxLength="20"></asp:TextBox><asp:RequiredFieldValidator id="VDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="*"></asp:RequiredFieldValidator><asp:RegularExpressionValidator id="REDescripcion" runat="server" ControlToValidate="CDescripcion" ErrorMessage="Error" ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"></asp:RegularExpressionValidator></td>
 										</tr>
 										<tr>
 											<td>Direccion IP</td>
-											<td><asp:TextBox id="CDireccionIP" runat="server" MaxLength="20"></asp:TextBox><asp:RegularExpressionValidator id="REDireccionIP" runat="server" ControlToValidate="CDireccionIP" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"></asp:RegularExpressionValidator></td>
+											<td><asp:TextBox id="CDireccionIP" runat="server" MaxLength="20"></asp:TextBox><asp:RegularExpressionValidator id="REDireccionIP" runat="server" ControlToValidate="CDireccionIP" ErrorMessage="Error" ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"></asp:RegularExpressionValidator></td>
 										</tr>
 										<tr>
 											<td>MAC</td>
-											<td><asp:TextBox id="CMAC" runat="server" Columns="40" MaxLength="12"></asp:TextBox><asp:RequiredFieldValidator id="VMAC" runat="server" ControlToValidate="CMAC" ErrorMessage="*"></asp:RequiredFieldValidator><asp:RegularExpressionValidator id="REMAC" runat="server" ControlToValidate="CMAC" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9]*\d*\s*)*"></asp:RegularExpressionValidator></td>
+											<td><asp:TextBox id="CMAC" runat="server" Columns="40" MaxLength="12"></asp:TextBox><asp:RequiredFieldValidator id="VMAC" runat="server" ControlToValidate="CMAC" ErrorMessage="*"></asp:RequiredFieldValidator><asp:RegularExpressionValidator id="REMAC" runat="server" ControlToValidate="CMAC" ErrorMessage="Error" ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#@+0-9\d\s]*"></asp:RegularExpressionValidator></td>
 										</tr>
 										<tr>
 											<td>Tipo de Dispensario</td>

@@ -68,27 +68,27 @@
 										<td>Razon Social</td>
 										<td><asp:TextBox id="CRazonSocial" runat="server" MaxLength="60" Columns="40" />
 											<asp:RequiredFieldValidator id="VRazonSocial" runat="server" ControlToValidate="CRazonSocial" ErrorMessage="*" />
-											<asp:RegularExpressionValidator id="RERazonSocial" runat="server" ControlToValidate="CRazonSocial" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" /></td></tr>
+											<asp:RegularExpressionValidator id="RERazonSocial" runat="server" ControlToValidate="CRazonSocial" ErrorMessage="Error" ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*" /></td></tr>
 									<tr><td>Nombre Corto</td>
 										<td><asp:TextBox id="CSiglas" runat="server" MaxLength="15" />
 											<asp:RequiredFieldValidator id="VSiglas" runat="server" ControlToValidate="CSiglas" ErrorMessage="*" />
-											<asp:RegularExpressionValidator id="RESiglas" runat="server" ControlToValidate="CSiglas" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" /></td>
+											<asp:RegularExpressionValidator id="RESiglas" runat="server" ControlToValidate="CSiglas" ErrorMessage="Error" ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*" /></td>
 										<td>Clave Cliente PEMEX</td>
 										<td><asp:TextBox id="CClavePemex" runat="server" MaxLength="10" />
 											<asp:RequiredFieldValidator id="Requiredfieldvalidator1" runat="server" ControlToValidate="CClavePemex" ErrorMessage="*" />
-											<asp:RegularExpressionValidator id="Regularexpressionvalidator1" runat="server" ControlToValidate="CClavePemex" ErrorMessage="Error" ValidationExpression="(\d*)*" /></td></tr>
+											<asp:RegularExpressionValidator id="Regularexpressionvalidator1" runat="server" ControlToValidate="CClavePemex" ErrorMessage="Error" ValidationExpression="\d*" /></td></tr>
 									<tr><td>Direccion</td>
 										<td><asp:TextBox id="CDireccion" runat="server" MaxLength="50" Columns="40" />
 											<asp:RequiredFieldValidator id="VDireccion" runat="server" ControlToValidate="CDireccion" ErrorMessage="*" />
-											<asp:RegularExpressionValidator id="REDireccion" runat="server" ControlToValidate="CDireccion" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" /></td>
+											<asp:RegularExpressionValidator id="REDireccion" runat="server" ControlToValidate="CDireccion" ErrorMessage="Error" ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*" /></td>
 										<td>Ciudad</td>
 										<td><asp:TextBox id="CCiudad" runat="server" MaxLength="20" />
 											<asp:RequiredFieldValidator id="VCiudad" runat="server" ControlToValidate="CCiudad" ErrorMessage="*" />
-											<asp:RegularExpressionValidator id="RECiudad" runat="server" ControlToValidate="CCiudad" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" /></td></tr>
+											<asp:RegularExpressionValidator id="RECiudad" runat="server" ControlToValidate="CCiudad" ErrorMessage="Error" ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*" /></td></tr>
 									<tr><td>Colonia</td>
 										<td><asp:TextBox id="CColonia" runat="server" MaxLength="40" Columns="40" />
 											<asp:RequiredFieldValidator id="VColonia" runat="server" ControlToValidate="CColonia" ErrorMessage="*" />
-											<asp:RegularExpressionValidator id="REColonia" runat="server" ControlToValidate="CColonia" ErrorMessage="Error" ValidationExpression="([[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9]*\d*\s*)*" /></td>
+											<asp:RegularExpressionValidator id="REColonia" runat="server" ControlToValidate="CColonia" ErrorMessage="Error" ValidationExpression="[[a-zA-Z_.\-ñÑáéíóúÁÉÍÓÚ#0-9\d\s]*" /></td>
 										<td>Estado</td>
 										<td><asp:DropDownList id="CEstado" runat="server" />
 											<asp:RequiredFieldValidator id="VEstado" runat="server" ControlToValidate="CEstado" ErrorMessage="*" /></td></tr>
@@ -103,11 +103,11 @@
 									<tr><td>Telefono</td>
 										<td><asp:TextBox id="CTelefono" runat="server" MaxLength="15" Columns="30" />
 											<asp:RequiredFieldValidator id="VTelefono" runat="server" ControlToValidate="CTelefono" ErrorMessage="*" />
-											<asp:RegularExpressionValidator id="RETelefono" runat="server" ControlToValidate="CTelefono" ErrorMessage="Error" ValidationExpression="((-)*\d*)*" /></td>
+											<asp:RegularExpressionValidator id="RETelefono" runat="server" ControlToValidate="CTelefono" ErrorMessage="Error" ValidationExpression="[-\d]*" /></td>
 										<td>Fax</td>
 										<td><asp:TextBox id="CFax" runat="server" MaxLength="15" />
 											<asp:RequiredFieldValidator id="VFax" runat="server" ControlToValidate="CFax" ErrorMessage="*" />
-											<asp:RegularExpressionValidator id="REFax" runat="server" ControlToValidate="CFax" ErrorMessage="Error" ValidationExpression="((-)*\d*)*" /></td></tr>
+											<asp:RegularExpressionValidator id="REFax" runat="server" ControlToValidate="CFax" ErrorMessage="Error" ValidationExpression="[-\d]*" /></td></tr>
 									<tr><td>IVA</td>
 										<td><asp:TextBox id="CIVA" runat="server" MaxLength="35" Columns="30" />
 											<asp:RequiredFieldValidator id="VIVA" runat="server" ControlToValidate="CIVA" ErrorMessage="*" />
