@@ -275,7 +275,7 @@ Namespace ASP
             Dim conexion As SqlConnection = Nothing
             comando = New SqlCommand()
             Dim menuBitacora, opcion14, opcion53, opcion51, opcion12, opcion41, opcion11, opcion42, menuEstadoDispensarios, menuExistencias, opcion69, opcion71, opcion73 As Boolean
-            Dim bandera As Integer
+            Dim PumpNumberEnabler As Integer
             Dim menuRecepciones As Boolean
             Dim lector As SqlDataReader = Nothing
             Dim opcion101, menuReportesGenerales, menuReportesPersonalizados As Boolean
@@ -319,7 +319,7 @@ Namespace ASP
                 comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 lector = comando.ExecuteReader()
                 While lector.Read()
-                    bandera = CInt(lector("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(lector("PumpNumberEnabler"))
                     ' Codes not listed here are ignored. Duplicate rows only set the same flag
                     ' again.
                     Select Case lector("opcion")
@@ -382,7 +382,7 @@ Namespace ASP
             ' between. Each aI line lands in whichever menu block the segment before it opened, so
             ' the order of writes decides which menu an item appears in.
             Me.WriteUTF8ResourceString(writer, 2167, 2180, True)
-            If bandera = 0 And menuAutoservicio Then
+            If PumpNumberEnabler = 0 And menuAutoservicio Then
                 writer.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(writer, 4347, 274, False)

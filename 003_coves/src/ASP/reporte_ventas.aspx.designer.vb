@@ -1071,7 +1071,7 @@ Namespace Global.ASP
             Dim cn As SqlConnection = Nothing
             cmd = New SqlCommand()
             Dim bOpc91, bOpc14, bOpc43, bOpc53, bOpc51, bOpc12, bOpc42, bOpc11, bOpc41, bOpc107, bOpc103, bOpc69, bOpc71, bOpc73 As Boolean
-            Dim iNivel As Integer
+            Dim PumpNumberEnabler As Integer
             Dim bOpc105 As Boolean
             Dim dr As SqlDataReader = Nothing
             Dim bOpc101, bOpc57, bOpc63 As Boolean
@@ -1112,7 +1112,7 @@ Namespace Global.ASP
                 cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 dr = cmd.ExecuteReader()
                 While dr.Read()
-                    iNivel = CInt(dr("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(dr("PumpNumberEnabler"))
                     Select Case dr("opcion")
                         Case "11"
                             bOpc11 = True
@@ -1170,7 +1170,7 @@ Namespace Global.ASP
               End Try
             End If
             Me.WriteUTF8ResourceString(__w, 22681, 2180, True)
-            If iNivel = 0 And bOpc67 Then
+            If PumpNumberEnabler = 0 And bOpc67 Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(__w, 24861, 274, False)

@@ -833,7 +833,7 @@ Public Class tanques_admintanques_tanque_nuevo_aspx
 
         Me.WriteUTF8ResourceString(__w, 14231, 337, True)
 
-        Dim ShowAutoservicioLink As Integer
+        Dim PumpNumberEnabler As Integer
         Dim ShowReporteExistencias As Boolean
         Dim ShowReporteExistenciasAfecha As Boolean
         Dim ShowActivacionTanques As Boolean
@@ -949,7 +949,7 @@ Public Class tanques_admintanques_tanque_nuevo_aspx
             cA.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
             dr = cA.ExecuteReader()
             Do While dr.Read()
-                ShowAutoservicioLink = CInt(dr("PumpNumberEnabler"))
+                PumpNumberEnabler = CInt(dr("PumpNumberEnabler"))
                 ' Opcion is matched against string literals. Codes not listed are ignored, and a
                 ' duplicate row only sets the same flag again.
                 Select Case dr.Item("opcion")
@@ -1015,7 +1015,7 @@ Public Class tanques_admintanques_tanque_nuevo_aspx
         ' the permission query.
         Me.WriteUTF8ResourceString(__w, 14568, 2180, True)
 
-        If ShowAutoservicioLink = 0 And showadm_reportes_gasoholic Then
+        If PumpNumberEnabler = 0 And showadm_reportes_gasoholic Then
 
             __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
 

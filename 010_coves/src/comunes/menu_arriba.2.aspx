@@ -13,7 +13,7 @@
     Dim Opcion_51 As Boolean = False, Opcion_91 As Boolean = False, Opcion_120 As Boolean = False, Opcion_101 As Boolean = False
     Dim Opcion_67 As Boolean = False, Opcion_57 As Boolean = False, Opcion_63 As Boolean = False, Opcion_103 As Boolean = False
     Dim Opcion_105 As Boolean = False, Opcion_107 As Boolean = False, Opcion_110 As Boolean = False, Opcion_109 As Boolean = False
-    Dim Dispensario As Integer
+    Dim PumpNumberEnabler As Integer
 
 
     If IsNumeric(Session("Usuario_COVES")) Then 'Definir las opciones que puede hacer el usuario
@@ -25,7 +25,7 @@
         Comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
         PDR = Comando.ExecuteReader
         While PDR.Read
-            Dispensario = CInt(PDR("PumpNumberEnabler"))
+            PumpNumberEnabler = CInt(PDR("PumpNumberEnabler"))
 
             Select Case PDR("opcion")
 
@@ -86,7 +86,7 @@
     End If
 %>
     <%
-        If Dispensario = 0 And Opcion_67 Then
+        If PumpNumberEnabler = 0 And Opcion_67 Then
     %>
 aI("showmenu=Autoservicio;text=Autoservicio;");
 <%  End If %>

@@ -3,7 +3,7 @@
 	Dim Connection As System.Data.SqlClient.SqlConnection = Nothing
 	Dim myCommand As New System.Data.SqlClient.SqlCommand
 	Dim opcion91, opcion14, opcion43, opcion53, opcion51, opcion12, opcion42, opcion11, opcion41, opcion107, opcion103, opcion69, opcion71, opcion73 As Boolean
-	Dim NumEs As Integer
+	Dim PumpNumberEnabler As Integer
 	Dim opcion105 As Boolean
 	Dim myReader As System.Data.SqlClient.SqlDataReader = Nothing
 	Dim opcion101, opcion57, opcion63 As Boolean
@@ -51,7 +51,7 @@
 		myReader = myCommand.ExecuteReader()
 
 		while myReader.Read()
-			NumEs = CInt(myReader("PumpNumberEnabler"))
+			PumpNumberEnabler = CInt(myReader("PumpNumberEnabler"))
 			Select Case myReader("opcion")
 				Case "11"
 					opcion11 = true
@@ -115,7 +115,7 @@
 	style=menustyle;
 	overflow="scroll";
 	top="offset=121"
-	<%if NumEs = 0 and opcion67 then %>
+	<%if PumpNumberEnabler = 0 and opcion67 then %>
 aI("showmenu=Autoservicio;text=Autoservicio;");
 <% end if %>
 	}

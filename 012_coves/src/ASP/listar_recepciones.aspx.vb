@@ -668,11 +668,11 @@ Public Class tanques_recepciones_listar_recepciones_aspx
         Dim Opcion_41, Opcion_42, Opcion_43 As Boolean
         Dim Opcion_51, Opcion_53, Opcion_55, Opcion_57, Opcion_63 As Boolean
         Dim Opcion_67, Opcion_69, Opcion_71, Opcion_73 As Boolean
-        Dim AutoEstado As Integer
+        Dim PumpNumberEnabler As Integer
         Dim Opcion_91, Opcion_101, Opcion_103, Opcion_105, Opcion_107, Opcion_109, Opcion_110, Opcion_120 As Boolean
         ' The connection string comes from application state, shared by all requests.
         Dim CadenaConexion As String = Application("Conexion")
-        AutoEstado = 0
+        PumpNumberEnabler = 0
         Dim strCve_Suc As String = ""
         ' All options start as False, so a user with no rows, or with no numeric user in the
         ' session, sees only the fixed menu items.
@@ -715,7 +715,7 @@ Public Class tanques_recepciones_listar_recepciones_aspx
             cmdToCOVES.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
             drToCOVES = cmdToCOVES.ExecuteReader()
             While drToCOVES.Read()
-                AutoEstado = CInt(drToCOVES("PumpNumberEnabler"))
+                PumpNumberEnabler = CInt(drToCOVES("PumpNumberEnabler"))
                 ' Codes not listed here are ignored. A code that appears more than once sets the
                 ' same flag again with no other effect. The reader also finds the column "Opcion"
                 ' under the name "opcion", because a name lookup falls back to a case-insensitive
@@ -780,7 +780,7 @@ Public Class tanques_recepciones_listar_recepciones_aspx
         ' menu block that this slice starts.
         Me.WriteUTF8ResourceString(writer, 1554, 2180, True)
         ' The Autoservicio submenu link is written only for users with option 67, when no load position has a pump number enabler.
-        If AutoEstado = 0 And Opcion_67 Then
+        If PumpNumberEnabler = 0 And Opcion_67 Then
             writer.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
         End If
         Me.WriteUTF8ResourceString(writer, 3734, 274, False)

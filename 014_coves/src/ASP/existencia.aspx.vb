@@ -324,7 +324,7 @@ Namespace Global.ASP
             Me.WriteUTF8ResourceString(writer, 14764, 337, True)
             Dim ConnSql As SqlConnection = Nothing
             Dim CmdSql As New SqlCommand
-            Dim Usuario_coves As Integer
+            Dim PumpNumberEnabler As Integer
             Dim dr As SqlDataReader = Nothing
             Dim Conexion As String = CStr(Application("Conexion"))
             Dim Sql As String = ""
@@ -385,7 +385,7 @@ Namespace Global.ASP
                 CmdSql.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 dr = CmdSql.ExecuteReader()
                 While dr.Read()
-                    Usuario_coves = CInt(dr("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(dr("PumpNumberEnabler"))
                     ' Option codes that are not listed below are ignored. A repeated code only
                     ' sets the same flag again.
                     Dim opcionv As Object = dr("opcion")
@@ -450,7 +450,7 @@ Namespace Global.ASP
             ' which is where the next call starts. Any change to the static markup moves every
             ' later offset.
             Me.WriteUTF8ResourceString(writer, 15101, 2180, True)
-            If (Usuario_coves = 0 And Menu_Autoservicio) Then
+            If (PumpNumberEnabler = 0 And Menu_Autoservicio) Then
                 writer.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             ' The last argument is False only for this slice, so this slice is the one not written

@@ -403,7 +403,7 @@ Namespace Global.ASP
             Dim Conn As SqlConnection
             Dim ComandoRecordSet As New SqlCommand
             Dim rsOpciones As SqlDataReader
-            Dim numero As Integer
+            Dim PumpNumberEnabler As Integer
             ' The connection string comes from application state. The query below fails at Open if
             ' it is absent.
             Dim AbrirConexion As String = CStr(Application("Conexion"))
@@ -467,7 +467,7 @@ Namespace Global.ASP
                 ComandoRecordSet.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 rsOpciones = ComandoRecordSet.ExecuteReader()
                 While rsOpciones.Read()
-                    numero = CInt(rsOpciones("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(rsOpciones("PumpNumberEnabler"))
                     ' The option value is compared late-bound against string literals. Values not
                     ' listed here are ignored, and a repeated option just sets the same flag
                     ' again.
@@ -531,7 +531,7 @@ Namespace Global.ASP
             End If
 
             Me.WriteUTF8ResourceString(__w, 1836, 2180, True)
-            If numero = 0 And VPrivilegioAutoservicio Then
+            If PumpNumberEnabler = 0 And VPrivilegioAutoservicio Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(__w, 4016, 274, False)

@@ -228,7 +228,7 @@ Namespace Global.ASP
             Me.WriteUTF8ResourceString(__w, 8107, 337, True)
             Dim comando As New SqlCommand()
             Dim conexion As SqlConnection = Nothing
-            Dim numMenu As Integer
+            Dim PumpNumberEnabler As Integer
             Dim lector As SqlDataReader = Nothing
             Dim consulta As String
             Dim cadenaConexion As String = CStr(Application("Conexion"))
@@ -267,7 +267,7 @@ Namespace Global.ASP
                 comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 lector = comando.ExecuteReader()
                 While lector.Read()
-                    numMenu = CInt(lector("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(lector("PumpNumberEnabler"))
                     Select Case lector("opcion")
                         Case "11"
                             opcion11 = True
@@ -325,7 +325,7 @@ Namespace Global.ASP
                 End Try
             End If
             Me.WriteUTF8ResourceString(__w, 8444, 2180, True)
-            If numMenu = 0 And opcion67 Then
+            If PumpNumberEnabler = 0 And opcion67 Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(__w, 10624, 274, False)

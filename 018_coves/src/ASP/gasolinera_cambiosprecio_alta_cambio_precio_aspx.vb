@@ -878,7 +878,7 @@ Public Class gasolinera_cambiosprecio_alta_cambio_precio_aspx
         Dim ado_command As System.Data.SqlClient.SqlCommand
         Dim ado_coves As System.Data.SqlClient.SqlConnection = Nothing
         ado_command = New System.Data.SqlClient.SqlCommand
-        Dim total_rows As Integer
+        Dim PumpNumberEnabler As Integer
         Dim ado_reader As System.Data.SqlClient.SqlDataReader = Nothing
         Dim strSQL As String
         Dim connCoves As String = CStr(Application("Conexion"))
@@ -940,7 +940,7 @@ Public Class gasolinera_cambiosprecio_alta_cambio_precio_aspx
             ado_command.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
             ado_reader = ado_command.ExecuteReader()
             While ado_reader.Read()
-                total_rows = CInt(ado_reader.Item("PumpNumberEnabler"))
+                PumpNumberEnabler = CInt(ado_reader.Item("PumpNumberEnabler"))
                 ' Codes not listed here are ignored, and a repeated code just sets the same flag
                 ' again. Cases compare as strings, so "55" enables price changes while "055" does
                 ' not.
@@ -1006,8 +1006,8 @@ Public Class gasolinera_cambiosprecio_alta_cambio_precio_aspx
         ' entries cannot be moved between these writes without changing which menu they land in.
         Me.WriteUTF8ResourceString(__w, 15223, 2180, True)
         ' Adds the Autoservicio submenu entry. This depends on blnPreciosCombustible and on
-        ' total_rows being 0.
-        If total_rows = 0 And blnPreciosCombustible Then
+        ' PumpNumberEnabler being 0.
+        If PumpNumberEnabler = 0 And blnPreciosCombustible Then
             __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
         End If
         Me.WriteUTF8ResourceString(__w, 17403, 274, False)

@@ -991,7 +991,7 @@ Namespace ASP
             Me.WriteUTF8ResourceString(__w, 2051, 337, True)
             Dim cmd As New SqlCommand()
             Dim cn As SqlConnection
-            Dim tipoMenu As Integer
+            Dim PumpNumberEnabler As Integer
             Dim dr As SqlDataReader = Nothing
             Dim sql As String
             Dim cadenaConexion As String = Application("Conexion")
@@ -1019,7 +1019,7 @@ Namespace ASP
                 cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 dr = cmd.ExecuteReader()
                 While dr.Read()
-                    tipoMenu = CInt(dr("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(dr("PumpNumberEnabler"))
                     Select Case dr("opcion")
                         Case "43"
                             usuarios = True
@@ -1053,7 +1053,7 @@ Namespace ASP
                 End Try
             End If
             Me.WriteUTF8ResourceString(__w, 2388, 2180, True)
-            If tipoMenu = 0 And autoservicio Then
+            If PumpNumberEnabler = 0 And autoservicio Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(__w, 4568, 274, False)

@@ -487,7 +487,7 @@ Namespace Global.ASP
             Dim conn As SqlConnection = Nothing
             cmd = New SqlCommand()
             Dim booBitacora, booOpcion14, booUsuarios, booOpcion53, booOpcion51, booOpcion12, booOpcion42, booOpcion11, booOpcion41, booEstadoDispensario, booExistencias, booOpcion69, booOpcion71, booOpcion73 As Boolean
-            Dim intMenu As Integer
+            Dim PumpNumberEnabler As Integer
             Dim booRecepciones As Boolean
             Dim rs As SqlDataReader = Nothing
             Dim booOpcion101, booReportesGenerales, booReportesPerz As Boolean
@@ -531,7 +531,7 @@ Namespace Global.ASP
                 cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 rs = cmd.ExecuteReader()
                 While rs.Read()
-                    intMenu = CInt(rs("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(rs("PumpNumberEnabler"))
                     ' Codes not listed here are ignored. A repeated code is harmless because each
                     ' case only sets its flag to True.
                     Select Case rs("opcion")
@@ -593,7 +593,7 @@ Namespace Global.ASP
                 End Try
             End If
             Me.WriteUTF8ResourceString(__w, 14008, 2180, True)
-            If intMenu = 0 And booCatalogos Then
+            If PumpNumberEnabler = 0 And booCatalogos Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(__w, 16188, 274, False)

@@ -570,7 +570,7 @@ Namespace Global.ASP
             Dim comando As SqlCommand
             Dim conexion As SqlConnection = Nothing
             comando = New SqlCommand()
-            Dim nivel As Integer
+            Dim PumpNumberEnabler As Integer
             Dim lector As SqlDataReader = Nothing
             Dim consulta As String
             Dim cadenaConexion As String = CStr(Application("Conexion"))
@@ -613,7 +613,7 @@ Namespace Global.ASP
                 comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 lector = comando.ExecuteReader()
                 While lector.Read()
-                    nivel = CInt(lector("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(lector("PumpNumberEnabler"))
                     ' The option value is compared loosely, so a numeric column value such as 11
                     ' matches "11". Codes not listed here are ignored, and duplicate rows just set
                     ' the same flag again.
@@ -674,7 +674,7 @@ Namespace Global.ASP
                 End Try
             End If
             Me.WriteUTF8ResourceString(__w, 1324, 2180, True)
-            If nivel = 0 And opcion67 Then
+            If PumpNumberEnabler = 0 And opcion67 Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(__w, 3504, 274, False)

@@ -440,7 +440,7 @@ Namespace Global.ASP
             Dim rsOpc As System.Data.SqlClient.SqlDataReader
             cmdOpcond = New SqlClient.SqlCommand()
 
-            Dim tipo As Integer
+            Dim PumpNumberEnabler As Integer
 
             Dim AutServicio_Menu, ExistenciasMenu, ListadoDispMenu, RecepcionesMenu, VerParteMenu, activacion_sql, RecepcionManual, Capturar_Recepciones, Cambio_Precios, Usuarios_COVES, Registro_Bitacora As Boolean
             Dim Turnos_Menu, Config_Dispensario, Estado_Dispensario, CambiosdePrecio, Conf_Puertos, Conf_Tanques, Estado_Isla As Boolean
@@ -515,7 +515,7 @@ Namespace Global.ASP
                 cmdOpcond.Parameters.AddWithValue("@NumUsuarioCoves", CDec(Session("Usuario_COVES")))
                 rsOpc = cmdOpcond.ExecuteReader()
                 While rsOpc.Read()
-                    tipo = CInt(rsOpc("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(rsOpc("PumpNumberEnabler"))
                     ' Option codes are matched as text, so "11" here must equal the stored value
                     ' exactly. Codes with no Case are ignored. A repeated row only sets the same
                     ' flag to True again, so duplicates do no harm.
@@ -579,7 +579,7 @@ Namespace Global.ASP
             End If
 
             Me.WriteUTF8ResourceString(__w, 22335, 2180, True)
-            If tipo = 0 And AutServicio_Menu Then
+            If PumpNumberEnabler = 0 And AutServicio_Menu Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(__w, 24515, 274, False)

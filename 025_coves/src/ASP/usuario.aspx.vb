@@ -827,7 +827,7 @@ Public Class usuarios_usuario_aspx
         Dim TieneRegBitacora, tieneRecepciones, tieneCambPreciosP, TieneRConsPers, tieneAutoServicio, tienequitarAfecta, TieneRecepAuto, tieneCortes As Boolean
         Dim tieneAlta, tieneAplicarCambPrecios, tieneUsuarios, tieneControles, tieneCambPreciosC, tienePiso, tieneControlVenta As Boolean
         Dim TieneEstServicio, tieneAdmRecepciones, TieneCliCred, TieneRefAut, tienecambBitacora, TieneSmartCards, TieneSearchMemo, tieneBaja As Boolean
-        Dim opcionActual As Integer
+        Dim PumpNumberEnabler As Integer
         Dim tieneRecepComb As Boolean
         Dim rs As SqlDataReader = Nothing
         Dim TieneSQScadisa, TieneReportes, TieneRepPzdPers, TieneVentasEsp As Boolean
@@ -898,7 +898,7 @@ Public Class usuarios_usuario_aspx
             cmd.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
             rs = cmd.ExecuteReader()
             Do While rs.Read()
-                opcionActual = CInt(rs("PumpNumberEnabler"))
+                PumpNumberEnabler = CInt(rs("PumpNumberEnabler"))
                 ' The column is declared as Opcion. The reader's name lookup falls back to a
                 ' case-insensitive match, so "opcion" still resolves.
                 Dim op As Object = rs("opcion")
@@ -964,7 +964,7 @@ Public Class usuarios_usuario_aspx
         ' The resource chunks and the direct writes form one script in a fixed order. Moving a
         ' conditional write to another place changes which menu it lands in.
         Me.WriteUTF8ResourceString(__w, 6493, 2180, True)
-        If opcionActual = 0 And tieneControl Then
+        If PumpNumberEnabler = 0 And tieneControl Then
             __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
         End If
         Me.WriteUTF8ResourceString(__w, 8673, 274, False)

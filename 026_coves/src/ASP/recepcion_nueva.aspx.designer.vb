@@ -429,7 +429,7 @@ Namespace Global.ASP
             Dim command As SqlCommand
             Dim connection As SqlConnection = Nothing
             command = New SqlCommand()
-            Dim modoMenu As Integer = 0
+            Dim PumpNumberEnabler As Integer = 0
             Dim reader As SqlDataReader = Nothing
             Dim sql As String
             Dim cadenaConexion As String = CStr(Application("Conexion"))
@@ -468,7 +468,7 @@ Namespace Global.ASP
                 command.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 reader = command.ExecuteReader()
                 While reader.Read()
-                    modoMenu = CInt(reader("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(reader("PumpNumberEnabler"))
                     Select Case reader("opcion")
                         Case "11"
                             opcion11 = True
@@ -526,7 +526,7 @@ Namespace Global.ASP
                 End Try
             End If
             Me.WriteUTF8ResourceString(__w, 8559, 2180, True)
-            If modoMenu = 0 And permisoAutoservicio Then
+            If PumpNumberEnabler = 0 And permisoAutoservicio Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(__w, 10739, 274, False)

@@ -1066,7 +1066,7 @@ Namespace Global.ASP
             Dim comando As New SqlCommand()
             Dim conexion As SqlConnection
             Dim lector As SqlDataReader
-            Dim extra01 As Integer
+            Dim PumpNumberEnabler As Integer
             Dim cadenaSql As String
             ' The connection string comes from application state and is read on every render.
             Dim conexionADO As String = Application("Conexion")
@@ -1117,7 +1117,7 @@ Namespace Global.ASP
                 comando.Parameters.AddWithValue("@NumUsuarioCoves", Session("Usuario_COVES"))
                 lector = comando.ExecuteReader()
                 While lector.Read()
-                    extra01 = CInt(lector("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(lector("PumpNumberEnabler"))
                     ' Option values are matched as text against the codes below. A code not listed
                     ' here is read and then ignored, so adding a menu entry needs both a new flag
                     ' and a new Case.
@@ -1186,7 +1186,7 @@ Namespace Global.ASP
             ' The Autoservicio entry depends on option 67. It is written between the resource
             ' slices that open and close its menu block, so moving it changes which menu it lands
             ' in.
-            If extra01 = 0 And opcion67 Then
+            If PumpNumberEnabler = 0 And opcion67 Then
                 __w.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(__w, 4077, 274, False)

@@ -736,7 +736,7 @@ Namespace Global.ASP
             Dim Comando As SqlCommand
             Dim Conexion As SqlConnection = Nothing
             Comando = New SqlCommand()
-            Dim NivelUsuario As Integer
+            Dim PumpNumberEnabler As Integer
             Dim Lector As SqlDataReader = Nothing
             Dim Consulta As String
             Dim CadenaConexion As String = CStr(Application("Conexion"))
@@ -785,7 +785,7 @@ Namespace Global.ASP
                 ' repeated across rows just sets the same flag again. No rows leaves every flag
                 ' False.
                 While Lector.Read()
-                    NivelUsuario = CInt(Lector("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(Lector("PumpNumberEnabler"))
                     ' SqlDataReader resolves "opcion" against the "Opcion" column without regard
                     ' to case. The comparison with string literals is late-bound, so numeric and
                     ' text codes both match.
@@ -851,7 +851,7 @@ Namespace Global.ASP
             ' whichever menu block the preceding output opened, so moving an item between calls
             ' moves it to another menu.
             Me.WriteUTF8ResourceString(output, 7687, 2180, True)
-            If NivelUsuario = 0 And Opcion67 Then
+            If PumpNumberEnabler = 0 And Opcion67 Then
                 output.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(output, 9867, 274, False)

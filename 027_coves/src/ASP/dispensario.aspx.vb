@@ -653,7 +653,7 @@ Namespace Global.ASP
             Dim conn As SqlConnection = Nothing
             cmd = New SqlCommand()
             Dim Opcion91, Opcion14, Opcion43, Opcion53, Opcion51, Opcion12, Opcion42, Opcion11, Opcion41, Opcion107, Opcion103, Opcion69, Opcion71, Opcion73 As Boolean
-            Dim Nivel As Integer
+            Dim PumpNumberEnabler As Integer
             Dim Opcion105 As Boolean
             Dim reader As SqlDataReader = Nothing
             Dim Opcion101, Opcion57, Opcion63 As Boolean
@@ -698,7 +698,7 @@ Namespace Global.ASP
                 cmd.Parameters.AddWithValue("@NumUsuarioCoves", CDbl(Session("Usuario_COVES")))
                 reader = cmd.ExecuteReader()
                 While reader.Read()
-                    Nivel = CInt(reader("PumpNumberEnabler"))
+                    PumpNumberEnabler = CInt(reader("PumpNumberEnabler"))
                     ' Each row adds one permission code. Codes not listed here are ignored, and a
                     ' code that appears twice just sets the same flag again.
                     Select Case reader("opcion")
@@ -761,8 +761,8 @@ Namespace Global.ASP
             ' offset plus its length: 0+729=729, 729+415=1144, 1144+337=1481, 1481+2180=3661, and
             ' so on up to 6336+285=6621. Changing one length or offset moves every slice after it.
             Me.WriteUTF8ResourceString(output, 1481, 2180, True)
-            ' Besides Opcion67, the Autoservicio entry also requires Nivel to be 0.
-            If Nivel = 0 And Opcion67 Then
+            ' Besides Opcion67, the Autoservicio entry also requires PumpNumberEnabler to be 0.
+            If PumpNumberEnabler = 0 And Opcion67 Then
                 output.Write(vbCrLf & "aI(""showmenu=Autoservicio;text=Autoservicio;"");" & vbCrLf)
             End If
             Me.WriteUTF8ResourceString(output, 3661, 274, False)
