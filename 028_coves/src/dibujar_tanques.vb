@@ -152,24 +152,7 @@ Public Module dibujar_tanques
             Graficos.DrawString("(" & Temperatura.ToString & " °C)", Letra7, MiBrocha, 1, 20)
         End If
 
-        Try
-            If Not Directory.Exists(Folder) Then
-                Try
-                    Directory.CreateDirectory(Folder)
-                Catch
-                    Return Err.Description
-                End Try
-            End If
-            ImagenCilindro.Save(NombreArchivo, ImageFormat.Jpeg)
-        Finally
-            Letra.Dispose()
-            Letra7.Dispose()
-            MiBrocha.Dispose()
-            MiPluma.Dispose()
-            Graficos.Dispose()
-            ImagenCilindro.Dispose()
-        End Try
-        Return "OK"
+        Return GuardarImagen(ImagenCilindro, NombreArchivo, Folder, Letra, Letra7, MiBrocha, MiPluma, Graficos, ImagenCilindro)
     End Function
     Public Function DibujaTanqueRecepciones(ByVal NombreArchivo As String, ByVal Folder As String, ByVal VolumenGasolina As Double, ByVal VolumenAgua As Double, _
            ByVal VolumenFondaje As Double, ByVal ColorGasolina As System.Drawing.Color, _
@@ -239,22 +222,7 @@ Public Module dibujar_tanques
 
 
         MiBrocha.Color = Color.Black
-        Try
-            If Not Directory.Exists(Folder) Then
-                Try
-                    Directory.CreateDirectory(Folder)
-                Catch
-                    Return Err.Description
-                End Try
-            End If
-            ImagenCilindro.Save(NombreArchivo, ImageFormat.Jpeg)
-        Finally
-            MiBrocha.Dispose()
-            MiPluma.Dispose()
-            Graficos.Dispose()
-            ImagenCilindro.Dispose()
-        End Try
-        Return "OK"
+        Return GuardarImagen(ImagenCilindro, NombreArchivo, Folder, MiBrocha, MiPluma, Graficos, ImagenCilindro)
     End Function
     Public Function BorrarGraficos(ByVal Folder As String) As String
         Dim archivo As String
@@ -272,6 +240,25 @@ Public Module dibujar_tanques
             End Try
 
         End If
+        Return "OK"
+    End Function
+    ' Saves the picture as a JPEG in Folder, made if missing, and disposes the drawing objects
+    ' whether or not the save succeeds. Returns "OK", or the error text when Folder can't be made.
+    Private Function GuardarImagen(ByVal Imagen As Bitmap, ByVal NombreArchivo As String, ByVal Folder As String, ByVal ParamArray Objetos() As IDisposable) As String
+        Try
+            If Not Directory.Exists(Folder) Then
+                Try
+                    Directory.CreateDirectory(Folder)
+                Catch
+                    Return Err.Description
+                End Try
+            End If
+            Imagen.Save(NombreArchivo, ImageFormat.Jpeg)
+        Finally
+            For Each Objeto As IDisposable In Objetos
+                Objeto.Dispose()
+            Next
+        End Try
         Return "OK"
     End Function
     Private Function AjustarDerecha(ByVal Cadena As String, ByVal Tamaño As Integer) As String
