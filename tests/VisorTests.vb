@@ -61,6 +61,10 @@ Public Class VisorTests
         File.WriteAllText(Path.Combine(Carpeta, "E1REC.txt"), "recepcion")
         File.WriteAllText(Path.Combine(Carpeta, "sub", "E1EXI.txt"), "existencia")
         Dim n As New Navegador()
+        ' Only a signed-in user browses the folders.
+        n.Abrir("verarchivos/verarchivos.aspx?Path=/covesR/archivos/")
+        Assert.Contains("coves.aspx?session=1", n.Redireccion)
+        n.Entrar()
         n.Abrir("verarchivos/verarchivos.aspx?Path=/covesR/archivos/")
         Dim Liga = Regex.Match(n.Html, "verarchivos\.aspx\?Path=([^']*" & Path.GetFileName(Carpeta) & ")'")
         Assert.True(Liga.Success, n.Html)

@@ -16,6 +16,8 @@ namespace coves
 
         protected void Page_Load(Object sender, EventArgs e)
         {
+            if (!Information.IsNumeric(Session["Usuario_COVES"]))
+                Response.Redirect("/covesR/coves.aspx?session=1");
             Response.Write("<br /><br /><br /><br />");
             string Path = Request["Path"].Replace("\\", "/");
             string Raiz = Directory.GetParent(Server.MapPath("~")).FullName; // the web server's root on this host: Mono maps no path outside /covesR
