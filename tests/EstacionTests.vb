@@ -179,10 +179,10 @@ Public Class EstacionTests
         Assert.Contains("<td>NUEVO LEON</td>", n.Html)
         n.Publicar("CSQL", "Delete TEstados Where Estado = 19", "BtnExecutar", "Ejecutar")
         Assert.Contains("No esta permitida las Instrucciones con: DELETE", n.Html)
-        ' A statement that returns no rows runs once; a name that only holds a refused word is taken.
+        ' An UPDATE is refused too; a name that only holds a refused word is taken.
         n.Publicar("CSQL", "Update TEstados Set Descripcion = RTrim(Descripcion) + 'X' Where Estado = 4", "BtnExecutar", "Ejecutar")
-        Assert.Equal("CAMPECHEX", CStr(Datos.Ejecutar("Select Descripcion From TEstados Where Estado = 4")))
-        Datos.Ejecutar("Update TEstados Set Descripcion = 'CAMPECHE' Where Estado = 4")
+        Assert.Contains("No esta permitida las Instrucciones con: UPDATE", n.Html)
+        Assert.Equal("CAMPECHE", CStr(Datos.Ejecutar("Select Descripcion From TEstados Where Estado = 4")))
         n.Publicar("CSQL", "Select FechaCreate = 1 From TEstados Where Estado = 19", "BtnExecutar", "Ejecutar")
         Assert.Contains("1 row(s) affected", n.Html)
         n.Publicar("CSQL", "Select Descripcion From TEstados Where Estado = 19", "BtnExecutar", "Ejecutar")

@@ -107,6 +107,15 @@ Public Class sqlsat
         PlabrasNoPermitidas.Add("ALTER")
         PlabrasNoPermitidas.Add("RESTORE")
         PlabrasNoPermitidas.Add("BACKUP")
+        PlabrasNoPermitidas.Add("UPDATE")
+        PlabrasNoPermitidas.Add("MERGE")
+        PlabrasNoPermitidas.Add("TRUNCATE")
+        PlabrasNoPermitidas.Add("INTO")
+        PlabrasNoPermitidas.Add("EXEC")
+        PlabrasNoPermitidas.Add("EXECUTE")
+        PlabrasNoPermitidas.Add("GRANT")
+        PlabrasNoPermitidas.Add("REVOKE")
+        PlabrasNoPermitidas.Add("DENY")
 
         SQL = UCase(SQL)
 
