@@ -269,6 +269,10 @@ Public Class DispensariosTests
         Assert.Contains("http-equiv=""refresh""", n.Html)
         Assert.Contains("/covesR/design/imgautoservicio/PC87-7-M.jpg", n.Html)
         Assert.Contains("$123.45", n.Html)
+        ' A pump waiting for authorisation (state 11) sounds the warning.
+        Posicion(87, 3, 11, 0)
+        n.Abrir("comunes/tposcarga.aspx")
+        Assert.Contains("NoAutorizado.wav", n.Html)
     End Sub
 
     ' A load position that sells MAGNA at an applied price of 21.50.

@@ -107,11 +107,13 @@ Public Class control_autoservicio_chico
             ImagePosCarga.ImageUrl = ImagePosCarga.ImageUrl & ".jpg"
 
             If sonido Then
+                LNoAut.Visible = True
                 LNoAut.Text = LNoAut.Text & "<BGSOUND SRC='/covesR/design/imgautoservicio/NoAutorizado.wav' >"
             End If
         Catch ex As Exception
             ' This replaces the label text, so no sound plays after a failure.
             LNoAut.Text = Err.Description
+            LNoAut.Visible = True
         Finally
             If Not myReader Is Nothing Then myReader.Close()
             Connection.Close()
