@@ -215,6 +215,10 @@ Public Class DispensariosTests
         n.Publicar("CNumPosCarga", "87", "CMontoPrepago", "200", "BtnPrepago.x", "5", "BtnPrepago.y", "5")
         Assert.Contains("su estado no lo permite", n.Html)
         Assert.Equal(0D, Prepago(87))
+        ' A position the station does not have goes to the error page.
+        Datos.Ejecutar("Delete From TPosCarga Where NumEs = 1 and NumPosCarga = 86")
+        n.Publicar("CNumPosCarga", "86", "CMontoPrepago", "200", "BtnPrepago.x", "5", "BtnPrepago.y", "5")
+        Assert.Contains("error.aspx", n.Redireccion)
     End Sub
 
     <Fact>

@@ -406,6 +406,8 @@ Partial Class autoservicio_visual
             sdr.Close()
 
         Catch
+            sqlConn.Close()
+            Response.Redirect(Application("PaginaError") & "?back=-1&err=-1&error=" & encripta.QuitarCambioDeLinea(Err.Description, Cadena))
         End Try
 
         If Not Salir Then
