@@ -258,8 +258,15 @@ Public Class DispensariosTests
     Public Sub DetalleDeBombaMuestraMontoAutorizado()
         Posicion(87, 3, 7, 0)
         Datos.Ejecutar("Update TPosCarga Set SecDespacho = 2, MontoAut = 350, DisplayR1 = 'LINEA UNO' Where NumEs = 1 and NumPosCarga = 87")
+        ' The same position number of another station does not show.
+        Datos.Ejecutar("Delete From TPosCarga Where NumEs = 0 and NumPosCarga = 87")
+        Datos.Ejecutar("Insert Into TPosCarga (NumEs, NumPosCarga, Descripcion, DisplayR1) Values (0, 87, 'OTRA ESTACION', 'LINEA OTRA')")
         Dim n = Autoservicio()
-        n.Publicar("CNumPosCarga", "87", "BtnActualizar", "Actualizar")
+        Try
+            n.Publicar("CNumPosCarga", "87", "BtnActualizar", "Actualizar")
+        Finally
+            Datos.Ejecutar("Delete From TPosCarga Where NumEs = 0 and NumPosCarga = 87")
+        End Try
         Assert.Contains("LINEA UNO", n.Html)
         Assert.Contains(">Monto Aut.</span>", n.Html)
         Assert.Matches("id=""LMontoAutDatoS""[^>]*>\$350.00<", n.Html)

@@ -902,11 +902,12 @@ Partial Class autoservicio_visual
             Cadena = "Select DisplayR1, DisplayR2, MontoAut, SecDespacho, Empresa   = (Select RazonSocial From TEmpresas Where NumEmpresa = TPosCarga.NumEmpresa), " & _
                      "Conductor = (Select SobreNombre From TConductores Where NumConductor = TPosCarga.NumConductor), " & _
                      "Vehiculo  = (Select Placas From TVehiculos Where NumVehiculo = TPosCarga.NumVehiculo)" & _
-                     " From TPosCarga Where NumPosCarga = @NumPosCarga"
+                     " From TPosCarga Where NumPosCarga = @NumPosCarga and NumEs = @NumEs"
 
             sCmd.CommandText = Cadena
             sCmd.Parameters.Clear()
             sCmd.Parameters.AddWithValue("@NumPosCarga", CNumPosCarga.Text)
+            sCmd.Parameters.AddWithValue("@NumEs", CNumEs.Text)
 
             sdr = sCmd.ExecuteReader()
             sdr.Read()
